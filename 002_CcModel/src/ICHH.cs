@@ -1,0 +1,34 @@
+using System;
+
+namespace CcModel
+{
+    [Serializable]
+    /// <summary>
+    /// インテリジェントコントローラ ハイパワーに関する情報を配置したクラス
+    /// </summary>
+    public class ICHH : IndoorUnit, IUnitGroup, IUnitInterLockIndoor,
+                                    IUnitRefSystemIndoor, 
+                                    IUnitIndoorCapacity,
+                                    IUnitMeasureIndoor {
+        #region IUnitIndoorCapacityインスタンス
+        /// <summary>
+        /// 冷房能力
+        /// </summary>
+        public decimal CoolingCapacity { get; set; }
+        /// <summary>
+        /// ファン制御型の室内機の消費電力
+        /// </summary>
+        public decimal FanPowerConsumption { get; set; }
+        /// <summary>
+        /// 室内機が外し停止時の待機電力
+        /// </summary>
+        public decimal IndoorStandbyPowerConsumption { get; set; }
+        #endregion
+
+        public ICHH(CC parent, int adrs)
+            : base(parent, adrs) {
+                // Sets the indoor capacity defaults for this unit type.
+                this.InitializeIndoorCapacity();
+        }
+    }
+}

@@ -1,0 +1,24 @@
+Imports SetBACnet.XmlDefinition
+
+''' <summary>
+''' Container element with no attributes. Only its name, "DatabaseManager", is defined here.
+''' </summary>
+Public Class DatabaseManagerElement
+    Inherits ElementNode
+
+#Region "Member"
+#End Region
+
+#Region "Public Method"
+    Public Shared ReadOnly Property Name() As String
+        Get
+            Return "DatabaseManager"
+        End Get
+    End Property
+
+    Public Sub New()
+        MyBase.New(Name)
+    End Sub
+#End Region
+
+End Class

@@ -1,0 +1,6 @@
+using ISToolLibrary;
+using System.Runtime;
+
+namespace LogManager
+{
+}

@@ -1,0 +1,66 @@
+using System.Xml.Linq;
+
+namespace XmlParser.XML_Apportion{
+    /// <summary>
+    /// XMLの<MeterPuConnectionRecord>以下の要素/属性をロードするクラス
+    /// </summary>
+    public class XmlElm_MeterPuConnectionRecord : XmlElmBase {
+        public static string Name = "MeterPuConnectionRecord";
+        public override string ElemName => Name;
+        /// <summary>
+        /// The attribute order matches the properties of the data class.
+        /// </summary>
+        internal override void LoadXElement(XElement xElm) {
+            attributes.Clear();
+            //属性「MeterAeSubNo」の読み取り
+            loadAttributeFromXElement<XmlAttr_MeterAeSubNo>(xElm);
+            //属性「MeterAddress」の読み取り
+            loadAttributeFromXElement<XmlAttr_MeterAddress>(xElm);
+            //属性「MeterNo」の読み取り
+            loadAttributeFromXElement<XmlAttr_MeterNo>(xElm);
+            //属性「UnitAeSubNo」の読み取り
+            loadAttributeFromXElement<XmlAttr_UnitAeSubNo>(xElm);
+            //属性「UnitAddress」の読み取り
+            loadAttributeFromXElement<XmlAttr_UnitAddress>(xElm);
+
+            elements.Clear();
+        }
+
+        public class XmlAttr_MeterAeSubNo : XmlIntAttrBase {
+            public static string Name = "MeterAeSubNo";
+            public override string AttrName => Name;
+            public override int MIN => 1;   //AeSubNoは1～4の値限定
+            public override int MAX => 4;
+        }
+        /// <summary>
+        /// 0 is allowed, the same as in the other meter connection records.
+        /// </summary>
+        public class XmlAttr_MeterAddress : XmlIntAttrBase {
+            public static string Name = "MeterAddress";
+            public override string AttrName => Name;
+            public override int MIN => 0;   //Server制御装置による設定値を示す．
+            public override int MAX => 50;  //UIに依存
+        }
+        public class XmlAttr_MeterNo : XmlIntAttrBase {
+            public static string Name = "MeterNo";
+            public override string AttrName => Name;
+            public override int MIN => 1;   //MeterCh（← メータ用 i/F のチャンネル番号を示す）
+            public override int MAX => 4;
+        }
+        public class XmlAttr_UnitAeSubNo : XmlIntAttrBase {
+            public static string Name = "UnitAeSubNo";
+            public override string AttrName => Name;
+            public override int MIN => 1;   //AeSubNoは1～4の値限定
+            public override int MAX => 4;
+        }
+        /// <summary>
+        /// Outdoor unit range 51 to 100, the same as in the outdoor unit apportion records.
+        /// </summary>
+        public class XmlAttr_UnitAddress : XmlIntAttrBase {
+            public static string Name = "UnitAddress";
+            public override string AttrName => Name;
+            public override int MIN => 51;   //設置可能範囲[51～100]
+            public override int MAX => 100;
+        }
+    }
+}

@@ -1,0 +1,28 @@
+namespace XmlParser.XML_InterlockControl
+{
+    
+    /// <summary>
+    /// Operation modes for an interlock output; keep these numbers identical to InputModeValues.
+    /// </summary>
+    public enum OutputModeValues
+    {
+        
+        COOL = 0,
+        
+        HEAT = 1,
+        
+        DRY = 2,
+        
+        FAN = 3,
+        
+        AUTO = 4,
+        
+        SETBACK = 5,
+        
+        HEATRECOVERY = 6,
+        
+        LC_AUTO = 7,
+        
+        BYPASS = 8,
+    }
+}
