@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 
 namespace XmlParser.XML_AHC {
-    public enum AHCIoCodeValues { DI, EI, AI, DO, EO, AO }
 
     /// <summary>
     /// XML『IoNameRecord』に対応するデータクラス

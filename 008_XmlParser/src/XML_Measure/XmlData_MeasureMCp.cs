@@ -1,6 +1,6 @@
 using System;
 using System.Collections.Generic;
-using XmlParser.XML_Measure.XmlElm_Measure;
+using static XmlParser.XML_Measure.XmlElm_Measure;
 
 namespace XmlParser.XML_Measure
 {

@@ -1,8 +1,6 @@
 using System.Collections.Generic;
 using System.Xml.Linq;
-using XmlParser.XML;
 using XmlParser.XML_Measure;
-using ExtMethod;
 
 namespace XmlParser.XML_MeasureSelf
 {

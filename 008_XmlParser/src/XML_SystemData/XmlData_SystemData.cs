@@ -1,4 +1,3 @@
-using systembase.Xml;
 using System.Collections.Generic;
 using System.Linq;
 using System;

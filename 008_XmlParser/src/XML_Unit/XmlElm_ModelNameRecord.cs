@@ -1,4 +1,3 @@
-using systembase.Xml;
 using System.Xml.Linq;
 
 
