@@ -7,7 +7,7 @@ Partial Public Class BasicSystemForm
     ''' by Modified.
     ''' </summary>
     Private mModified As Boolean = False
-    Private mIFDatAcc As Def.IFDataAccess
+    Private mIFDatAcc As IFDataAccess
 
     ''' <summary>フォームを変更したかどうか
     ''' </summary>
@@ -22,14 +22,14 @@ Partial Public Class BasicSystemForm
     ''' </summary>
     ''' <param name="ifdatAcc"></param>
     ''' <remarks></remarks>
-    Public Sub New(ByVal ifdatAcc As Def.IFDataAccess)
+    Public Sub New(ByVal ifdatAcc As IFDataAccess)
 
         ' この呼び出しはデザイナーで必要です。
         InitializeComponent()
 
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
         With Me
-            .BackColor = Def.FormColors.FormBack
+            .BackColor = FormColors.FormBack
             ' TopLevel must be False before the form can be added to another control's Controls
             ' collection. Dock Fill then makes it fill the host.
             .TopLevel = False
@@ -57,23 +57,23 @@ Partial Public Class BasicSystemForm
         Me.SuspendLayout()
 
         '共通設定
-        Def.FormSettings.SetTitle(TitleLabel, 0)                     'タイトル
-        Def.FormSettings.SetButtonDisp(OKButton)                    'OK
-        Def.FormSettings.SetButtonDisp(NGButton)                    '中止
+        FormSettings.SetTitle(TitleLabel, 0)                     'タイトル
+        FormSettings.SetButtonDisp(OKButton)                    'OK
+        FormSettings.SetButtonDisp(NGButton)                    '中止
 
         'パネル
-        Def.FormSettings.SetRectBase(LAN1Panel)
-        Def.FormSettings.SetRectBase(UnitDataPanel)
-        Def.FormSettings.SetRectBase(UnitofTemperaturePanel)
-        Def.FormSettings.SetRectBase(AirConNetworkSettingsPanel)
-        Def.FormSettings.SetRectBase(ECPanel)
-        Def.FormSettings.SetRectBase(TimeMasterPanel)
+        FormSettings.SetRectBase(LAN1Panel)
+        FormSettings.SetRectBase(UnitDataPanel)
+        FormSettings.SetRectBase(UnitofTemperaturePanel)
+        FormSettings.SetRectBase(AirConNetworkSettingsPanel)
+        FormSettings.SetRectBase(ECPanel)
+        FormSettings.SetRectBase(TimeMasterPanel)
 
         'パネルタイトル
-        Def.FormSettings.SetRectTitle(NetworkSettingsLabel)
-        Def.FormSettings.SetRectTitle(UnitDataLabel)
-        Def.FormSettings.SetRectTitle(UnitOfTemperatureLabel)
-        Def.FormSettings.SetRectTitle(AirConNetworkSettingsLabel)
+        FormSettings.SetRectTitle(NetworkSettingsLabel)
+        FormSettings.SetRectTitle(UnitDataLabel)
+        FormSettings.SetRectTitle(UnitOfTemperatureLabel)
+        FormSettings.SetRectTitle(AirConNetworkSettingsLabel)
 
         '----- ADD 2008/03/10 -------------------------------->>>>>>>>>>>>>>>>>>>>>>>>>>>
         '他言語対応

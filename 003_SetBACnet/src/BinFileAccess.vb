@@ -101,6 +101,12 @@ Public Class BinFileAccess
         End Get
     End Property
 
+    Protected ReadOnly Property ReadData(ByVal idx As Integer) As Byte
+        Get
+            Return rec(idx)
+        End Get
+    End Property
+
     Public Property DspMsg() As String
         Get
             Return mDispMsg

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' Checkbox cell that draws its own centred box and tick. Clicks change the value only while
-''' Enabled. New cells start disabled, so they paint grey and ignore clicks until Enabled is set.
+''' Enabled. New cells start enabled; a disabled cell paints grey and ignores clicks.
 ''' </summary>
 Public Class DataGridViewFlatCheckBoxCell
     Inherits DataGridViewCheckBoxCell
@@ -12,6 +12,13 @@ Public Class DataGridViewFlatCheckBoxCell
 	Private mCheckRect As Rectangle
 
 	Private mEnabled As Boolean
+
+	'チェック枠(12x12)とチェックマークの形
+	Public Sub New()
+		mEnabled = True
+		mCheckRect = New Rectangle(0, 0, 12, 12)
+		mDrawCheckedPoints = {New Point(3, 6), New Point(5, 9), New Point(9, 3)}
+	End Sub
 
     Protected Overrides Sub OnClick(ByVal e As DataGridViewCellEventArgs)
 

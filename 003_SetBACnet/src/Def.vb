@@ -302,4 +302,24 @@ Public Class Def
     ''' </summary>
     Public Const IPTYPE_v4 As Integer = 4
 
+    'ネットワーク番号・デバイスIDの定義
+    Public Class NETWORKNO
+        Public Const LAN As Integer = LOCAL_NETWORKNO
+    End Class
+    Public Class DEVICEADDRVAL
+        Public Const IP_GLOBAL As Integer = BROADCAST_DEVICEID
+    End Class
+
+    'タイトル位置(SetTitleのoffset)
+    Public Enum PageIndex
+        Group = 0
+    End Enum
+
+End Class
+
+'メッセージ種別(AddMsgIDのAddFlg: 1 = メッセージのみ)
+Public Class InputValue
+    Public Enum MsgType
+        Err = 1
+    End Enum
 End Class

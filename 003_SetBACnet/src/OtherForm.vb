@@ -243,7 +243,7 @@ Public Class OtherForm
         If 1 < mRList.Count Then
             Dim ms As New MultiSort(RLIST_MAXREC)
             For Each item In mRList
-                ms.Add(item, {item.NwNo, item.DevID})
+                ms.Add(item, item.NwNo, item.DevID)
             Next
             Dim sortList() As Object
             sortList = ms.GetSortedList({MultiSort.SortType.asc, MultiSort.SortType.asc})
@@ -275,7 +275,7 @@ Public Class OtherForm
         If 1 < mTList.Count Then
             Dim ms As New MultiSort(2)
             For Each item In mTList
-                ms.Add(item, {item.NwNo, item.DevID})
+                ms.Add(item, item.NwNo, item.DevID)
             Next
             Dim sortList() As Object
             sortList = ms.GetSortedList({MultiSort.SortType.asc, MultiSort.SortType.asc})
