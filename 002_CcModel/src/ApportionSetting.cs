@@ -13,7 +13,9 @@ namespace CcModel
         public enum ACtrlPowerTypeList
         {
             Same = 0,   // 同一
-            Separate    // 別
+            Separate,   // 別
+            OutDoorTemp, // 外気温
+            Step        // ステップ
         }
 
         public enum OcModeList

@@ -235,7 +235,7 @@ namespace CcModel {
 
                 switch (type) {
                     // ブロック指定
-                    case XmlParser.XML_EneBlock.EneBlockTypeValues.Block: {
+                    case XmlParser.XML_EneBlock.EneBlockTypeValues.AREA: {
 
                             // 重複エラー
                             if (this.EnergyBlock.FindByBlockNo(aeSubNo, addresOrBlockNo) != null)
@@ -252,7 +252,7 @@ namespace CcModel {
                             break;
                         }
                     // ユニット指定
-                    case XmlParser.XML_EneBlock.EneBlockTypeValues.Unit: {
+                    case XmlParser.XML_EneBlock.EneBlockTypeValues.ADDRESS: {
 
                             // 重複エラー
                             if (this.EnergyBlock.FindByUnitAddress(aeSubNo, addresOrBlockNo) != null)
@@ -469,16 +469,16 @@ namespace CcModel {
                             // Only channels 1 to 4 have a monitor key. Any other channel is reset
                             // and then left empty.
                             case 1:
-                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.P;
+                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse1;
                                 break;
                             case 2:
-                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.V;
+                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse2;
                                 break;
                             case 3:
-                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.E1;
+                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse3;
                                 break;
                             case 4:
-                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.E2;
+                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse4;
                                 break;
                             default:
                                 continue;
@@ -599,16 +599,16 @@ namespace CcModel {
                     // ch毎に値を取得
                     switch (ch.No) {
                         case 1:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.P;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse1;
                             break;
                         case 2:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.V;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse2;
                             break;
                         case 3:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.E1;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse3;
                             break;
                         case 4:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.E2;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse4;
                             break;
                         default:
                             continue;
@@ -755,7 +755,7 @@ namespace CcModel {
                             case CcModel.InterlockCtrl.InputKindList.Drive:
                             case CcModel.InterlockCtrl.InputKindList.Mode:
                             case CcModel.InterlockCtrl.InputKindList.ErrorSign:
-                                ilCtrl.AddInputEquip(ccid, xmlRec.Group);
+                                ilCtrl.AddInputEquip(ccid, xmlRec.Group, null);
                                 break;
 
                             // 「任意接点」
@@ -788,33 +788,33 @@ namespace CcModel {
 
             // Defaults to the drive kind, with no mode, for when only some kinds apply. The mode
             // condition is used only for the mode kind.
-            InterlockCtrl.InputKindList inputKind = InterlockCtrl.InputKindList.Drive;
-            InterlockCtrl.InputCondList inputCond = InterlockCtrl.InputCondList.AllOn;
-            InterlockCtrl.ModeList inputMode = InterlockCtrl.ModeList.Nothing;
+            CcModel.InterlockCtrl.InputKindList inputKind = CcModel.InterlockCtrl.InputKindList.Drive;
+            CcModel.InterlockCtrl.InputCondList inputCond = CcModel.InterlockCtrl.InputCondList.AllOn;
+            CcModel.InterlockCtrl.ModeList inputMode = CcModel.InterlockCtrl.ModeList.Nothing;
 
             try {
                 // The checks run in a fixed priority order. When several kinds are present, the
                 // first one that matches decides the kind, and the others are ignored.
                 if (list.Exists_Drive) {
                     inputCond = CcModel.Converter.IiInputListDriveConverter.toModel(list.Logic, list.Drive);
-                    inputKind = InterlockCtrl.InputKindList.Drive;
+                    inputKind = CcModel.InterlockCtrl.InputKindList.Drive;
                 }
                 else if (list.Exists_Mode && list.Exists_ModeChange) {
                     inputCond = CcModel.Converter.IiInputListModeChangeConverter.toModel(list.Logic, list.ModeChange);
                     inputMode = CcModel.Converter.IiInputListModeConverter.toModel(list.Mode);
-                    inputKind = InterlockCtrl.InputKindList.Mode;
+                    inputKind = CcModel.InterlockCtrl.InputKindList.Mode;
                 }
                 else if (list.Exists_ErrorSign) {
                     inputCond = CcModel.Converter.IiInputListErrorSignConverter.toModel(list.Logic, list.ErrorSign);
-                    inputKind = InterlockCtrl.InputKindList.ErrorSign;
+                    inputKind = CcModel.InterlockCtrl.InputKindList.ErrorSign;
                 }
                 else if (list.Exists_FreeIn) {
                     inputCond = CcModel.Converter.IiInputListFreeInConverter.toModel(list.Logic, list.FreeIn);
-                    inputKind = InterlockCtrl.InputKindList.FreeIn;
+                    inputKind = CcModel.InterlockCtrl.InputKindList.FreeIn;
                 }
                 else if (list.Exists_DefrostStatus) {
                     inputCond = CcModel.Converter.IiInputListDefrostStatusConverter.toModel(list.Logic, list.DefrostStatus);
-                    inputKind = InterlockCtrl.InputKindList.Defrost;
+                    inputKind = CcModel.InterlockCtrl.InputKindList.Defrost;
                 }
                 else {
                     // 入力方式を認識できない場合はスキップ
@@ -877,7 +877,7 @@ namespace CcModel {
 
                             // グループ指定
                             case CcModel.InterlockCtrl.OutputModelList.Group:
-                                ilCtrl.AddOutputEquip(ccid, xmlRec.Group);
+                                ilCtrl.AddOutputEquip(ccid, xmlRec.Group, null);
                                 break;
 
                             // 任意接点指定

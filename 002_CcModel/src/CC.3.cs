@@ -3,13 +3,12 @@ using System.Linq;
 using System.Collections;
 using System.Collections.Generic;
 
-using CcModel.Converter;
+using static CcModel.Converter;
 
 using XmlParser;
 using XmlParser.XML_ControlGroup;
 using XmlParser.XML_Measure;
 using XmlParser.XML_InterlockControl;
-using XmlParser.XML_ApportionRefSystem;
 using XmlParser.XML_Apportion;
 using XmlParser.XML_AdvancedWeb;
 
@@ -297,7 +296,7 @@ namespace CcModel
                     int floor = record.Floor;
                     string floorName1 = record.FloorName1;
                     string floorName2 = record.FloorName2;
-                    int floortType = record.FloorType;
+                    int floortType = (int)record.FloorType;
                 }
                 catch (Exception)
                 {
@@ -552,22 +551,22 @@ namespace CcModel
 
         /// <summary>xmlデータ解析（メール加工設定データ）</summary>
         /// <param name="xmlString">xmlString</param>
-        public void LoadXml_MailRouter(string xmlString) { }
+        public void LoadXml_MailRouter(string xmlString) { loadMailRouter(xmlString); }
         #endregion
 
         #region Alarm ---
         /// <summary>xmlデータ解析（警報送信先データ）</summary>
         /// <param name="xmlString">xmlString</param>
-        public void LoadXml_AlarmRouteList(string xmlString) { }
+        public void LoadXml_AlarmRouteList(string xmlString) { loadAlarmRouteList(xmlString); }
         /// <summary>xmlデータ解析（警報コードデータ）</summary>
         /// <param name="xmlString">xmlString</param>
-        public void LoadXml_AlarmCodeList(string xmlString) { }
+        public void LoadXml_AlarmCodeList(string xmlString) { loadAlarmCodeList(xmlString); }
         #endregion
 
         #region PLC ---
         /// <summary>xmlデータ解析（機器接続データ）</summary>
         /// <param name="xmlString">xmlString</param>
-        public void LoadXml_PLCList(string xmlString) { }
+        public void LoadXml_PLCList(string xmlString) { loadPLCList(xmlString); }
         #endregion
 
         #region Apportion ---
@@ -705,7 +704,7 @@ namespace CcModel
                             Unit ic = null;
                             switch (model)
                             {
-                                case ApportionRefSystemModelValues.OC:
+                                case ApportionRefSystemModelValues.OS:
                                     // 室外機登録
                                     if (!Unit.IsOutdoorAddress(address)) continue;
                                     ic = Units[address];

@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using CcModel.ModelInterface;
 using XmlParser;
 
 namespace CcModel {
@@ -23,7 +22,7 @@ namespace CcModel {
                 xparser.AddData_InterlockInputList(d);
             }
 
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> インターロック設定用Setting出力クリア用XMLを作成する </summary>
         public string CreateSetXml_InterlockOutputList_Clear () {
@@ -36,7 +35,7 @@ namespace CcModel {
                 xparser.AddData_InterlockOutputList(d);
             }
 
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
         /// <summary> インターロック設定Setting入力XMLを作成する </summary>
@@ -56,7 +55,7 @@ namespace CcModel {
             foreach (var list in lists) {
                 var xpara = new XML_InterlockControl.XMLParser_InterlockControl(Model_xml, Version_xml);
                 xpara.AddData_InterlockInputLists(list);
-                xmls.Add(xpara.ToFullXmlString(XmlCommandType.SET));
+                xmls.Add(xpara.ToFullXmlString(XmlCommandType.SetRequest));
             }
             return xmls;
         }
@@ -72,7 +71,7 @@ namespace CcModel {
             foreach (var list in lists) {
                 var xpara = new XML_InterlockControl.XMLParser_InterlockControl(Model_xml, Version_xml);
                 xpara.AddData_InterlockOutputLists(list);
-                xmls.Add(xpara.ToFullXmlString(XmlCommandType.SET));
+                xmls.Add(xpara.ToFullXmlString(XmlCommandType.SetRequest));
             }
             return xmls;
         }
@@ -85,7 +84,7 @@ namespace CcModel {
             var xparser = new XML_ControlGroup.XMLParser_ControlGroup(Model_xml, Version_xml);
             var data = CreateXmlData_FloorGroupList();
             xparser.AddData_FloorGroupList(data);
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> FloorList設定用Settingを作成する </summary>
         public string CreateSetXml_FloorList () {
@@ -95,7 +94,7 @@ namespace CcModel {
             var xparser = new XML_ControlGroup.XMLParser_ControlGroup(Model_xml, Version_xml);
             var data = CreateXmlData_FloorList();
             xparser.AddData_FloorList(data);
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> ControlAEList設定用Settingを作成する </summary>
         public string CreateSetXml_ControlAEList () {
@@ -107,7 +106,7 @@ namespace CcModel {
             // controller.
             var data = CreateXmlData_ControlAEList(true);
             xparser.AddData_ControlAEList(data);
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> AdvancedWebの設定用Settingを作成する (フロアの全体の数) </summary>
         public string CreateSetXml_AdvancedWebFloorNum () {
@@ -122,7 +121,7 @@ namespace CcModel {
             x.FloorNum = WebFloor.FloorNum;
             xparser.SetData_AdvancedWeb(x);
 
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> AdvancedWebの設定用Settingを作成する (フロアそれぞれの構成情報) </summary>
         public string CreateSetXml_AdvancedWebFloorGroupList () {
@@ -132,7 +131,7 @@ namespace CcModel {
             var xparser = new XML_AdvancedWeb.XMLParser_AdvancedWeb(Model_xml, Version_xml);
             var data = CreateXmlData_AdvancedWebFloorGroupList();
             xparser.AddData_AdvancedWebFloorGroupList(data);
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> AdvancedWebの設定用Settingを作成する (フロアの情報) </summary>
         public string CreateSetXml_AdvancedWebFloorList () {
@@ -142,7 +141,7 @@ namespace CcModel {
             var xparser = new XML_AdvancedWeb.XMLParser_AdvancedWeb(Model_xml, Version_xml);
             var data = CreateXmlData_AdvancedWebFloorList();
             xparser.AddData_AdvancedWebFloorList(data);
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> MailRouteListを作成する </summary>
         public string CreateSetXml_MailRouteList () {
@@ -151,7 +150,7 @@ namespace CcModel {
 
             var xparser = new XML_Measure.XMLParser_Measure(Model_xml, Version_xml);
             xparser.AddData_MailRouteList(CreateXmlData_MailRouteList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> MailTitle関係の設定ファイルを作る </summary>
         public string CreateSetXml_MailTitleList () {
@@ -160,23 +159,22 @@ namespace CcModel {
 
             var xparser = new XML_Measure.XMLParser_Measure(Model_xml, Version_xml);
             xparser.AddData_MailTitleList(CreateXmlData_MailTitleList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary>
-        /// These four return an empty string, not null, so a caller that skips only null results
-        /// will still receive them.
+        /// These four send back what was last received (null when nothing was received).
         /// </summary>
         public string CreateSetXml_MailRouter () {
-            return "";
+            return createSetMailRouter();
         }
         public string CreateSetXml_AlarmRouteList () {
-            return "";
+            return createSetAlarmRouteList();
         }
         public string CreateSetXml_AlarmCodeList () {
-            return "";
+            return createSetAlarmCodeList();
         }
         public string CreateSetXml_PLCList () {
-            return "";
+            return createSetPLCList();
         }
         /// <summary> EneBlockAreaListの設定ファイルを作る </summary>
         public string CreateSetXml_EneBlockAreaList () {
@@ -185,7 +183,7 @@ namespace CcModel {
 
             var xparser = new XML_EneBlock.XMLParser_EneBlock(Model_xml, Version_xml);
             xparser.AddData_EneBlockAreaList(CreateXmlData_EneBlockAreaList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> EneBlockListの設定ファイルを作る </summary>
         public string CreateSetXml_EneBlockList () {
@@ -194,7 +192,7 @@ namespace CcModel {
 
             var xparser = new XML_EneBlock.XMLParser_EneBlock(Model_xml, Version_xml);
             xparser.AddData_EneBlockList(CreateXmlData_EneBlockList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
         /// <summary> ApportionとまとめたXMLを作成する </summary>
@@ -208,7 +206,7 @@ namespace CcModel {
 
             var xparser = new XML_Apportion.XMLParser_Apportion(Model_xml, Version_xml);
             xparser.SetData_Apportion(CreateXmlData_Apportion());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary> ApportionRefSystemListを設定するためのXMLを作る </summary>
         public string CreateSetXml_ApportionRefSystemList () {
@@ -217,7 +215,7 @@ namespace CcModel {
 
             var xparser = new XML_Apportion.XMLParser_Apportion(Model_xml, Version_xml);
             xparser.AddData_ApportionRefSystemLists(CreateXmlData_ApportionRefSystemList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         public string CreateSetXml_OcApportionDataList () {
             if (!UseApportion) return null;
@@ -225,7 +223,7 @@ namespace CcModel {
 
             var xparser = new XML_Apportion.XMLParser_Apportion(Model_xml, Version_xml);
             xparser.AddData_OcApportionDataLists(CreateXmlData_OcApportionDataList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         public string CreateSetXml_IcApportionDataList () {
             if (!UseApportion) return null;
@@ -233,7 +231,7 @@ namespace CcModel {
 
             var xparser = new XML_Apportion.XMLParser_Apportion(Model_xml, Version_xml);
             xparser.AddData_IcApportionDataLists(CreateXmlData_IcApportionDataList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         public string CreateSetXml_MeterOcConnectionList () {
             if (!UseApportion) return null;
@@ -241,7 +239,7 @@ namespace CcModel {
 
             var xparser = new XML_Apportion.XMLParser_Apportion(Model_xml, Version_xml);
             xparser.AddData_MeterOcConnectionList(CreateXmlData_MeterOcConnectionList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         public string CreateSetXml_MeterIcConnectionList () {
             if (!UseApportion) return null;
@@ -249,7 +247,7 @@ namespace CcModel {
 
             var xparser = new XML_Apportion.XMLParser_Apportion(Model_xml, Version_xml);
             xparser.AddData_MeterIcConnectionList(CreateXmlData_MeterIcConnectionList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
         public string CreateSetXml_WCoreSeason () {
@@ -258,7 +256,7 @@ namespace CcModel {
 
             var xparser = new XML_AccountMaster.XMLParser_AccountMaster(Model_xml, Version_xml);
             xparser.SetData_AccountMaster(CreateXmlData_WCoreSeason());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         public string CreateSetXml_WCoreTimeMasterList () {
             if (!UseApportion) return null;
@@ -266,7 +264,7 @@ namespace CcModel {
 
             var xparser = new XML_AccountMaster.XMLParser_AccountMaster(Model_xml, Version_xml);
             xparser.AddData_WCoreTimeMasterLists(createXmlData_WCoreTimeMasterList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
         public string CreateSetXml_YCoreDateList () {
@@ -275,7 +273,7 @@ namespace CcModel {
 
             var xparser = new XML_AccountMaster.XMLParser_AccountMaster(Model_xml, Version_xml);
             xparser.AddData_YCoreDateList(CreateXmlData_YCoreDateList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
         public string CreateSetXml_YCoreTimeMasterList () {
             if (!UseApportion) return null;
@@ -283,7 +281,7 @@ namespace CcModel {
 
             var xparser = new XML_AccountMaster.XMLParser_AccountMaster(Model_xml, Version_xml);
             xparser.AddData_YCoreTimeMasterLists(CreateXmlData_YCoreTimeMasterList());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
         public string CreateSetXml_AccountDay () {
@@ -295,7 +293,7 @@ namespace CcModel {
             // this is why the gate also passes for a sub unit whose parent uses apportioning.
             var cc = this is SubCC ? ((SubCC)this).ParentCc : this;
             xparser.SetData_Account(cc.CreateXmlData_Account());
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
         /// <summary> CreateCoreTimeのSet用XMLを作成する </summary>
@@ -314,7 +312,7 @@ namespace CcModel {
             // UDIからの変更
             x.CreateCoreTime = XML_AccountSync.CreateCoreTimeValues.DoNothing;
             xparser.SetData_AccountSync(x);
-            return xparser.ToFullXmlString(XmlCommandType.SET);
+            return xparser.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
 
@@ -329,7 +327,7 @@ namespace CcModel {
             foreach (var model in CreateXmlData_ModelNameList()) {
                 var xparser = new XML_Unit.XMLParser_Unit(Model_xml, Version_xml);
                 xparser.AddData_ModelNameList(model);
-                xmls.Add(xparser.ToFullXmlString(XmlCommandType.SET));
+                xmls.Add(xparser.ToFullXmlString(XmlCommandType.SetRequest));
             }
             return xmls;
         }
@@ -374,8 +372,8 @@ namespace CcModel {
             x.Prohibit = Converter.ProhibitConverter.toParser(SystemData.Prohibit);
             x.External = Converter.ExternalConverter.toParser(SystemData.External);
             // 通信側に定義が無い場合
-            if (!Available_SystemData_External_LowTempStop && (x.External == XML_SystemData.ExternalValues.LowerTempStop))
-                x.External = XML_SystemData.ExternalValues.DisableSetting;
+            if (!Available_SystemData_External_LowTempStop && (x.External == XML_SystemData.ExternalValues.LOWTEMPSTOP))
+                x.External = XML_SystemData.ExternalValues.WITHOUT;
             // ExOutput is left unset unless the controller supports it, so older models receive no
             // such field.
             if (Available_ExOutput) {
@@ -435,7 +433,7 @@ namespace CcModel {
                     foreach (Unit unit in ((UnitGroup)mg).Units) {
                         // outputModelType = falseの場合
                         //when false - GroupSubModelはあるけど不要。(RC,DC以外から送ってくるけど送らなくていい)
-                        var WgroupModel = XML_ControlGroup.GroupModelValues.NULL;
+                        var WgroupModel = XML_ControlGroup.GroupModelValues.None;
                         var WgroupSubModel = XML_ControlGroup.GroupSubModelValues.SC;
                         bool isEOA = false;
                         if (unit is IndoorUnit) {

@@ -10,7 +10,7 @@ using XmlParser.XML_AccountMaster;
 using XmlParser.XML_AdvancedWeb;
 using XmlParser.XML_Apportion;
 
-using CcModel.Converter;
+using static CcModel.Converter;
 
 namespace CcModel
 {
@@ -255,11 +255,11 @@ namespace CcModel
                         // Each optional output is written only when it differs from its "no
                         // change" or "Available" value. Left-out fields stay at whatever the
                         // record's default is.
-                        if (unit.OutputDrive != CcModel.InterlockCtrl.OutputDriveList.Nochange)
+                        if (unit.OutputDrive != CcModel.InterlockCtrl.OutputDriveList.Nothing)
                         {
                             xmlRecord.Drive = IiOutputListDriveConverter.toParser(unit.OutputDrive);
                         }
-                        if (unit.OutputMode != CcModel.InterlockCtrl.OutputModeList.Nochange)
+                        if (unit.OutputMode != CcModel.InterlockCtrl.ModeList.Nothing)
                         {
                             xmlRecord.Mode = IiOutputListModeConverter.toParser(unit.OutputMode);
                         }
@@ -287,23 +287,23 @@ namespace CcModel
                         {
                             xmlRecord.SetTemp5 = (double?)unit.SetTemp5;
                         }
-                        if (unit.OutputAirDirection != CcModel.InterlockCtrl.OutputAirDirectionList.Nochange)
+                        if (unit.OutputAirDirection != CcModel.InterlockCtrl.OutputAirDirectionList.Nothing)
                         {
                             xmlRecord.AirDirection = IiOutputListAirDirectionConverter.toParser(unit.OutputAirDirection);
                         }
-                        if (unit.OutputFanSpeed != CcModel.InterlockCtrl.OutputFanSpeedList.Nochange)
+                        if (unit.OutputFanSpeed != CcModel.InterlockCtrl.OutputFanSpeedList.Nothing)
                         {
                             xmlRecord.FanSpeed = IiOutputListFanSpeedConverter.toParser(unit.OutputFanSpeed);
                         }
-                        if (unit.OutputDriveItem != CcModel.InterlockCtrl.OutputProhibitItemList.Available)
+                        if (unit.OutputDriveItem != CcModel.InterlockCtrl.OutputOpeStopList.Nothing)
                         {
                             xmlRecord.DriveItem = IiOutputListProhibitItemConverter.toParser(unit.OutputDriveItem);
                         }
-                        if (unit.OutputModeItem != CcModel.InterlockCtrl.OutputProhibitItemList.Available)
+                        if (unit.OutputModeItem != CcModel.InterlockCtrl.OutputOpeStopList.Nothing)
                         {
                             xmlRecord.ModeItem = IiOutputListProhibitItemConverter.toParser(unit.OutputModeItem);
                         }
-                        if (unit.OutputSetTempItem != CcModel.InterlockCtrl.OutputProhibitItemList.Available)
+                        if (unit.OutputSetTempItem != CcModel.InterlockCtrl.OutputOpeStopList.Nothing)
                         {
                             xmlRecord.SetTempItem = IiOutputListProhibitItemConverter.toParser(unit.OutputSetTempItem);
                         }
@@ -571,7 +571,7 @@ namespace CcModel
                 var coreTimeSetting = this.Charge.CoreSetting.WeekSetting.NormalCoreTimeSetting[wday];
 
                 //出力する
-                XmlData_WCoreTimeMasterList wCore = new XmlData_WCoreTimeMasterList(WCoreSeasonValues.Normal, WCoreWIndexConverter.toParser(wday));
+                XmlData_WCoreTimeMasterList wCore = new XmlData_WCoreTimeMasterList(WCoreSeasonValues.NormalPeriod, WCoreWIndexConverter.toParser(wday));
                 wCore.AddRecords(createXmlData_WCoreTimeMasterRecords(coreTimeSetting));
 
                 //出力する
@@ -585,7 +585,7 @@ namespace CcModel
                 var coreTimeSetting = this.Charge.CoreSetting.WeekSetting.SeasonalCoreTimeSetting[wday];
 
                 //出力する
-                XmlData_WCoreTimeMasterList wCore = new XmlData_WCoreTimeMasterList(WCoreSeasonValues.Seasonal, WCoreWIndexConverter.toParser(wday));
+                XmlData_WCoreTimeMasterList wCore = new XmlData_WCoreTimeMasterList(WCoreSeasonValues.SeasonalPeriod, WCoreWIndexConverter.toParser(wday));
                 wCore.AddRecords(createXmlData_WCoreTimeMasterRecords(coreTimeSetting));
 
                 //出力する

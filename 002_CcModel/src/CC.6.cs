@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using XmlParser;
-using CcModel.UserAuth;
+using static CcModel.UserAuth;
 using XmlParser.XML_SystemData;
 using XmlParser.XML_Unit;
 using XmlParser.XML_Account;
@@ -12,7 +12,7 @@ using XmlParser.XML_EneBlock;
 using XmlParser.XML_FunctionControl;
 using XmlParser.XML_Measure;
 using XmlParser.XML_SensibleControl;
-using Converter;
+using static CcModel.Converter;
 
 namespace CcModel
 {
@@ -95,7 +95,7 @@ namespace CcModel
                                 var xmlData_ApportionRefSystemRecord = new XmlData_ApportionRefSystemRecord(
                                     parentOcAddress,
                                     ic.Address,
-                                    ApportionRefSystemModelValues.ACtrlIc
+                                    ApportionRefSystemModelValues.AIC
                                 );
                                 xmlData_ApportionRefSystemList.AddRecord(xmlData_ApportionRefSystemRecord);
                             }
@@ -107,7 +107,7 @@ namespace CcModel
                                 var xmlData_ApportionRefSystemRecord = new XmlData_ApportionRefSystemRecord(
                                     parentOcAddress,
                                     ic.Address,
-                                    ApportionRefSystemModelValues.Ic
+                                    ApportionRefSystemModelValues.IC
                                 );
                                 xmlData_ApportionRefSystemList.AddRecord(xmlData_ApportionRefSystemRecord);
                             }
@@ -117,7 +117,7 @@ namespace CcModel
                                 var xmlData_ApportionRefSystemRecord = new XmlData_ApportionRefSystemRecord(
                                     parentOcAddress,
                                     oc.Address,
-                                    ApportionRefSystemModelValues.Oc
+                                    ApportionRefSystemModelValues.OS
                                 );
                                 xmlData_ApportionRefSystemList.AddRecord(xmlData_ApportionRefSystemRecord);
                             }
@@ -131,7 +131,7 @@ namespace CcModel
                                     var xmlData_ApportionRefSystemRecord = new XmlData_ApportionRefSystemRecord(
                                         parentOcAddress,
                                         pu.Address,
-                                        ApportionRefSystemModelValues.Pu
+                                        ApportionRefSystemModelValues.PU
                                     );
                                     xmlData_ApportionRefSystemList.AddRecord(xmlData_ApportionRefSystemRecord);
                                 }
@@ -160,7 +160,7 @@ namespace CcModel
                     XmlData_EneBlockAreaRecord xmlData_EneBlockAreaRecord = new XmlData_EneBlockAreaRecord(
                         ene.EneBlockNo,
                         block.ParentCc.CcSubNo,
-                        EneBlockTypeValues.Block,
+                        EneBlockTypeValues.AREA,
                         block.No
                         );
                     xmlData_EneBlockAreaList.AddRecord(xmlData_EneBlockAreaRecord);
@@ -172,7 +172,7 @@ namespace CcModel
                     XmlData_EneBlockAreaRecord xmlData_EneBlockAreaRecord = new XmlData_EneBlockAreaRecord(
                         ene.EneBlockNo,
                         unit.ParentCc.CcSubNo,
-                        EneBlockTypeValues.Unit,
+                        EneBlockTypeValues.ADDRESS,
                         unit.Address
                         );
                     xmlData_EneBlockAreaList.AddRecord(xmlData_EneBlockAreaRecord);
@@ -241,7 +241,7 @@ namespace CcModel
 
                             var xmlData_OcApportionDataRecord = new XmlData_OcApportionDataRecord(
                                 unit.Address,
-                                ocCapacityUnit.OutdoorStandbyPowerConsumption
+                                (double)ocCapacityUnit.OutdoorStandbyPowerConsumption
                                 );
 
                             xmlData_OcApportionDataList.AddRecord(xmlData_OcApportionDataRecord);
@@ -279,9 +279,9 @@ namespace CcModel
                         {
                             var xmlData_IcApportionDataRecord = new XmlData_IcApportionDataRecord(
                                                         indoor.Address,
-                                                        IndoorCapacityUnit.CoolingCapacity,
-                                                        IndoorCapacityUnit.FanPowerConsumption,
-                                                        IndoorCapacityUnit.IndoorStandbyPowerConsumption
+                                                        (double)IndoorCapacityUnit.CoolingCapacity,
+                                                        (double)IndoorCapacityUnit.FanPowerConsumption,
+                                                        (double)IndoorCapacityUnit.IndoorStandbyPowerConsumption
                                                         );
 
                             xmlData_IcApportionDataList.AddRecord(xmlData_IcApportionDataRecord);
@@ -419,15 +419,15 @@ namespace CcModel
             XMLParser_SystemData parser = new XMLParser_SystemData();
 
             XmlData_SystemData data = new XmlData_SystemData();
-            data.AddMonitorValue(XmlData_SystemData.MonitorValue.ProductInfoList);
-            data.AddMonitorValue(XmlData_SystemData.MonitorValue.XMCAppVersion);
-            data.AddMonitorValue(XmlData_SystemData.MonitorValue.ControllerType);
+            data.AddMonitorValue(XmlData_SystemData.MonitorValue.Version);
+            data.AddMonitorValue(XmlData_SystemData.MonitorValue.VersionIF);
+            data.AddMonitorValue(XmlData_SystemData.MonitorValue.Model);
 
             parser.SetData_SystemData(data);
 
             // Asks for product info, the XMC application version and the controller type in a
             // single Get.
-            return parser.ToFullXmlString(XmlCommandType.Get);
+            return parser.ToFullXmlString(XmlCommandType.GetRequest);
         }
         #endregion
 
@@ -456,15 +456,15 @@ namespace CcModel
 
                 // The two current values are added before the two offsets; this order is kept for
                 // every unit.
-                if (has_mon1) { data.AddMonitorValue(XmlData_MeasureMCt.MonitorValue.Current); }
-                if (has_mon2) { data.AddMonitorValue(XmlData_MeasureMCt.MonitorValue.Current2); }
-                if (has_mon1) { data.AddMonitorValue(XmlData_MeasureMCt.MonitorValue.Offset); }
+                if (has_mon1) { data.AddMonitorValue(XmlData_MeasureMCt.MonitorValue.SensorValue1); }
+                if (has_mon2) { data.AddMonitorValue(XmlData_MeasureMCt.MonitorValue.SensorValue2); }
+                if (has_mon1) { data.AddMonitorValue(XmlData_MeasureMCt.MonitorValue.Offset1); }
                 if (has_mon2) { data.AddMonitorValue(XmlData_MeasureMCt.MonitorValue.Offset2); }
 
                 parser.AddData_MeasureMct(data);
             }
 
-            return parser.ToFullXmlString(XmlCommandType.Get);
+            return parser.ToFullXmlString(XmlCommandType.GetRequest);
         }
 
         public void UpdateMCtValueFromXml(string xmlStr)
@@ -512,11 +512,11 @@ namespace CcModel
             XMLParser_FunctionControl parser = new XMLParser_FunctionControl(Model_xml, Version_xml);
 
             XmlData_FunctionControl data = new XmlData_FunctionControl();
-            data.AddMonitorValue(XmlData_FunctionControl.MonitorValue.FunctionIndex);
+            data.AddMonitorValue(XmlData_FunctionControl.MonitorValue.FunctionKey);
 
             parser.SetData_FunctionControl(data);
 
-            return parser.ToFullXmlString(XmlCommandType.Get);
+            return parser.ToFullXmlString(XmlCommandType.GetRequest);
         }
         #endregion
 
@@ -527,7 +527,7 @@ namespace CcModel
 
             parser.SetData_FunctionControl(CreateXmlData_FunctionControl(idx, licenseKey));
 
-            return parser.ToFullXmlString(XmlCommandType.Set);
+            return parser.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
         internal XmlData_FunctionControl CreateXmlData_FunctionControl(FunctionList.LicenseIndexList idx, string licenseKey)
@@ -558,11 +558,11 @@ namespace CcModel
                     // int.Parse throws on a key that is not numeric, and that exception reaches
                     // the caller of CreateSetXml_FunctionControl.
                     data.FunctionID = EncrypterForAuthentication.Encrypt(FunctionIDConverter.toFunctionID(data.FunctionIndex), int.Parse(licenseKey));
-                    data.Status = StatusValues.Available; //ファンクションコントロールの有効化。
+                    data.Status = StatusValues.ENABLE; //ファンクションコントロールの有効化。
                     data.KeyCode = obj.LicenseNo;
                     // FunctionID and Reply are requested so that the Set response can be read by
                     // LoadXml_LicenseResult.
-                    data.AddMonitorValue(XmlData_FunctionControl.MonitorValue.FunctionID); //Set応答時、FunctionIDを返すため。
+                    data.AddMonitorValue(XmlData_FunctionControl.MonitorValue.Reply); //Set応答時、FunctionIDを返すため。
                     data.AddMonitorValue(XmlData_FunctionControl.MonitorValue.Reply);
                 }
             }
@@ -605,7 +605,7 @@ namespace CcModel
 
                 // Only Normal and Completed count as success; every other reply value is recorded
                 // as RegistErr.
-                if (funcControl.Reply == ReplyValues.Normal || funcControl.Reply == ReplyValues.Completed)
+                if (funcControl.Reply == ReplyValues.Accept || funcControl.Reply == ReplyValues.Accept_Later)
                 {
                     obj.RegistResult = CcModel.FunctionList.RegistResultList.RegistSuccess;
                 }
@@ -735,17 +735,17 @@ namespace CcModel
             for (int subno = 51; subno <= 100; subno++)
             {
                 var data = new XmlData_SensibleControl(subno);
-                data.AddMonitorValue(XmlData_SensibleControl.MonitorValue.Func_CleanFilter);
-                data.AddMonitorValue(XmlData_SensibleControl.MonitorValue.Func_Horn);
-                data.AddMonitorValue(XmlData_SensibleControl.MonitorValue.RefrigerantLimit);
-                data.AddMonitorValue(XmlData_SensibleControl.MonitorValue.Func_Air);
+                data.AddMonitorValue(XmlData_SensibleControl.MonitorValue.TempDiff);
+                data.AddMonitorValue(XmlData_SensibleControl.MonitorValue.HumidDiff);
+                data.AddMonitorValue(XmlData_SensibleControl.MonitorValue.SetHumidRC);
+                data.AddMonitorValue(XmlData_SensibleControl.MonitorValue.SensibleSW);
                 parser.AddData_SensibleControl(data);
 
                 //Humidityデータは個別で取得するため、ここでは取得しない。
 
             }
 
-            return parser.ToFullXmlString(XmlCommandType.Get);
+            return parser.ToFullXmlString(XmlCommandType.GetRequest);
         }
 
         public string CreateGetXml_SensibleControlList()
@@ -757,7 +757,7 @@ namespace CcModel
             var data = new XmlData_SensibleControlList();
             parser.AddData_SensibleControlList(data);
 
-            return parser.ToFullXmlString(XmlCommandType.Get);
+            return parser.ToFullXmlString(XmlCommandType.GetRequest);
         }
 
         public string CreateGetXml_SensibleTempInceptList(int divideIndex)
@@ -778,7 +778,7 @@ namespace CcModel
                 parser.AddData_SensibleTempInceptList(new XmlData_SensibleTempInceptList(subno));
             }
 
-            return parser.ToFullXmlString(XmlCommandType.Get);
+            return parser.ToFullXmlString(XmlCommandType.GetRequest);
         }
 
         public string CreateGetXml_SensibleTempExceptList()
@@ -792,7 +792,7 @@ namespace CcModel
                 parser.AddData_SensibleTempExceptList(new XmlData_SensibleTempExceptList(subno));
             }
 
-            return parser.ToFullXmlString(XmlCommandType.Get);
+            return parser.ToFullXmlString(XmlCommandType.GetRequest);
         }
 
         public string CreateGetXml_SensibleHumidInceptList(int divideIndex)
@@ -809,7 +809,7 @@ namespace CcModel
                 parser.AddData_SensibleHumidInceptList(new XmlData_SensibleHumidInceptList(subno));
             }
 
-            return parser.ToFullXmlString(XmlCommandType.Get);
+            return parser.ToFullXmlString(XmlCommandType.GetRequest);
         }
 
         #endregion

@@ -4,22 +4,9 @@ namespace CcModel
     using System.Collections.Generic;
     using System.Linq;
     using XmlParser;
-    using XmlParser.Search;
     using XmlParser.XML_AutoChangeover;
-    using XmlParser.XML_CentralControl;
-    using XmlParser.XML_Common;
-    using XmlParser.XML_CommonMngSetInfo;
-    using XmlParser.XML_Detailed;
-    using XmlParser.XML_Hotel;
-    using XmlParser.XML_InitSettingParameter;
-    using XmlParser.XML_Maintenance;
     using XmlParser.XML_Mnet;
-    using XmlParser.XML_PI.出力ポートiTM;
-    using XmlParser.XML_PI.入力ポートiTM;
-    using XmlParser.XML_ReadAddress;
-    using XmlParser.XML_SearchProcess;
     using XmlParser.XML_SensibleControl;
-    using XmlParser.XML_Snapshot;
 
     /// <summary>
     /// エアコン情報
@@ -151,7 +138,7 @@ namespace CcModel
                 {
                     // sensibleSW becomes true when the reply says Off, so the stored flag is the
                     // inverse of an On/Off reading; if the field cannot be read it stays false.
-                    sensibleSW = paraData.SensibleSW == SensibleSWValues.Off;
+                    sensibleSW = paraData.SensibleSW == SensibleSWValues.Disable;
                     hasData = true;
                 }
                 catch (Exception)
@@ -969,7 +956,7 @@ namespace CcModel
             foreach (int adrs in targetAdrs)
             {
                 var subData = new XmlData_MnetAddress(adrs);
-                subData.AddMonitorValue(XmlData_MnetAddress.MonitorValue.入出力機別機種情報);
+                subData.AddMonitorValue(XmlData_MnetAddress.MonitorValue.Model);
                 xml.AddData_MnetAddress(subData);
             }
             string result = xml.ToFullXmlString(XmlCommandType.GetRequest);
@@ -989,7 +976,7 @@ namespace CcModel
             foreach (int group in targetGroup.Keys)
             {
                 var xmlData = new XmlData_MnetGroup(group);
-                xmlData.AddMonitorValue(XmlData_MnetGroup.MonitorValue.自動切換えグループ情報);
+                xmlData.AddMonitorValue(XmlData_MnetGroup.MonitorValue.AutoModeSWEx);
                 xml.AddData_MnetGroup(xmlData);
             }
             string result = xml.ToFullXmlString(XmlCommandType.GetRequest);

@@ -340,7 +340,7 @@ namespace CcModel
         #endregion
         #region AHC
         // 使用可否判定
-        public bool Available_AHC { get { return UseMnet && Country != XmlParser.XmlEnums.CountryCodeValues.Japan; } }
+        public bool Available_AHC { get { return UseMnet && Country != CountryList.JA; } }
         public string CreateGetXml_IoNameList()
         {
             if (!Available_AHC) return null;
@@ -479,13 +479,13 @@ namespace CcModel
 
             // Only LAN1 IP, subnet mask, gateway and MAC, and LAN2 IP, subnet mask and MAC are
             // requested; a LAN2 gateway is not asked for.
-            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.FmIpAdrsLan1);
-            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.FmSubnetMaskLan1);
-            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.FmGwAdrsLan1);
-            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.FmIpAdrsLan2);
-            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.FmSubnetMaskLan2);
-            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.FmMacAdrsLan1);
-            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.FmMacAdrsLan2);
+            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.IPAdrsLan1);
+            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.SubnetMaskLan1);
+            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.GwLan1);
+            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.IPAdrsLan2);
+            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.SubnetMaskLan2);
+            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.MacAddress1);
+            data_systemdata.AddMonitorValue(XmlData_SystemData.MonitorValue.MacAddress2);
 
             xmlParser.SetData_SystemData(data_systemdata);
             return xmlParser.ToFullXmlString(XmlCommandType.GetRequest);
@@ -565,7 +565,7 @@ namespace CcModel
         #endregion
         #region OC計測対象設定
         // 使用可否判定
-        public bool Available_MeasureOC { get { return UseMnet && Country != XmlParser.XmlEnums.CountryCodeValues.Japan; } }
+        public bool Available_MeasureOC { get { return UseMnet && Country != CountryList.JA; } }
         public string CreateGetXml_OcNameList()
         {
             if (!Available_MeasureOC) return null;
@@ -692,7 +692,7 @@ namespace CcModel
         /// ポンプユニットを含めたUnitの情報は、接続機器情報(47,51)から取得するため、CS-NET Ver. 1.8
         /// 以上対応となる。
         /// </summary>
-        public bool Available_ApportionRefSystem_PumpUnit { get { return (ISToolVersion_xml >= 1.8) && (Country != XmlParser.XmlEnums.CountryCodeValues.Japan); } }
+        public bool Available_ApportionRefSystem_PumpUnit { get { return (ISToolVersion_xml >= 1.8) && (Country != CountryList.JA); } }
         #endregion
     }
 }

@@ -43,7 +43,7 @@ namespace CcModel
                 var puApportionData = new XmlData_PuApportionDataList(ccSubNo);
                 xml.AddData_PuApportionDataList(puApportionData);
             }
-            return xml.ToFullXmlString(XmlCommandType.SEND_REQ);
+            return xml.ToFullXmlString(XmlCommandType.GetRequest);
         }
         /// <summary>メータとPUの接続情報を取得</summary>
         public string CreateGetXml_MeterPuConnectionList()
@@ -54,7 +54,7 @@ namespace CcModel
             var xml = new XMLParser_Apportion(Model_xml, Version_xml);
             var xmlData = new XmlData_MeterPuConnectionList();
             xml.AddData_MeterPuConnectionList(xmlData);
-            return xml.ToFullXmlString(XmlCommandType.SEND_REQ);
+            return xml.ToFullXmlString(XmlCommandType.GetRequest);
         }
         /// <summary>XmlからPUの案分比情報をセット</summary>
         public void LoadXml_PuApportionDataList(string xmlString)
@@ -177,7 +177,7 @@ namespace CcModel
             
             var xml = new XMLParser_Apportion(Model_xml, Version_xml);
             xml.AddData_PuApportionDataLists(CreateXmlData_PuApportionDataList());
-            return xml.ToFullXmlString(XmlCommandType.SET);
+            return xml.ToFullXmlString(XmlCommandType.SetRequest);
         }
         /// <summary>メータとPUの接続情報を設定</summary>
         public string CreateSetXml_MeterPuConnectionList()
@@ -188,7 +188,7 @@ namespace CcModel
 
             var xml = new XMLParser_Apportion(Model_xml, Version_xml);
             xml.AddData_MeterPuConnectionList(CreateXmlData_MeterPuConnectionList());
-            return xml.ToFullXmlString(XmlCommandType.SET);
+            return xml.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
         internal IEnumerable<XmlData_PuApportionDataList> CreateXmlData_PuApportionDataList()

@@ -36,7 +36,7 @@ namespace CcModel
 
 			XmlParser.XML_EneBlock.XMLParser_EneBlock xml = new XmlParser.XML_EneBlock.XMLParser_EneBlock(this.Model_xml, this.Version_xml);
 			xml.AddData_EneBlockList(new XmlParser.XML_EneBlock.XmlData_EneBlockList());
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -50,22 +50,22 @@ namespace CcModel
 
 			XmlParser.XML_Apportion.XMLParser_Apportion xml = new XMLParser_Apportion(this.Model_xml, this.Version_xml);
 			XmlParser.XML_Apportion.XmlData_Apportion apportion = new XmlParser.XML_Apportion.XmlData_Apportion();
-			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.aeSubNo);
-			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.accountType);
-			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.meterDescription);
-			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.enabled);
-			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.betaType);
-			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.wAccountSwitch);
-			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.ycAccountSwitch);
+			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.MeterConnection);
+			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.ACtrlPowerType);
+			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.OcMode);
+			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.AocMode);
+			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.OcStandbyMode);
+			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.IcMode);
+			apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.IcStandbyMode);
 			// The two control-group monitor values are requested only when ISToolVersion_xml is at
 			// least 1.1.
 			if(this.ISToolVersion_xml >= 1.1)
 			{
-				apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.controlGroupCooling);
-				apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.controlGroupHeating);
+				apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.WarnMeterCount);
+				apportion.AddMonitorValue(XmlData_Apportion.MonitorValue.WarnMeterCountDayNum);
 			}
 			xml.SetData_Apportion(apportion);
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -76,7 +76,7 @@ namespace CcModel
 		{
 			// For EW50 this returns the Mnet RefSystemList request, so the result is null whenever
 			// UseMnet is false, whatever the apportion flag says.
-			if(this.Kind == CC.CcKind.EW50)
+			if(this.Kind == CcKind.EW50)
 				return this.CreateGetXml_RefSystemList();
 
 			if(!this.Available_ApportionRefSystemList)
@@ -86,7 +86,7 @@ namespace CcModel
 			// One record is added for each sub number in GetAeSubNoRange, all in a single message.
 			foreach(int aeSubNo in XmlData_ApportionRefSystemList.GetAeSubNoRange())
 				xml.AddData_ApportionRefSystemList(new XmlData_ApportionRefSystemList(aeSubNo));
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -101,7 +101,7 @@ namespace CcModel
 			XmlParser.XML_Apportion.XMLParser_Apportion xml = new XMLParser_Apportion(this.Model_xml, this.Version_xml);
 			foreach(int aeSubNo in XmlData_OcApportionDataList.GetAeSubNoRange())
 				xml.AddData_OcApportionDataList(new XmlData_OcApportionDataList(aeSubNo));
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -116,7 +116,7 @@ namespace CcModel
 			XmlParser.XML_Apportion.XMLParser_Apportion xml = new XMLParser_Apportion(this.Model_xml, this.Version_xml);
 			foreach(int aeSubNo in XmlData_IcApportionDataList.GetAeSubNoRange())
 				xml.AddData_IcApportionDataList(new XmlData_IcApportionDataList(aeSubNo));
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -130,7 +130,7 @@ namespace CcModel
 
 			XmlParser.XML_Apportion.XMLParser_Apportion xml = new XMLParser_Apportion(this.Model_xml, this.Version_xml);
 			xml.AddData_MeterOcConnectionList(new XmlData_MeterOcConnectionList());
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -144,7 +144,7 @@ namespace CcModel
 
 			XmlParser.XML_Apportion.XMLParser_Apportion xml = new XMLParser_Apportion(this.Model_xml, this.Version_xml);
 			xml.AddData_MeterIcConnectionList(new XmlData_MeterIcConnectionList());
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -158,12 +158,12 @@ namespace CcModel
 
 			XmlParser.XML_AccountMaster.XMLParser_AccountMaster xml = new XMLParser_AccountMaster(this.Model_xml, this.Version_xml);
 			XmlParser.XML_AccountMaster.XmlData_AccountMaster accountmaster = new XmlParser.XML_AccountMaster.XmlData_AccountMaster();
-			accountmaster.AddMonitorValue(XmlData_AccountMaster.MonitorValue.SN2);
-			accountmaster.AddMonitorValue(XmlData_AccountMaster.MonitorValue.SN3);
-			accountmaster.AddMonitorValue(XmlData_AccountMaster.MonitorValue.SN4);
-			accountmaster.AddMonitorValue(XmlData_AccountMaster.MonitorValue.SN5);
+			accountmaster.AddMonitorValue(XmlData_AccountMaster.MonitorValue.WCoreSeasonStartMonth);
+			accountmaster.AddMonitorValue(XmlData_AccountMaster.MonitorValue.WCoreSeasonStartDay);
+			accountmaster.AddMonitorValue(XmlData_AccountMaster.MonitorValue.WCoreSeasonEndMonth);
+			accountmaster.AddMonitorValue(XmlData_AccountMaster.MonitorValue.WCoreSeasonEndDay);
 			xml.SetData_AccountMaster(accountmaster);
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -184,7 +184,7 @@ namespace CcModel
 					XmlData_WCoreTimeMasterList timeMaster = new XmlData_WCoreTimeMasterList(season, wIndex);
 					xml.AddData_WCoreTimeMasterList(timeMaster);
 				}
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -198,7 +198,7 @@ namespace CcModel
 
 			XmlParser.XML_AccountMaster.XMLParser_AccountMaster xml = new XMLParser_AccountMaster(this.Model_xml, this.Version_xml);
 			xml.AddData_YCoreDateList(new XmlData_YCoreDateList());
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -216,7 +216,7 @@ namespace CcModel
 				XmlData_YCoreTimeMasterList timeMaster = new XmlData_YCoreTimeMasterList(obj);
 				xml.AddData_YCoreTimeMasterList(timeMaster);
 			}
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -232,11 +232,11 @@ namespace CcModel
 
 			XmlParser.XML_Account.XMLParser_Account xml = new XmlParser.XML_Account.XMLParser_Account(this.Model_xml, this.Version_xml);
 			XmlParser.XML_Account.XmlData_Account account = new XmlParser.XML_Account.XmlData_Account();
-			account.AddMonitorValue(XmlParser.XML_Account.XmlData_Account.MonitorValue.accountAllCount);
-			account.AddMonitorValue(XmlParser.XML_Account.XmlData_Account.MonitorValue.accountMcCount);
-			account.AddMonitorValue(XmlParser.XML_Account.XmlData_Account.MonitorValue.accountChannel);
+			account.AddMonitorValue(XmlParser.XML_Account.XmlData_Account.MonitorValue.Day);
+			account.AddMonitorValue(XmlParser.XML_Account.XmlData_Account.MonitorValue.Hour);
+			account.AddMonitorValue(XmlParser.XML_Account.XmlData_Account.MonitorValue.Minute);
 			xml.SetData_Account(account);
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -250,9 +250,9 @@ namespace CcModel
 
 			XmlParser.XML_Account.XMLParser_Account xml = new XmlParser.XML_Account.XMLParser_Account(this.Model_xml, this.Version_xml);
 			XmlParser.XML_Account.XmlData_Account account = new XmlParser.XML_Account.XmlData_Account();
-			account.AddMonitorValue(XmlParser.XML_Account.XmlData_Account.MonitorValue.accountAllCount);
+			account.AddMonitorValue(XmlParser.XML_Account.XmlData_Account.MonitorValue.Day);
 			xml.SetData_Account(account);
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -275,7 +275,7 @@ namespace CcModel
 				{
 					XmlParser.XML_Unit.XMLParser_Unit xml = new XMLParser_Unit(this.Model_xml, this.Version_xml);
 					xml.AddData_ModelNameList(new XmlData_ModelNameList(subNo));
-					getXmlList.Add(xml.ToFullXmlString());
+					getXmlList.Add(xml.ToFullXmlString(XmlCommandType.GetRequest));
 				}
 			}
 			return getXmlList;
@@ -292,7 +292,7 @@ namespace CcModel
 
 			XmlParser.XML_Mnet.XMLParser_Mnet xml = new XMLParser_Mnet(this.Model_xml, this.Version_xml);
 			xml.AddData_RefSystemList(new XmlData_RefSystemList());
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		/// <summary>
@@ -303,7 +303,7 @@ namespace CcModel
 
 			XmlParser.XML_FunctionControl.XMLParser_FunctionControl xml = new XMLParser_FunctionControl(this.Model_xml, this.Version_xml);
 			xml.AddData_FunctionList(new XmlData_FunctionList());
-			return xml.ToFullXmlString();
+			return xml.ToFullXmlString(XmlCommandType.GetRequest);
 		}
 
 		#endregion
@@ -559,7 +559,7 @@ namespace CcModel
 
                     // The EOA flag is read only for IC units when Country is NA; every other
                     // record keeps false, which is still written to IC units further down.
-                    if(unitType == typeof(IC) && Country == CC.CountryList.NA)
+                    if(unitType == typeof(IC) && Country == CountryList.NA)
                         isEOA = Converter.GroupModelConverter.IsEOA(mnetRecordData.SubModel);
 
                     // Outside EU_RU, CH is always mapped to CHE; inside EU_RU it stays CH.
@@ -598,7 +598,7 @@ namespace CcModel
 
                 // In EU_RU, BU and WH records are kept as Unknown units, while AHC records are
                 // dropped entirely.
-                if(this.Country == CC.CountryList.EU_RU)
+                if(this.Country == CountryList.EU_RU)
                 {
                     if(unitType.Equals(typeof(BU)) || unitType.Equals(typeof(WH)))
                         unitType = typeof(Unknown);
@@ -679,14 +679,14 @@ namespace CcModel
                 if(ug.Units.Count(u => Unit.IsIndoorAddress(u.Address)) == 0)
                     this.Group.Remove(ug.GroupNo);
                 // iTC-SCの場合はCH/CHEグループに室内機以外の機器が存在すると回復しない為、削除を行う
-                if(ug.GroupType == Group.GroupTypeList.CH || ug.GroupType == Group.GroupTypeList.CHE)
+                if(ug.GroupType == CcModel.Group.GroupTypeList.CH || ug.GroupType == CcModel.Group.GroupTypeList.CHE)
                 {
                     foreach(Unit u in ug.Units.Where(u => !Unit.IsIndoorAddress(u.Address)).ToList())
                         ug.DelGroupAdrs(u.Address);
                 }
             }
             // iTC-SCの場合、AIC化されていない機器をAIC化する
-            foreach(Unit u in this.Group.UnitGroupSettings.Where(g => g.GroupType == Group.GroupTypeList.AIC).SelectMany(g => g.IndoorUnits))
+            foreach(Unit u in this.Group.UnitGroupSettings.Where(g => g.GroupType == CcModel.Group.GroupTypeList.AIC).SelectMany(g => g.IndoorUnits))
             {
                 this.RefSystem.Add((AIC)this.Units.AddOrConvertTo(typeof(AIC), u.Address));
             }

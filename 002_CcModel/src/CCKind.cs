@@ -81,5 +81,13 @@ namespace CcModel
         /// Other
         /// </summary>
         OTHER,
+        /// <summary>
+        /// Europe / Russia
+        /// </summary>
+        EU_RU,
+        /// <summary>
+        /// China
+        /// </summary>
+        China,
     }
 }

@@ -4,11 +4,9 @@ using System.Linq;
 using XmlParser.XML_Account;
 using XmlParser.XML_AccountMaster;
 using XmlParser.XML_Apportion;
-using XmlParser.XML_Batch;
 using XmlParser.XML_FunctionControl;
 using XmlParser.XML_Mnet;
 using XmlParser.XML_ScheduleControl;
-using XmlParser.XML_Sensible;
 using XmlParser.XML_Unit;
 
 namespace CcModel
@@ -67,7 +65,7 @@ namespace CcModel
 						if( group == null ) {
 							continue;
 						}
-						if( group.GroupType != Group.GroupTypeList.AIC ) {
+						if( group.GroupType != CcModel.Group.GroupTypeList.AIC ) {
 							continue;
 						}
 					}
@@ -227,10 +225,10 @@ namespace CcModel
 				}
 				WeekCoreSetting.WeekCoreTimeSetting weekSetting;
 				switch( season ) {
-					case WCoreSeasonValues.Normal:		// 通常期間
+					case WCoreSeasonValues.NormalPeriod:		// 通常期間
 						weekSetting = Charge.CoreSetting.WeekSetting.NormalCoreTimeSetting;
 						break;
-					case WCoreSeasonValues.Seasonal:	// 季節時間帯基本料金
+					case WCoreSeasonValues.SeasonalPeriod:	// 季節時間帯基本料金
 						weekSetting = Charge.CoreSetting.WeekSetting.SeasonalCoreTimeSetting;
 						break;
 					default:
@@ -490,7 +488,7 @@ namespace CcModel
 						}
 						break;
 
-					case RefSystemModelValues.OC:
+					case RefSystemModelValues.OS:
 						if( !Unit.IsOutdoorAddress( unitOrLowerOutdoorAddress ) ) {
 							continue;
 						}

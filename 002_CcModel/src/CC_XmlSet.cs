@@ -34,7 +34,7 @@ namespace CcModel
 				data.AddMonitorValue( XmlData_SystemData.MonitorValue.ExOutput );
 			}
 			xparser.SetData_SystemData( data );
-			return xparser.ToFullXmlString( XmlCommandType.GET );
+			return xparser.ToFullXmlString( XmlCommandType.GetRequest );
 		}
 
 		/// <summary>
@@ -125,9 +125,9 @@ namespace CcModel
 		{
 			XMLParser_SystemData xparser = new XMLParser_SystemData( Model_xml, Version_xml );
 			XmlData_SystemData data = new XmlData_SystemData();
-			data.Operation = XmlData_SystemData.OperationValues.SystemReset;
+			data.Operation = XML_SystemData.OperationValues.Reset;
 			xparser.SetData_SystemData( data );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -144,7 +144,7 @@ namespace CcModel
 			}
 			XMLParser_SystemData xparser = new XMLParser_SystemData( Model_xml, Version_xml );
 			xparser.SetData_SystemData( CreateXmlData_SystemData() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -159,7 +159,7 @@ namespace CcModel
 			}
 			XMLParser_GuiData xparser = new XMLParser_GuiData( Model_xml, Version_xml );
 			xparser.SetData_GuiData( CreateXmlData_GuiData() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -171,7 +171,7 @@ namespace CcModel
 			}
 			XMLParser_ScheduleControl xparser = new XMLParser_ScheduleControl( Model_xml, Version_xml );
 			xparser.SetData_ShceduleControl( CreateXmlData_SeasonType() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -190,7 +190,7 @@ namespace CcModel
 
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
 			xparser.AddData_McList( CreateXmlData_McList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		public string CreateSetXml_MnetGroupList()
 		{
@@ -202,8 +202,8 @@ namespace CcModel
 			}
 
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
-			xparser.AddData_MnetGroupList( CreateXmlData_MnetGroupList( ListOnly: false ) );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			xparser.AddData_MnetGroupList( CreateXmlData_MnetGroupList( true ) );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -218,7 +218,7 @@ namespace CcModel
 			}
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
 			xparser.AddData_DdcInfoList( CreateXmlData_DdcInfoList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		public string CreateSetXml_ViewInfoList()
 		{
@@ -230,7 +230,7 @@ namespace CcModel
 			}
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
 			xparser.AddData_ViewInfoList( CreateXmlData_ViewInfoList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		public string CreateSetXml_MnetList()
 		{
@@ -242,7 +242,7 @@ namespace CcModel
 			}
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
 			xparser.AddData_MnetList( CreateXmlData_MnetList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		public string CreateSetXml_InterlockList()
 		{
@@ -254,7 +254,7 @@ namespace CcModel
 			}
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
 			xparser.AddData_InterlockList( CreateXmlData_InterlockList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		public string CreateSetXml_AreaGroupList()
 		{
@@ -266,7 +266,7 @@ namespace CcModel
 			}
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
 			xparser.AddData_AreaGroupList( CreateXmlData_AreaGroupList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		public string CreateSetXml_AreaList()
 		{
@@ -278,7 +278,7 @@ namespace CcModel
 			}
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
 			xparser.AddData_AreaList( CreateXmlData_AreaList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -298,7 +298,7 @@ namespace CcModel
 			foreach( XmlData_MeasureMCp data in CreateXmlData_MeasureMCps() ) {
 				xparser.AddData_MeasureMcp( data );
 			}
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		public string CreateSetXml_MeasureMCt()
 		{
@@ -314,7 +314,7 @@ namespace CcModel
 			foreach( XmlData_MeasureMCt data in CreateXmlData_MeasureMCts() ) {
 				xparser.AddData_MeasureMct( data );
 			}
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -329,7 +329,7 @@ namespace CcModel
 			}
 			XMLParser_ControlGroup xparser = new XMLParser_ControlGroup( Model_xml, Version_xml );
 			xparser.AddData_McNameList( CreateXmlData_McNameList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -345,7 +345,7 @@ namespace CcModel
 
 			XMLParser_MeasureSelf xparser = new XMLParser_MeasureSelf( Model_xml, Version_xml );
 			xparser.AddData_MeasureSelfMcp( CreateXmlData_MeasureSelfMCp() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 
@@ -360,7 +360,7 @@ namespace CcModel
 			}
 			XMLParser_InterlockControl xparser = new XMLParser_InterlockControl( Model_xml, Version_xml );
 			xparser.SetData_InterlockControl( CreateXmlData_InterlockControl() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 
 		public string CreateSetXml_InterlockIndexList()
@@ -373,7 +373,7 @@ namespace CcModel
 			}
 			XMLParser_InterlockControl xparser = new XMLParser_InterlockControl( Model_xml, Version_xml );
 			xparser.AddData_InterlockIndexList( CreateXmlData_InterlockIndexList() );
-			return xparser.ToFullXmlString( XmlCommandType.SET );
+			return xparser.ToFullXmlString( XmlCommandType.SetRequest );
 		}
 		#endregion
 	}

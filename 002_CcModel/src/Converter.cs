@@ -17,7 +17,6 @@ using ILC = XmlParser.XML_InterlockControl;
 namespace CcModel
 {
     using ICG = InterlockCtrl;
-    using MC = MCpCh;
     using AS = ApportionSetting;
 
     /// <summary>
@@ -132,8 +131,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.HoldTypeValues, SystemData.HoldTypeList> m_tbl = new System.Collections.Generic.Dictionary<SD.HoldTypeValues, SystemData.HoldTypeList>
             {
-                { SD.HoldTypeValues.Normal, SystemData.HoldTypeList.Normal },
-                { SD.HoldTypeValues.Force, SystemData.HoldTypeList.Force }
+                { SD.HoldTypeValues.NORMAL, SystemData.HoldTypeList.Normal },
+                { SD.HoldTypeValues.FORCE, SystemData.HoldTypeList.Force }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -159,8 +158,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.OldTypeModeValues, SystemData.OldTypeModeList> m_tbl = new System.Collections.Generic.Dictionary<SD.OldTypeModeValues, SystemData.OldTypeModeList>
             {
-                { SD.OldTypeModeValues.On, SystemData.OldTypeModeList.On },
-                { SD.OldTypeModeValues.Off, SystemData.OldTypeModeList.Off }
+                { SD.OldTypeModeValues.ON, SystemData.OldTypeModeList.On },
+                { SD.OldTypeModeValues.OFF, SystemData.OldTypeModeList.Off }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -241,8 +240,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.FilterSignValues, SystemData.FilterSignList> m_tbl = new System.Collections.Generic.Dictionary<SD.FilterSignValues, SystemData.FilterSignList>
             {
-                { SD.FilterSignValues.On, SystemData.FilterSignList.On },
-                { SD.FilterSignValues.Off, SystemData.FilterSignList.Off }
+                { SD.FilterSignValues.ON, SystemData.FilterSignList.On },
+                { SD.FilterSignValues.OFF, SystemData.FilterSignList.Off }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -268,8 +267,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.ShortNameValues, SystemData.ShortNameList> m_tbl = new System.Collections.Generic.Dictionary<SD.ShortNameValues, SystemData.ShortNameList>
             {
-                { SD.ShortNameValues.On, SystemData.ShortNameList.On },
-                { SD.ShortNameValues.Off, SystemData.ShortNameList.Off }
+                { SD.ShortNameValues.ON, SystemData.ShortNameList.On },
+                { SD.ShortNameValues.OFF, SystemData.ShortNameList.Off }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -295,8 +294,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.DecimalPointValues, SystemData.DecimalPointList> m_tbl = new System.Collections.Generic.Dictionary<SD.DecimalPointValues, SystemData.DecimalPointList>
             {
-                { SD.DecimalPointValues.Dot, SystemData.DecimalPointList.Dot },
-                { SD.DecimalPointValues.Comma, SystemData.DecimalPointList.Comma }
+                { SD.DecimalPointValues.DOT, SystemData.DecimalPointList.Dot },
+                { SD.DecimalPointValues.COMMA, SystemData.DecimalPointList.Comma }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -322,8 +321,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.CSVSeparatorValues, SystemData.CSVSeperaterList> m_tbl = new System.Collections.Generic.Dictionary<SD.CSVSeparatorValues, SystemData.CSVSeperaterList>
             {
-                { SD.CSVSeparatorValues.Comma, SystemData.CSVSeperaterList.Comma },
-                { SD.CSVSeparatorValues.Semicolon, SystemData.CSVSeperaterList.Semicolon }
+                { SD.CSVSeparatorValues.COMMA, SystemData.CSVSeperaterList.Comma },
+                { SD.CSVSeparatorValues.SEMICOLON, SystemData.CSVSeperaterList.Semicolon }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -349,9 +348,9 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.DateFormatValues, SystemData.DateFormatList> m_tbl = new System.Collections.Generic.Dictionary<SD.DateFormatValues, SystemData.DateFormatList>
             {
-                { SD.DateFormatValues.DDMMYYYY, SystemData.DateFormatList.DDMMYYYY },
-                { SD.DateFormatValues.MMDDYYYY, SystemData.DateFormatList.MMDDYYYY },
-                { SD.DateFormatValues.YYYYMMDD, SystemData.DateFormatList.YYYYMMDD },
+                { SD.DateFormatValues.Day_Month_Year, SystemData.DateFormatList.DDMMYYYY },
+                { SD.DateFormatValues.Month_Day_Year, SystemData.DateFormatList.MMDDYYYY },
+                { SD.DateFormatValues.Year_Month_Day, SystemData.DateFormatList.YYYYMMDD },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -377,8 +376,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.TimeFormatValues, SystemData.TimeFormatList> m_tbl = new System.Collections.Generic.Dictionary<SD.TimeFormatValues, SystemData.TimeFormatList>
             {
-                { SD.TimeFormatValues.H12, SystemData.TimeFormatList.H12 },
-                { SD.TimeFormatValues.H24, SystemData.TimeFormatList.H24 }
+                { SD.TimeFormatValues.AmPm, SystemData.TimeFormatList.H12 },
+                { SD.TimeFormatValues.TwentyFourHours, SystemData.TimeFormatList.H24 }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -404,12 +403,12 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.RoomTempValues, SystemData.RoomTempList> m_tbl = new System.Collections.Generic.Dictionary<SD.RoomTempValues, SystemData.RoomTempList>
             {
-                { SD.RoomTempValues.Hide, SystemData.RoomTempList.Hide },
-                { SD.RoomTempValues.Driving, SystemData.RoomTempList.Driving },
-                { SD.RoomTempValues.Always, SystemData.RoomTempList.Always },
-                { SD.RoomTempValues.SetTemp, SystemData.RoomTempList.SetTemp },
-                { SD.RoomTempValues.BothAlw, SystemData.RoomTempList.BothAlw },
-                { SD.RoomTempValues.BothDrv, SystemData.RoomTempList.BothDrv }
+                { SD.RoomTempValues.HIDE, SystemData.RoomTempList.Hide },
+                { SD.RoomTempValues.SHOW_DRIVING, SystemData.RoomTempList.Driving },
+                { SD.RoomTempValues.SHOW_ALWAYS, SystemData.RoomTempList.Always },
+                { SD.RoomTempValues.SHOW_SETTEMP, SystemData.RoomTempList.SetTemp },
+                { SD.RoomTempValues.SHOW_BOTH_ALW, SystemData.RoomTempList.BothAlw },
+                { SD.RoomTempValues.SHOW_BOTH_DRV, SystemData.RoomTempList.BothDrv }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -437,12 +436,12 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<GU.RoomTempLCDValues, GuiData.RoomTempList> m_tbl = new System.Collections.Generic.Dictionary<GU.RoomTempLCDValues, GuiData.RoomTempList>
             {
-                { GU.RoomTempLCDValues.Hide, GuiData.RoomTempList.Hide },
-                { GU.RoomTempLCDValues.Driving, GuiData.RoomTempList.Driving },
-                { GU.RoomTempLCDValues.Always, GuiData.RoomTempList.Always },
-                { GU.RoomTempLCDValues.SetTemp, GuiData.RoomTempList.SetTemp },
-                { GU.RoomTempLCDValues.BothAlw, GuiData.RoomTempList.BothAlw },
-                { GU.RoomTempLCDValues.BothDrv, GuiData.RoomTempList.BothDrv }
+                { GU.RoomTempLCDValues.HIDE, GuiData.RoomTempList.Hide },
+                { GU.RoomTempLCDValues.SHOW_DRIVING, GuiData.RoomTempList.Driving },
+                { GU.RoomTempLCDValues.SHOW_ALWAYS, GuiData.RoomTempList.Always },
+                { GU.RoomTempLCDValues.SHOW_SETTEMP, GuiData.RoomTempList.SetTemp },
+                { GU.RoomTempLCDValues.SHOW_BOTH_ALW, GuiData.RoomTempList.BothAlw },
+                { GU.RoomTempLCDValues.SHOW_BOTH_DRV, GuiData.RoomTempList.BothDrv }
             };
 
             /// <summary>
@@ -473,10 +472,10 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.OccupancyValues, SystemData.OccupancyList> m_tbl = new System.Collections.Generic.Dictionary<SD.OccupancyValues, SystemData.OccupancyList>
             {
-                { SD.OccupancyValues.OccupiedOnly, SystemData.OccupancyList.OccupiedOnly },
-                { SD.OccupancyValues.VacantOnly, SystemData.OccupancyList.VacantOnly },
-                { SD.OccupancyValues.Both, SystemData.OccupancyList.Both },
-                { SD.OccupancyValues.Off, SystemData.OccupancyList.Off },
+                { SD.OccupancyValues.OCCUPIEDONLY, SystemData.OccupancyList.OccupiedOnly },
+                { SD.OccupancyValues.VACANTONLY, SystemData.OccupancyList.VacantOnly },
+                { SD.OccupancyValues.BOTH, SystemData.OccupancyList.Both },
+                { SD.OccupancyValues.OFF, SystemData.OccupancyList.Off },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -502,10 +501,10 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.BrightnessValues, SystemData.BrightnessList> m_tbl = new System.Collections.Generic.Dictionary<SD.BrightnessValues, SystemData.BrightnessList>
             {
-                { SD.BrightnessValues.BrightOnly, SystemData.BrightnessList.BrightOnly },
-                { SD.BrightnessValues.DarkOnly, SystemData.BrightnessList.DarkOnly },
-                { SD.BrightnessValues.Both, SystemData.BrightnessList.Both },
-                { SD.BrightnessValues.Off, SystemData.BrightnessList.Off },
+                { SD.BrightnessValues.BRIGHTONLY, SystemData.BrightnessList.BrightOnly },
+                { SD.BrightnessValues.DARKONLY, SystemData.BrightnessList.DarkOnly },
+                { SD.BrightnessValues.BOTH, SystemData.BrightnessList.Both },
+                { SD.BrightnessValues.OFF, SystemData.BrightnessList.Off },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -531,8 +530,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.RoomHumidityValues, SystemData.RoomHumidityList> m_tbl = new System.Collections.Generic.Dictionary<SD.RoomHumidityValues, SystemData.RoomHumidityList>
             {
-                { SD.RoomHumidityValues.On, SystemData.RoomHumidityList.On },
-                { SD.RoomHumidityValues.Off, SystemData.RoomHumidityList.Off },
+                { SD.RoomHumidityValues.ON, SystemData.RoomHumidityList.On },
+                { SD.RoomHumidityValues.OFF, SystemData.RoomHumidityList.Off },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -558,8 +557,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.ProhibitValues, SystemData.ProhibitList> m_tbl = new System.Collections.Generic.Dictionary<SD.ProhibitValues, SystemData.ProhibitList>
             {
-                { SD.ProhibitValues.ScAll, SystemData.ProhibitList.ScAll },
-                { SD.ProhibitValues.RcOnly, SystemData.ProhibitList.RcOnly },
+                { SD.ProhibitValues.SC_ALL, SystemData.ProhibitList.ScAll },
+                { SD.ProhibitValues.RC_ONLY, SystemData.ProhibitList.RcOnly },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -585,13 +584,13 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.ExternalValues, SystemData.ExternalList> m_tbl = new System.Collections.Generic.Dictionary<SD.ExternalValues, SystemData.ExternalList>
             {
-                { SD.ExternalValues.WithOut, SystemData.ExternalList.WithOut },
-                { SD.ExternalValues.Emergency, SystemData.ExternalList.Emergency },
-                { SD.ExternalValues.OnOff, SystemData.ExternalList.OnOff },
-                { SD.ExternalValues.All, SystemData.ExternalList.All },
-                { SD.ExternalValues.Restore, SystemData.ExternalList.Restore },
-                { SD.ExternalValues.Alarm, SystemData.ExternalList.Alarm },
-                { SD.ExternalValues.LowTempStop, SystemData.ExternalList.LowTempStop },
+                { SD.ExternalValues.WITHOUT, SystemData.ExternalList.WithOut },
+                { SD.ExternalValues.EMERGENCY, SystemData.ExternalList.Emergency },
+                { SD.ExternalValues.ONOFF, SystemData.ExternalList.OnOff },
+                { SD.ExternalValues.ALL, SystemData.ExternalList.All },
+                { SD.ExternalValues.RESTORE, SystemData.ExternalList.Restore },
+                { SD.ExternalValues.ALARM, SystemData.ExternalList.Alarm },
+                { SD.ExternalValues.LOWTEMPSTOP, SystemData.ExternalList.LowTempStop },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -617,8 +616,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SD.ExOutputValues, SystemData.ExOutputList> m_tbl = new System.Collections.Generic.Dictionary<SD.ExOutputValues, SystemData.ExOutputList>
             {
-                { SD.ExOutputValues.Pattern1, SystemData.ExOutputList.Pattern1 },
-                { SD.ExOutputValues.Pattern2, SystemData.ExOutputList.Pattern2 },
+                { SD.ExOutputValues.PATTERN1, SystemData.ExOutputList.Pattern1 },
+                { SD.ExOutputValues.PATTERN2, SystemData.ExOutputList.Pattern2 },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -644,24 +643,24 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<CG.GroupModelValues, Type> m_tbl = new System.Collections.Generic.Dictionary<CG.GroupModelValues, Type>
             {
-                { CG.GroupModelValues.Ic, typeof(IC) },
+                { CG.GroupModelValues.IC, typeof(IC) },
                 { CG.GroupModelValues.IcEOA, typeof(IC) },
                 { CG.GroupModelValues.IcFile, typeof(IC) },
-                { CG.GroupModelValues.Aic, typeof(AIC) },
-                { CG.GroupModelValues.Lc, typeof(LC) },
-                { CG.GroupModelValues.Dc, typeof(DC) },
-                { CG.GroupModelValues.Bu, typeof(BU) },
+                { CG.GroupModelValues.AIC, typeof(AIC) },
+                { CG.GroupModelValues.LC, typeof(LC) },
+                { CG.GroupModelValues.DC, typeof(DC) },
+                { CG.GroupModelValues.BU, typeof(BU) },
                 { CG.GroupModelValues.WebBu, typeof(BU) },
-                { CG.GroupModelValues.Ceh, typeof(CEh) },
-                { CG.GroupModelValues.Ch, typeof(CH) },
-                { CG.GroupModelValues.Che, typeof(CHE) },
-                { CG.GroupModelValues.Chm, typeof(CHM) },
-                { CG.GroupModelValues.Ahc, typeof(AHC) },
-                { CG.GroupModelValues.Rc1, typeof(RC) },
+                { CG.GroupModelValues.CEh, typeof(CEh) },
+                { CG.GroupModelValues.CH, typeof(CH) },
+                { CG.GroupModelValues.CHE, typeof(CHE) },
+                { CG.GroupModelValues.CHM, typeof(CHM) },
+                { CG.GroupModelValues.AHC, typeof(AHC) },
+                { CG.GroupModelValues.RC, typeof(RC) },
                 { CG.GroupModelValues.Rc2, typeof(RC) },
                 { CG.GroupModelValues.Rc3, typeof(RC) },
                 { CG.GroupModelValues.Rc4, typeof(RC) },
-                { CG.GroupModelValues.Sc0, typeof(SC) },
+                { CG.GroupModelValues.SC, typeof(SC) },
                 { CG.GroupModelValues.Sc1, typeof(SC) },
                 { CG.GroupModelValues.Sc2, typeof(SC) },
                 { CG.GroupModelValues.Sc3, typeof(SC) },
@@ -678,11 +677,11 @@ namespace CcModel
             /// <summary>使用サブモデルありのモデルを格納したGroupModelValuesのDictionary</summary>
             static System.Collections.Generic.Dictionary<CG.GroupModelValues, System.Collections.Generic.Dictionary<CG.GroupSubModelValues, Type>> m_tblUsedSubModel = new System.Collections.Generic.Dictionary<CG.GroupModelValues, System.Collections.Generic.Dictionary<CG.GroupSubModelValues, Type>>
             {
-                { CG.GroupModelValues.Ic, new System.Collections.Generic.Dictionary<CG.GroupSubModelValues, Type>
+                { CG.GroupModelValues.IC, new System.Collections.Generic.Dictionary<CG.GroupSubModelValues, Type>
                     {
-                        { CG.GroupSubModelValues.Hh, typeof(ICHH) },
-                        { CG.GroupSubModelValues.Normal, typeof(IC) },
-                        { CG.GroupSubModelValues.Aic, typeof(IC) }
+                        { CG.GroupSubModelValues.HH, typeof(ICHH) },
+                        { CG.GroupSubModelValues.None, typeof(IC) },
+                        { CG.GroupSubModelValues.EOA, typeof(IC) }
 
                     }
                 }
@@ -719,9 +718,9 @@ namespace CcModel
                 // These defaults are used only when the branch below does not overwrite them. The
                 // branch without a sub-model still resets model from m_tbl, so only subModel keeps
                 // its default there.
-                subModel = CG.GroupSubModelValues.Normal;
+                subModel = CG.GroupSubModelValues.None;
 
-                model = CG.GroupModelValues.Ic;
+                model = CG.GroupModelValues.IC;
 
                 // Finds the model whose sub-model table contains the type. When none does,
                 // FirstOrDefault returns a default pair with a null Value, which the check below
@@ -754,7 +753,7 @@ namespace CcModel
                     if (isEOA)
                     {
                         //EOAの場合のみ
-                        subModel = CG.GroupSubModelValues.Aic;
+                        subModel = CG.GroupSubModelValues.EOA;
                     }
                 }
             }
@@ -766,7 +765,7 @@ namespace CcModel
             {
                 // This pairs with toParser: a group written with isEOA true comes back with
                 // sub-model Aic, and this check then returns true for it.
-                return subModel == CG.GroupSubModelValues.Aic;
+                return subModel == CG.GroupSubModelValues.EOA;
             }
         }
 
@@ -777,9 +776,9 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<CG.OperationSWValues, DcGroup.DcOperationType> m_tbl = new System.Collections.Generic.Dictionary<CG.OperationSWValues, DcGroup.DcOperationType>
             {
-                { CG.OperationSWValues.Batch , DcGroup.DcOperationType.Batch },
-                { CG.OperationSWValues.GroupOnly , DcGroup.DcOperationType.GroupOnly },
-                { CG.OperationSWValues.Prohibited , DcGroup.DcOperationType.Prohibited }
+                { CG.OperationSWValues.BATCH , DcGroup.DcOperationType.Batch },
+                { CG.OperationSWValues.GROUP , DcGroup.DcOperationType.GroupOnly },
+                { CG.OperationSWValues.PROHIBIT , DcGroup.DcOperationType.Prohibited }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -805,8 +804,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<CG.ViewSWValues, DcGroup.DcViewType> m_tbl = new System.Collections.Generic.Dictionary<CG.ViewSWValues, DcGroup.DcViewType>
             {
-                { CG.ViewSWValues.MonitorInput , DcGroup.DcViewType.MonitorInput },
-                { CG.ViewSWValues.MonitorOuput , DcGroup.DcViewType.MonitorOuput }
+                { CG.ViewSWValues.INPUT , DcGroup.DcViewType.MonitorInput },
+                { CG.ViewSWValues.OUTPUT , DcGroup.DcViewType.MonitorOuput }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -832,8 +831,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<AP.MeterConnectionValues, AS.MeterConnectionList> m_tbl = new System.Collections.Generic.Dictionary<AP.MeterConnectionValues, AS.MeterConnectionList>
             {
-                { AP.MeterConnectionValues.Use , AS.MeterConnectionList.Use },
-                { AP.MeterConnectionValues.NotUse , AS.MeterConnectionList.NotUse },
+                { AP.MeterConnectionValues.USE , AS.MeterConnectionList.Use },
+                { AP.MeterConnectionValues.NOT_USE , AS.MeterConnectionList.NotUse },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -858,8 +857,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<AP.ACtrlPowerTypeValues, AS.ACtrlPowerTypeList> m_tbl = new System.Collections.Generic.Dictionary<AP.ACtrlPowerTypeValues, AS.ACtrlPowerTypeList>
             {
-                { AP.ACtrlPowerTypeValues.Same , AS.ACtrlPowerTypeList.Same },
-                { AP.ACtrlPowerTypeValues.Separate , AS.ACtrlPowerTypeList.Separate },
+                { AP.ACtrlPowerTypeValues.SAME , AS.ACtrlPowerTypeList.Same },
+                { AP.ACtrlPowerTypeValues.SEPARATE , AS.ACtrlPowerTypeList.Separate },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -884,9 +883,9 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<AP.OcModeValues, AS.OcModeList> m_tbl = new System.Collections.Generic.Dictionary<AP.OcModeValues, AS.OcModeList>
             {
-                { AP.OcModeValues.ThermoOn , AS.OcModeList.ThermoOn },
-                { AP.OcModeValues.SaveValue , AS.OcModeList.SaveValue },
-                { AP.OcModeValues.FanOn , AS.OcModeList.FanOn },
+                { AP.OcModeValues.THERMO_ON , AS.OcModeList.ThermoOn },
+                { AP.OcModeValues.SAVE_VALUE , AS.OcModeList.SaveValue },
+                { AP.OcModeValues.FAN_ON , AS.OcModeList.FanOn },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -912,9 +911,9 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<AP.AocModeValues, AS.AocModeList> m_tbl = new System.Collections.Generic.Dictionary<AP.AocModeValues, AS.AocModeList>
             {
-                { AP.AocModeValues.ThermoOn , AS.AocModeList.ThermoOn },
-                { AP.AocModeValues.SaveValue , AS.AocModeList.SaveValue },
-                { AP.AocModeValues.FanOn , AS.AocModeList.FanOn },
+                { AP.AocModeValues.THERMO_ON , AS.AocModeList.ThermoOn },
+                { AP.AocModeValues.SAVE_VALUE , AS.AocModeList.SaveValue },
+                { AP.AocModeValues.FAN_ON , AS.AocModeList.FanOn },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -939,8 +938,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<AP.OcStandbyModeValues, AS.OcStandbyModeList> m_tbl = new System.Collections.Generic.Dictionary<AP.OcStandbyModeValues, AS.OcStandbyModeList>
             {
-                { AP.OcStandbyModeValues.On , AS.OcStandbyModeList.On },
-                { AP.OcStandbyModeValues.Off , AS.OcStandbyModeList.Off },
+                { AP.OcStandbyModeValues.ON , AS.OcStandbyModeList.On },
+                { AP.OcStandbyModeValues.OFF , AS.OcStandbyModeList.Off },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -965,8 +964,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<AP.IcModeValues, AS.IcModeList> m_tbl = new System.Collections.Generic.Dictionary<AP.IcModeValues, AS.IcModeList>
             {
-                { AP.IcModeValues.FanOn , AS.IcModeList.FanOn },
-                { AP.IcModeValues.Off , AS.IcModeList.Off },
+                { AP.IcModeValues.FAN_ON , AS.IcModeList.FanOn },
+                { AP.IcModeValues.OFF , AS.IcModeList.Off },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -991,8 +990,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<AP.IcStandbyModeValues, AS.IcStandbyModeList> m_tbl = new System.Collections.Generic.Dictionary<AP.IcStandbyModeValues, AS.IcStandbyModeList>
             {
-                { AP.IcStandbyModeValues.On , AS.IcStandbyModeList.On },
-                { AP.IcStandbyModeValues.Off , AS.IcStandbyModeList.Off },
+                { AP.IcStandbyModeValues.ON , AS.IcStandbyModeList.On },
+                { AP.IcStandbyModeValues.OFF , AS.IcStandbyModeList.Off },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -1018,8 +1017,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<AP.WarnMeterCountValues, AS.MeterWarningModeList> m_tbl = new System.Collections.Generic.Dictionary<AP.WarnMeterCountValues, AS.MeterWarningModeList>
             {
-                { AP.WarnMeterCountValues.On , AS.MeterWarningModeList.On },
-                { AP.WarnMeterCountValues.Off , AS.MeterWarningModeList.Off },
+                { AP.WarnMeterCountValues.ON , AS.MeterWarningModeList.On },
+                { AP.WarnMeterCountValues.OFF , AS.MeterWarningModeList.Off },
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -1137,19 +1136,19 @@ namespace CcModel
         public static class MCpUnitConverter
         {
             /// <summary>変換用のDictionary</summary>
-            static System.Collections.Generic.Dictionary<MEA.UnitValues, MC.UnitType?> m_tbl = new System.Collections.Generic.Dictionary<MEA.UnitValues, MC.UnitType?>
+            static System.Collections.Generic.Dictionary<MEA.UnitValues, MCpCh.UnitType?> m_tbl = new System.Collections.Generic.Dictionary<MEA.UnitValues, MCpCh.UnitType?>
             {
-                { MEA.UnitValues.kWh, MC.UnitType.kWh },
-                { MEA.UnitValues.m3, MC.UnitType.m3 },
-                { MEA.UnitValues.mJ, MC.UnitType.mJ },
-                { MEA.UnitValues.None, MC.UnitType.None },
-                { MEA.UnitValues.Unknown, null }
+                { MEA.UnitValues.kWh, MCpCh.UnitType.kWh },
+                { MEA.UnitValues.m3, MCpCh.UnitType.m3 },
+                { MEA.UnitValues.mJ, MCpCh.UnitType.mJ },
+                { MEA.UnitValues.None, MCpCh.UnitType.None },
+                { MEA.UnitValues.Other, null }
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
             /// <param name="value">変換元データ</param>
             /// <returns>変換先データ</returns>
-            public static MC.UnitType? toModel(MEA.UnitValues value)
+            public static MCpCh.UnitType? toModel(MEA.UnitValues value)
             {
                 // The result is nullable. Unknown maps to null, so callers must handle a null
                 // unit.
@@ -1159,7 +1158,7 @@ namespace CcModel
             /// <summary>パーサー型に変換するメソッド</summary>
             /// <param name="value">変換元データ</param>
             /// <returns>変換先データ</returns>
-            public static MEA.UnitValues toParser(MC.UnitType? value)
+            public static MEA.UnitValues toParser(MCpCh.UnitType? value)
             {
                 // A null value matches the Unknown entry, because lifted equality treats null ==
                 // null as true. Any other value missing from the table throws.
@@ -1173,9 +1172,9 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<MEA.SensorValues, MCtCh.SensorType> m_tbl = new System.Collections.Generic.Dictionary<MEA.SensorValues, MCtCh.SensorType>
             {
-                { MEA.SensorValues.NONE, MCtCh.SensorType.Temp },
-                { MEA.SensorValues.OPIF1, MCtCh.SensorType.Humid },
-                { MEA.SensorValues.OPIF2, MCtCh.SensorType.NoUse }
+                { MEA.SensorValues.Temp, MCtCh.SensorType.Temp },
+                { MEA.SensorValues.Humidity, MCtCh.SensorType.Humid },
+                { MEA.SensorValues.Disable, MCtCh.SensorType.NoUse }
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1229,8 +1228,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<ILC.ModeAllValues, bool> m_tbl = new System.Collections.Generic.Dictionary<ILC.ModeAllValues, bool>
             {
-                { ILC.ModeAllValues.On, true },
-                { ILC.ModeAllValues.Off, false }
+                { ILC.ModeAllValues.ENABLE, true },
+                { ILC.ModeAllValues.DISABLE, false }
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1259,8 +1258,8 @@ namespace CcModel
         {
             static System.Collections.Generic.Dictionary<ILC.ModeValues, bool> m_tbl = new System.Collections.Generic.Dictionary<ILC.ModeValues, bool>
             {
-                { ILC.ModeValues.On, true },
-                { ILC.ModeValues.Off, false }
+                { ILC.ModeValues.ENABLE, true },
+                { ILC.ModeValues.DISABLE, false }
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1290,10 +1289,10 @@ namespace CcModel
             /// </summary>
             static System.Collections.Generic.Dictionary<InterlockCtrl.InputCondList, ILC.LogicValues> m_tbl = new System.Collections.Generic.Dictionary<InterlockCtrl.InputCondList, ILC.LogicValues>
             {
-                { InterlockCtrl.InputCondList.AllOn, ILC.LogicValues.And },
-                { InterlockCtrl.InputCondList.AllOff, ILC.LogicValues.And },
-                { InterlockCtrl.InputCondList.AnyOn, ILC.LogicValues.Or },
-                { InterlockCtrl.InputCondList.AnyOff, ILC.LogicValues.Or }
+                { InterlockCtrl.InputCondList.AllOn, ILC.LogicValues.ALL },
+                { InterlockCtrl.InputCondList.AllOff, ILC.LogicValues.ALL },
+                { InterlockCtrl.InputCondList.AnyOn, ILC.LogicValues.ANY },
+                { InterlockCtrl.InputCondList.AnyOff, ILC.LogicValues.ANY }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>
@@ -1313,18 +1312,18 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.InputDriveValues, InterlockCtrl.InputCondList>> m_tbl = new System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.InputDriveValues, InterlockCtrl.InputCondList>>
             {
-                { ILC.LogicValues.And, 
+                { ILC.LogicValues.ALL, 
                     new System.Collections.Generic.Dictionary<ILC.InputDriveValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.InputDriveValues.On, InterlockCtrl.InputCondList.AllOn },
-                        { ILC.InputDriveValues.Off, InterlockCtrl.InputCondList.AllOff }
+                        { ILC.InputDriveValues.ON, InterlockCtrl.InputCondList.AllOn },
+                        { ILC.InputDriveValues.OFF, InterlockCtrl.InputCondList.AllOff }
                     }
                 },
-                { ILC.LogicValues.Or, 
+                { ILC.LogicValues.ANY, 
                     new System.Collections.Generic.Dictionary<ILC.InputDriveValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.InputDriveValues.On, InterlockCtrl.InputCondList.AnyOn },
-                        { ILC.InputDriveValues.Off, InterlockCtrl.InputCondList.AnyOff }
+                        { ILC.InputDriveValues.ON, InterlockCtrl.InputCondList.AnyOn },
+                        { ILC.InputDriveValues.OFF, InterlockCtrl.InputCondList.AnyOff }
                     }
                 }
             };
@@ -1359,18 +1358,18 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.ModeChangeValues, InterlockCtrl.InputCondList>> m_tbl = new System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.ModeChangeValues, InterlockCtrl.InputCondList>>
             {
-                { ILC.LogicValues.And, 
+                { ILC.LogicValues.ALL, 
                     new System.Collections.Generic.Dictionary<ILC.ModeChangeValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.ModeChangeValues.On, InterlockCtrl.InputCondList.AllOn },
-                        { ILC.ModeChangeValues.Off, InterlockCtrl.InputCondList.AllOff }
+                        { ILC.ModeChangeValues.ENTER, InterlockCtrl.InputCondList.AllOn },
+                        { ILC.ModeChangeValues.LEAVE, InterlockCtrl.InputCondList.AllOff }
                     }
                 },
-                { ILC.LogicValues.Or, 
+                { ILC.LogicValues.ANY, 
                     new System.Collections.Generic.Dictionary<ILC.ModeChangeValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.ModeChangeValues.On, InterlockCtrl.InputCondList.AnyOn },
-                        { ILC.ModeChangeValues.Off, InterlockCtrl.InputCondList.AnyOff }
+                        { ILC.ModeChangeValues.ENTER, InterlockCtrl.InputCondList.AnyOn },
+                        { ILC.ModeChangeValues.LEAVE, InterlockCtrl.InputCondList.AnyOff }
                     }
                 }
             };
@@ -1401,18 +1400,18 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.ErrorSignValues, InterlockCtrl.InputCondList>> m_tbl = new System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.ErrorSignValues, InterlockCtrl.InputCondList>>
             {
-                { ILC.LogicValues.And, 
+                { ILC.LogicValues.ALL, 
                     new System.Collections.Generic.Dictionary<ILC.ErrorSignValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.ErrorSignValues.On, InterlockCtrl.InputCondList.AllOn },
-                        { ILC.ErrorSignValues.Off, InterlockCtrl.InputCondList.AllOff }
+                        { ILC.ErrorSignValues.ON, InterlockCtrl.InputCondList.AllOn },
+                        { ILC.ErrorSignValues.OFF, InterlockCtrl.InputCondList.AllOff }
                     }
                 },
-                { ILC.LogicValues.Or, 
+                { ILC.LogicValues.ANY, 
                     new System.Collections.Generic.Dictionary<ILC.ErrorSignValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.ErrorSignValues.On, InterlockCtrl.InputCondList.AnyOn },
-                        { ILC.ErrorSignValues.Off, InterlockCtrl.InputCondList.AnyOff }
+                        { ILC.ErrorSignValues.ON, InterlockCtrl.InputCondList.AnyOn },
+                        { ILC.ErrorSignValues.OFF, InterlockCtrl.InputCondList.AnyOff }
                     }
                 }
             };
@@ -1445,18 +1444,18 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.FreeInValues, InterlockCtrl.InputCondList>> m_tbl = new System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.FreeInValues, InterlockCtrl.InputCondList>>
             {
-                { ILC.LogicValues.And, 
+                { ILC.LogicValues.ALL, 
                     new System.Collections.Generic.Dictionary<ILC.FreeInValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.FreeInValues.On, InterlockCtrl.InputCondList.AllOn },
-                        { ILC.FreeInValues.Off, InterlockCtrl.InputCondList.AllOff }
+                        { ILC.FreeInValues.ON, InterlockCtrl.InputCondList.AllOn },
+                        { ILC.FreeInValues.OFF, InterlockCtrl.InputCondList.AllOff }
                     }
                 },
-                { ILC.LogicValues.Or, 
+                { ILC.LogicValues.ANY, 
                     new System.Collections.Generic.Dictionary<ILC.FreeInValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.FreeInValues.On, InterlockCtrl.InputCondList.AnyOn },
-                        { ILC.FreeInValues.Off, InterlockCtrl.InputCondList.AnyOff }
+                        { ILC.FreeInValues.ON, InterlockCtrl.InputCondList.AnyOn },
+                        { ILC.FreeInValues.OFF, InterlockCtrl.InputCondList.AnyOff }
                     }
                 }
             };
@@ -1489,18 +1488,18 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.DefrostStatusValues, InterlockCtrl.InputCondList>> m_tbl = new System.Collections.Generic.Dictionary<ILC.LogicValues, System.Collections.Generic.Dictionary<ILC.DefrostStatusValues, InterlockCtrl.InputCondList>>
             {
-                { ILC.LogicValues.And, 
+                { ILC.LogicValues.ALL, 
                     new System.Collections.Generic.Dictionary<ILC.DefrostStatusValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.DefrostStatusValues.On, InterlockCtrl.InputCondList.AllOn },
-                        { ILC.DefrostStatusValues.Off, InterlockCtrl.InputCondList.AllOff }
+                        { ILC.DefrostStatusValues.ON, InterlockCtrl.InputCondList.AllOn },
+                        { ILC.DefrostStatusValues.OFF, InterlockCtrl.InputCondList.AllOff }
                     }
                 },
-                { ILC.LogicValues.Or, 
+                { ILC.LogicValues.ANY, 
                     new System.Collections.Generic.Dictionary<ILC.DefrostStatusValues, InterlockCtrl.InputCondList>
                     {
-                        { ILC.DefrostStatusValues.On, InterlockCtrl.InputCondList.AnyOn },
-                        { ILC.DefrostStatusValues.Off, InterlockCtrl.InputCondList.AnyOff }
+                        { ILC.DefrostStatusValues.ON, InterlockCtrl.InputCondList.AnyOn },
+                        { ILC.DefrostStatusValues.OFF, InterlockCtrl.InputCondList.AnyOff }
                     }
                 }
             };
@@ -1533,15 +1532,15 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.InputModeValues, ICG.ModeList> m_tbl = new System.Collections.Generic.Dictionary<ILC.InputModeValues, ICG.ModeList>
             {
-                { ILC.InputModeValues.Cool, ICG.ModeList.Cool },
-                { ILC.InputModeValues.Dry, ICG.ModeList.Dry },
-                { ILC.InputModeValues.Fan, ICG.ModeList.Fan },
-                { ILC.InputModeValues.Heat, ICG.ModeList.Heat },
-                { ILC.InputModeValues.Auto, ICG.ModeList.Auto },
-                { ILC.InputModeValues.SetBack, ICG.ModeList.SetBack },
-                { ILC.InputModeValues.HeatRecovery, ICG.ModeList.HeatRecovery },
-                { ILC.InputModeValues.LCAuto, ICG.ModeList.LCAuto },
-                { ILC.InputModeValues.Bypass, ICG.ModeList.Bypass },
+                { ILC.InputModeValues.COOL, ICG.ModeList.Cool },
+                { ILC.InputModeValues.DRY, ICG.ModeList.Dry },
+                { ILC.InputModeValues.FAN, ICG.ModeList.Fan },
+                { ILC.InputModeValues.HEAT, ICG.ModeList.Heat },
+                { ILC.InputModeValues.AUTO, ICG.ModeList.Auto },
+                { ILC.InputModeValues.SETBACK, ICG.ModeList.SetBack },
+                { ILC.InputModeValues.HEATRECOVERY, ICG.ModeList.HeatRecovery },
+                { ILC.InputModeValues.LC_AUTO, ICG.ModeList.LCAuto },
+                { ILC.InputModeValues.BYPASS, ICG.ModeList.Bypass },
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1567,8 +1566,8 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.OutputDriveValues, ICG.OutputDriveList> m_tbl = new System.Collections.Generic.Dictionary<ILC.OutputDriveValues, ICG.OutputDriveList>
             {
-                { ILC.OutputDriveValues.Drive, ICG.OutputDriveList.Drive },
-                { ILC.OutputDriveValues.Stop, ICG.OutputDriveList.Stop },
+                { ILC.OutputDriveValues.ON, ICG.OutputDriveList.Drive },
+                { ILC.OutputDriveValues.OFF, ICG.OutputDriveList.Stop },
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1594,15 +1593,15 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.OutputModeValues, ICG.ModeList> m_tbl = new System.Collections.Generic.Dictionary<ILC.OutputModeValues, ICG.ModeList>
             {
-                { ILC.OutputModeValues.Cool, ICG.ModeList.Cool },
-                { ILC.OutputModeValues.Dry, ICG.ModeList.Dry },
-                { ILC.OutputModeValues.Fan, ICG.ModeList.Fan },
-                { ILC.OutputModeValues.Heat, ICG.ModeList.Heat },
-                { ILC.OutputModeValues.Auto, ICG.ModeList.Auto },
-                { ILC.OutputModeValues.SetBack, ICG.ModeList.SetBack },
-                { ILC.OutputModeValues.HeatRecovery, ICG.ModeList.HeatRecovery },
-                { ILC.OutputModeValues.LCAuto, ICG.ModeList.LCAuto },
-                { ILC.OutputModeValues.Bypass, ICG.ModeList.Bypass },
+                { ILC.OutputModeValues.COOL, ICG.ModeList.Cool },
+                { ILC.OutputModeValues.DRY, ICG.ModeList.Dry },
+                { ILC.OutputModeValues.FAN, ICG.ModeList.Fan },
+                { ILC.OutputModeValues.HEAT, ICG.ModeList.Heat },
+                { ILC.OutputModeValues.AUTO, ICG.ModeList.Auto },
+                { ILC.OutputModeValues.SETBACK, ICG.ModeList.SetBack },
+                { ILC.OutputModeValues.HEATRECOVERY, ICG.ModeList.HeatRecovery },
+                { ILC.OutputModeValues.LC_AUTO, ICG.ModeList.LCAuto },
+                { ILC.OutputModeValues.BYPASS, ICG.ModeList.Bypass },
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1628,13 +1627,13 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.AirDirectionValues, ICG.OutputAirDirectionList> m_tbl = new System.Collections.Generic.Dictionary<ILC.AirDirectionValues, ICG.OutputAirDirectionList>
             {
-                { ILC.AirDirectionValues.Horizontal, ICG.OutputAirDirectionList.Horizontal },
-                { ILC.AirDirectionValues.Mid0, ICG.OutputAirDirectionList.Mid0 },
-                { ILC.AirDirectionValues.Mid1, ICG.OutputAirDirectionList.Mid1 },
-                { ILC.AirDirectionValues.Mid2, ICG.OutputAirDirectionList.Mid2 },
-                { ILC.AirDirectionValues.Vertical, ICG.OutputAirDirectionList.Vertical },
-                { ILC.AirDirectionValues.Swing, ICG.OutputAirDirectionList.Swing },
-                { ILC.AirDirectionValues.Auto, ICG.OutputAirDirectionList.Auto },
+                { ILC.AirDirectionValues.HORIZONTAL, ICG.OutputAirDirectionList.Horizontal },
+                { ILC.AirDirectionValues.MID0, ICG.OutputAirDirectionList.Mid0 },
+                { ILC.AirDirectionValues.MID1, ICG.OutputAirDirectionList.Mid1 },
+                { ILC.AirDirectionValues.MID2, ICG.OutputAirDirectionList.Mid2 },
+                { ILC.AirDirectionValues.VERTICAL, ICG.OutputAirDirectionList.Vertical },
+                { ILC.AirDirectionValues.SWING, ICG.OutputAirDirectionList.Swing },
+                { ILC.AirDirectionValues.AUTO, ICG.OutputAirDirectionList.Auto },
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1660,11 +1659,11 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.FanSpeedValues, ICG.OutputFanSpeedList> m_tbl = new System.Collections.Generic.Dictionary<ILC.FanSpeedValues, ICG.OutputFanSpeedList>
             {
-                { ILC.FanSpeedValues.High, ICG.OutputFanSpeedList.High },
-                { ILC.FanSpeedValues.Mid1, ICG.OutputFanSpeedList.Mid1 },
-                { ILC.FanSpeedValues.Mid2, ICG.OutputFanSpeedList.Mid2 },
-                { ILC.FanSpeedValues.Low, ICG.OutputFanSpeedList.Low },
-                { ILC.FanSpeedValues.Auto, ICG.OutputFanSpeedList.Auto },
+                { ILC.FanSpeedValues.HIGH, ICG.OutputFanSpeedList.High },
+                { ILC.FanSpeedValues.MID1, ICG.OutputFanSpeedList.Mid1 },
+                { ILC.FanSpeedValues.MID2, ICG.OutputFanSpeedList.Mid2 },
+                { ILC.FanSpeedValues.LOW, ICG.OutputFanSpeedList.Low },
+                { ILC.FanSpeedValues.AUTO, ICG.OutputFanSpeedList.Auto },
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1690,8 +1689,8 @@ namespace CcModel
             /// <summary>変換テーブル</summary>
             static System.Collections.Generic.Dictionary<ILC.ProhibitItemValues, InterlockCtrl.OutputOpeStopList> m_tbl = new System.Collections.Generic.Dictionary<ILC.ProhibitItemValues, InterlockCtrl.OutputOpeStopList>
             {
-                { ILC.ProhibitItemValues.On, InterlockCtrl.OutputOpeStopList.ChkON },
-                { ILC.ProhibitItemValues.Off, InterlockCtrl.OutputOpeStopList.ChkOFF },
+                { ILC.ProhibitItemValues.CHK_ON, InterlockCtrl.OutputOpeStopList.ChkON },
+                { ILC.ProhibitItemValues.CHK_OFF, InterlockCtrl.OutputOpeStopList.ChkOFF },
             };
 
             /// <summary>モデル層の型に変換するメソッド</summary>
@@ -1763,8 +1762,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SCH.SeasonTypeValues, ScheduleControl.SeasonTypeList> m_tbl = new System.Collections.Generic.Dictionary<SCH.SeasonTypeValues, ScheduleControl.SeasonTypeList>
             {
-                { SCH.SeasonTypeValues.Enable, ScheduleControl.SeasonTypeList.Enable },
-                { SCH.SeasonTypeValues.Disable, ScheduleControl.SeasonTypeList.Disable }
+                { SCH.SeasonTypeValues.ENABLE, ScheduleControl.SeasonTypeList.Enable },
+                { SCH.SeasonTypeValues.DISABLE, ScheduleControl.SeasonTypeList.Disable }
             };
         }
 
@@ -1790,12 +1789,12 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<CG.FloorTypeValues, FloorLevel.FloorTypeList> m_tbl = new System.Collections.Generic.Dictionary<CG.FloorTypeValues, FloorLevel.FloorTypeList>
             {
-                { CG.FloorTypeValues.Layout1x1, FloorLevel.FloorTypeList.Layout1x1 },
-                { CG.FloorTypeValues.Layout1x2, FloorLevel.FloorTypeList.Layout1x2 },
-                { CG.FloorTypeValues.Layout1x3, FloorLevel.FloorTypeList.Layout1x3 },
-                { CG.FloorTypeValues.Layout2x1, FloorLevel.FloorTypeList.Layout2x1 },
-                { CG.FloorTypeValues.Layout2x2, FloorLevel.FloorTypeList.Layout2x2 },
-                { CG.FloorTypeValues.Layout2x3, FloorLevel.FloorTypeList.Layout2x3 }
+                { CG.FloorTypeValues.Type_1x1, FloorLevel.FloorTypeList.Layout1x1 },
+                { CG.FloorTypeValues.Type_1x2, FloorLevel.FloorTypeList.Layout1x2 },
+                { CG.FloorTypeValues.Type_1x3, FloorLevel.FloorTypeList.Layout1x3 },
+                { CG.FloorTypeValues.Type_2x1, FloorLevel.FloorTypeList.Layout2x1 },
+                { CG.FloorTypeValues.Type_2x2, FloorLevel.FloorTypeList.Layout2x2 },
+                { CG.FloorTypeValues.Type_2x3, FloorLevel.FloorTypeList.Layout2x3 }
             };
         }
 
@@ -1827,26 +1826,26 @@ namespace CcModel
             static System.Collections.Generic.Dictionary<FC.IndexValues, FunctionList.LicenseIndexList> m_tbl = new System.Collections.Generic.Dictionary<FC.IndexValues, FunctionList.LicenseIndexList>
             {
                 { FC.IndexValues.Account, FunctionList.LicenseIndexList.Account },
-                { FC.IndexValues.SaveEnergy, FunctionList.LicenseIndexList.SaveEnergyControl },
-                { FC.IndexValues.MainteTool, FunctionList.LicenseIndexList.Maintenance_Simple },
-                { FC.IndexValues.UserWeb, FunctionList.LicenseIndexList.IndividualBrowser },
-                { FC.IndexValues.BacnetAE, FunctionList.LicenseIndexList.BACnet },
-                { FC.IndexValues.MainteFull, FunctionList.LicenseIndexList.Maintenance_Full },
-                { FC.IndexValues.PeakCut, FunctionList.LicenseIndexList.SaveEnergyControl_Peakcut },
-                { FC.IndexValues.PLCIo, FunctionList.LicenseIndexList.GeneralContactPLC },
-                { FC.IndexValues.EnergyLP, FunctionList.LicenseIndexList.LicensePack_Energy },
-                { FC.IndexValues.Interlock, FunctionList.LicenseIndexList.InterLockControl },
-                { FC.IndexValues.ETShiftLP, FunctionList.LicenseIndexList.EControl },
+                { FC.IndexValues.SaveEnergyControl, FunctionList.LicenseIndexList.SaveEnergyControl },
+                { FC.IndexValues.Maintenance_Simple, FunctionList.LicenseIndexList.Maintenance_Simple },
+                { FC.IndexValues.IndividualBrowser, FunctionList.LicenseIndexList.IndividualBrowser },
+                { FC.IndexValues.BACnet_AE, FunctionList.LicenseIndexList.BACnet },
+                { FC.IndexValues.Maintenance_Full, FunctionList.LicenseIndexList.Maintenance_Full },
+                { FC.IndexValues.SaveEnergyControl_Peakcut, FunctionList.LicenseIndexList.SaveEnergyControl_Peakcut },
+                { FC.IndexValues.GeneralContactPLC, FunctionList.LicenseIndexList.GeneralContactPLC },
+                { FC.IndexValues.LicensePack_Energy, FunctionList.LicenseIndexList.LicensePack_Energy },
+                { FC.IndexValues.InterLockControl, FunctionList.LicenseIndexList.InterLockControl },
+                { FC.IndexValues.EControl, FunctionList.LicenseIndexList.EControl },
                 { FC.IndexValues.SuperUser, FunctionList.LicenseIndexList.SuperUser },
-                { FC.IndexValues.OcMon, FunctionList.LicenseIndexList.OutdoorDriveMonitor },
-                { FC.IndexValues.COOL, FunctionList.LicenseIndexList.ColdMeltouch },
-                { FC.IndexValues.SensibleCont, FunctionList.LicenseIndexList.HighSensibleHeatControl },
-                { FC.IndexValues.AdvancedWEB, FunctionList.LicenseIndexList.NewWebBrowser },
-                { FC.IndexValues.CCDTR, FunctionList.LicenseIndexList.DTRConnect },
-                { FC.IndexValues.Ecocute, FunctionList.LicenseIndexList.HeatPumpWaterHeater },
-                { FC.IndexValues.MainteEB, FunctionList.LicenseIndexList.MaintenanceMonitor },
-                { FC.IndexValues.RMILP, FunctionList.LicenseIndexList.LicensePack_RMI },
-                { FC.IndexValues.BrainCH, FunctionList.LicenseIndexList.BrainCooler }
+                { FC.IndexValues.OutdoorDriveMonitor, FunctionList.LicenseIndexList.OutdoorDriveMonitor },
+                { FC.IndexValues.ColdMeltouch, FunctionList.LicenseIndexList.ColdMeltouch },
+                { FC.IndexValues.HighSensibleHeatControl, FunctionList.LicenseIndexList.HighSensibleHeatControl },
+                { FC.IndexValues.NewWebBrowser, FunctionList.LicenseIndexList.NewWebBrowser },
+                { FC.IndexValues.DTRConnect, FunctionList.LicenseIndexList.DTRConnect },
+                { FC.IndexValues.HeatPumpWaterHeater, FunctionList.LicenseIndexList.HeatPumpWaterHeater },
+                { FC.IndexValues.MaintenanceMonitor, FunctionList.LicenseIndexList.MaintenanceMonitor },
+                { FC.IndexValues.LicensePack_RMI, FunctionList.LicenseIndexList.LicensePack_RMI },
+                { FC.IndexValues.BrainCooler, FunctionList.LicenseIndexList.BrainCooler }
             };
         }
 
@@ -1872,10 +1871,10 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<FC.StatusValues, FunctionList.LicenseStatusList> m_tbl = new System.Collections.Generic.Dictionary<FC.StatusValues, FunctionList.LicenseStatusList>
             {
-                { FC.StatusValues.Enable, FunctionList.LicenseStatusList.Enable },
-                { FC.StatusValues.Disable, FunctionList.LicenseStatusList.Disable },
-                { FC.StatusValues.Trial, FunctionList.LicenseStatusList.Trial },
-                { FC.StatusValues.Reserved, FunctionList.LicenseStatusList.Reserved }
+                { FC.StatusValues.ENABLE, FunctionList.LicenseStatusList.Enable },
+                { FC.StatusValues.DISABLE, FunctionList.LicenseStatusList.Disable },
+                { FC.StatusValues.TRIAL, FunctionList.LicenseStatusList.Trial },
+                { FC.StatusValues.RESERVED, FunctionList.LicenseStatusList.Reserved }
             };
         }
 
@@ -1895,44 +1894,44 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<FC.IndexValues, string> m_tbl = new System.Collections.Generic.Dictionary<FC.IndexValues, string>
             {
-                { FC.IndexValues.WebBrowse, "WebBrowse" },
+                { FC.IndexValues.Web, "WebBrowse" },
                 { FC.IndexValues.Schedule, "Schedule" },
                 { FC.IndexValues.Account, "Account" },
-                { FC.IndexValues.BeforeMal, "BeforeMal" },
-                { FC.IndexValues.SendMail, "SendMail" },
-                { FC.IndexValues.SaveEnergy, "SaveEnergy" },
-                { FC.IndexValues.MainteTool, "MainteTool" },
-                { FC.IndexValues.UserWeb, "UserWeb" },
-                { FC.IndexValues.Bacnet, "Bacnet" },
-                { FC.IndexValues.MainteFull, "MainteFull" },
-                { FC.IndexValues.PeakCut, "PeakCut" },
-                { FC.IndexValues.PLCIo, "PLCIo" },
-                { FC.IndexValues.GB50LP, "GB50LP" },
-                { FC.IndexValues.OCMeasure, "OCMeasure" },
-                { FC.IndexValues.AG150ALP, "AG150ALP" },
-                { FC.IndexValues.EnergyLP, "EnergyLP" },
-                { FC.IndexValues.GB24LP, "GB24LP" },
-                { FC.IndexValues.Interlock, "Interlock" },
+                { FC.IndexValues.BeforeErrorData, "BeforeMal" },
+                { FC.IndexValues.SendErrorMail, "SendMail" },
+                { FC.IndexValues.SaveEnergyControl, "SaveEnergy" },
+                { FC.IndexValues.Maintenance_Simple, "MainteTool" },
+                { FC.IndexValues.IndividualBrowser, "UserWeb" },
+                { FC.IndexValues.BACnet, "Bacnet" },
+                { FC.IndexValues.Maintenance_Full, "MainteFull" },
+                { FC.IndexValues.SaveEnergyControl_Peakcut, "PeakCut" },
+                { FC.IndexValues.GeneralContactPLC, "PLCIo" },
+                { FC.IndexValues.LicensePack_GB50A, "GB50LP" },
+                { FC.IndexValues.OutdoorMeasurement, "OCMeasure" },
+                { FC.IndexValues.LicensePack_AG150A, "AG150ALP" },
+                { FC.IndexValues.LicensePack_Energy, "EnergyLP" },
+                { FC.IndexValues.LicensePack_GB24A, "GB24LP" },
+                { FC.IndexValues.InterLockControl, "Interlock" },
                 { FC.IndexValues.TG2000, "TG2000" },
-                { FC.IndexValues.GB50ADALP, "GB50ADALP" },
-                { FC.IndexValues.Ecocute, "Ecocute" },
-                { FC.IndexValues.ETShiftLP, "ETShiftLP" },
-                { FC.IndexValues.ETShift, "ETShift" },
-                { FC.IndexValues.ETAccount, "ETAccount" },
+                { FC.IndexValues.LicensePack_GB50ADA, "GB50ADALP" },
+                { FC.IndexValues.HeatPumpWaterHeater, "Ecocute" },
+                { FC.IndexValues.EControl, "ETShiftLP" },
+                { FC.IndexValues.ETShiftControl, "ETShift" },
+                { FC.IndexValues.ETShiftSaveEnergy, "ETAccount" },
                 { FC.IndexValues.SuperUser, "SuperUser" },
-                { FC.IndexValues.OcMon, "OcMon" },
-                { FC.IndexValues.EnergyMon, "EnergyMon" },
-                { FC.IndexValues.MainteEB, "MainteEB" },
-                { FC.IndexValues.EB50LP, "EB50LP" },
-                { FC.IndexValues.BacnetAE, "BacnetAE" },
-                { FC.IndexValues.COOL, "COOL" },
-                { FC.IndexValues.SensibleCont, "SensibleCont" },
-                { FC.IndexValues.AdvancedWEB, "AdvancedWEB" },
-                { FC.IndexValues.TenantUser, "TenantUser" },
-                { FC.IndexValues.CCDTR, "CCDTR" },
-                { FC.IndexValues.FXAHC, "FXAHC" },
-                { FC.IndexValues.RMILP, "RMILP" },
-                { FC.IndexValues.BrainCH, "BrainCH" },
+                { FC.IndexValues.OutdoorDriveMonitor, "OcMon" },
+                { FC.IndexValues.EnergyMonitor, "EnergyMon" },
+                { FC.IndexValues.MaintenanceMonitor, "MainteEB" },
+                { FC.IndexValues.LicensePack_EB50GU, "EB50LP" },
+                { FC.IndexValues.BACnet_AE, "BacnetAE" },
+                { FC.IndexValues.ColdMeltouch, "COOL" },
+                { FC.IndexValues.HighSensibleHeatControl, "SensibleCont" },
+                { FC.IndexValues.NewWebBrowser, "AdvancedWEB" },
+                { FC.IndexValues.TenantAdministrator, "TenantUser" },
+                { FC.IndexValues.DTRConnect, "CCDTR" },
+                { FC.IndexValues.FXConnect, "FXAHC" },
+                { FC.IndexValues.LicensePack_RMI, "RMILP" },
+                { FC.IndexValues.BrainCooler, "BrainCH" },
             };
         }
 
@@ -1959,8 +1958,8 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SE.SensibleModeValues, bool> m_tbl = new System.Collections.Generic.Dictionary<SE.SensibleModeValues, bool>
             {
-                { SE.SensibleModeValues.On, true },
-                { SE.SensibleModeValues.Off, false }
+                { SE.SensibleModeValues.Permit, true },
+                { SE.SensibleModeValues.Prohibit, false }
             };
         }
 
@@ -2020,9 +2019,9 @@ namespace CcModel
             /// </summary>
             static System.Collections.Generic.Dictionary<EMC.TimeSourceValues, EnergyManagementSetting.TimeSourceList> m_tbl = new System.Collections.Generic.Dictionary<EMC.TimeSourceValues, EnergyManagementSetting.TimeSourceList>
             {
-                { EMC.TimeSourceValues.FanOn, EnergyManagementSetting.TimeSourceList.FanOn },
-                { EMC.TimeSourceValues.ThermoOn, EnergyManagementSetting.TimeSourceList.ThermoOn },
-                { EMC.TimeSourceValues.SaveValue, EnergyManagementSetting.TimeSourceList.SaveValue }
+                { EMC.TimeSourceValues.Fan_On, EnergyManagementSetting.TimeSourceList.FanOn },
+                { EMC.TimeSourceValues.Thermo_On, EnergyManagementSetting.TimeSourceList.ThermoOn },
+                { EMC.TimeSourceValues.Save_Value, EnergyManagementSetting.TimeSourceList.SaveValue }
             };
         }
 
@@ -2057,8 +2056,8 @@ namespace CcModel
             /// </summary>
             static System.Collections.Generic.Dictionary<MEA.MeasurementValues, bool> m_tbl = new System.Collections.Generic.Dictionary<MEA.MeasurementValues, bool>
                 {
-                    { MEA.MeasurementValues.On, true },
-                    { MEA.MeasurementValues.Off, false }
+                    { MEA.MeasurementValues.Enable, true },
+                    { MEA.MeasurementValues.Disable, false }
                 };
         }
 

@@ -131,8 +131,8 @@ namespace CcModel
             // - ISToolのユーザー設定ファイル保存パスを取得
             var configFilePath = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.PerUserRoamingAndLocal).FilePath;
 
-            // - 取得したパスを会社名部分以降に絞り込む
-            var splitPath = configFilePath.Replace(LocalApplicationData, "").TrimStart('\\').Split('\\');
+            // - 取得したパスを会社名部分以降に絞り込む (区切りはWindowsの'\'とMonoの'/'のどちらも)
+            var splitPath = configFilePath.Replace(LocalApplicationData, "").TrimStart('\\', '/').Split('\\', '/');
 
             if (splitPath.Length > 0)
             {

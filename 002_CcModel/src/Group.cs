@@ -362,6 +362,18 @@ namespace CcModel {
 			/// その他
 			/// </summary>
 			Unknown,
+			/// <summary>
+			/// 単独グループ
+			/// </summary>
+			StandAlone,
+			/// <summary>
+			/// 代表室内機制御グループ
+			/// </summary>
+			RepresentativeIndoorUnitControl,
+			/// <summary>
+			/// バックアップグループ
+			/// </summary>
+			BACKUP,
 		}
 
 		#region プロパティ
@@ -568,7 +580,7 @@ namespace CcModel {
 				case GroupTypeList.CEH:
 					// The BU, WH and CEH default icon depends on the controller country: 71 for
 					// Japan, 42 otherwise.
-					if (ParentCc.Country == Country.Japan) {
+					if (ParentCc.Country == CountryList.JA) {
 						icon = DEFAULT_ICON_NO_BUWHCEH_JA;
 					} else {
 						icon = DEFAULT_ICON_NO_BUWHCEH;

@@ -711,8 +711,8 @@ namespace CcModel
 
 		static bool equalsAttr(XmlParser.XmlAttrBase sendAttr, XmlParser.XmlAttrBase recvAttr)
 		{
-			dynamic sendVal = sendAttr.Value;
-			dynamic recvVal = recvAttr.Value;
+			dynamic sendVal = ((dynamic)sendAttr).Value;
+			dynamic recvVal = ((dynamic)recvAttr).Value;
 			// Array-valued attributes are compared element by element. Any other value goes
 			// through dynamic ==, which uses the runtime operator for the actual types, so an int
 			// and a double with the same value compare equal.

@@ -43,7 +43,7 @@ namespace CcModel
                 {
                     var refch = ch as MCtCh;
 
-                    if ((refch as IUnitMeasureIndoor).IsEnableUnit)
+                    if ((refch as IOutTempUnit).IsEnableUnit)
                     {
                         IOutTempUnit c = refch as IOutTempUnit;
                         data.Add(c);
@@ -60,7 +60,7 @@ namespace CcModel
             {
                 foreach (var ai in ahc.AiContacts.Contacts)
                 {
-                    if ((ai as IUnitMeasureIndoor).IsEnableUnit)
+                    if ((ai as IOutTempUnit).IsEnableUnit)
                     {
                         data.Add(ai as IOutTempUnit);
                     }

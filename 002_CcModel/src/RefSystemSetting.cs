@@ -237,6 +237,8 @@ namespace CcModel
         /// この冷媒系統グループ参照情報の親機
         /// </summary>
         public virtual Unit ParentUnit { get { return m_parentUnit; } }
+        /// <summary>接続種別 (モデルの冷媒系統はすべてM-NET)</summary>
+        public ConnectType ConnectType { get { return ConnectType.MNET; } }
 
         /// <summary>
         /// 親機に接続している制御対象機器（副OC、MTOS、除湿器等）

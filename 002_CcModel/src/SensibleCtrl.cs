@@ -235,7 +235,7 @@ namespace CcModel
             if (group == null) {
                 return false;
             }
-            if (group.GroupType == Group.GroupTypeList.UnitData) {
+            if (group.GroupType == Group.GroupTypeList.IC) {
                 return true;
             } else if(group.GroupType == Group.GroupTypeList.Unknown) {
                 return true;

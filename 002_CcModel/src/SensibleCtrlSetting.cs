@@ -15,6 +15,7 @@ namespace CcModel
         {
             UnitSetting = 0,
             SetAddress,
+            NoSet,
         }
         #endregion
 

@@ -97,6 +97,8 @@ namespace CcModel
             Restore,
             Alarm,
             LowTempStop,
+            External_Input_Release,
+            External_Input_Stop,
         };
         public enum ExOutputList
         {
@@ -154,7 +156,7 @@ namespace CcModel
             // A version string that cannot be converted yields 0 instead of throwing.
             get {
                 try {
-                    return Converter.NumberConverter.toNumber(this.Version);
+                    return (double)Converter.NumberConverter.toNumber(this.Version);
                 } catch {
                     return 0;
                 }

@@ -38,6 +38,12 @@ namespace CcModel
             ModelName = "";
         }
 
+        /// <summary>配賦基準冷媒系統上の機種 (室外側はOS、室内側はPAC)</summary>
+        public XmlParser.XML_Apportion.ApportionRefSystemModelValues RefModel
+        {
+            get { return this is OutdoorUnit ? XmlParser.XML_Apportion.ApportionRefSystemModelValues.OS : XmlParser.XML_Apportion.ApportionRefSystemModelValues.PAC; }
+        }
+
         /// <summary>
         /// 指定したUnitの型のインスタンスを作成する
         /// </summary>

@@ -1,11 +1,4 @@
 using CcModel.Verify;
-using CcModel.Verify.Common;
-using CcModel.Verify.ControlMenu;
-using CcModel.Verify.DeviceSettings;
-using CcModel.Verify.Features;
-using CcModel.Verify.Presets;
-using CcModel.Verify.SpecialFile;
-using CcModel.Verify.SpecialFile.Options;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -15,10 +8,6 @@ using XmlParser.XML_ControlGroup;
 using XmlParser.XML_Measure;
 using XmlParser.XML_MeasureSelf;
 using XmlParser.XML_Mnet;
-using XmlParser.XML_Nea215;
-using XmlParser.XML_UnitInfo;
-using XmlParser.XML_UnitSettings;
-using XmlParser.XML_Weekly;
 
 namespace CcModel.Verify
 {
@@ -35,7 +24,7 @@ namespace CcModel.Verify
             // (1) 冷媒系統数に過不足がないか
             foreach (var rf in m_cc.RefSystem.Settings.Where(
                     rf => !xml_ApportionRefSystemList.Any(
-                        record => record.ParentAdress == rf.ParentUnit.Address)))
+                        record => record.OcAddress == rf.ParentUnit.Address)))
             {
                 // This refrigerant system's parent address appears in no XML record. The
                 // controller side holds the address, and the XML side is empty.
@@ -43,7 +32,7 @@ namespace CcModel.Verify
             }
             // (2) 登録台数報告での対象ユニットが含まれているか
             foreach (var record in xml_ApportionRefSystemList.Where(record => !m_cc.RefSystem.Settings.Any(
-                    rf => record.ParentAdress == rf.ParentUnit.Address)).Distinct(record => record.OcAddress))
+                    rf => record.OcAddress == rf.ParentUnit.Address)).Distinct(record => record.OcAddress))
             {
                 // Reported once per OC address, even when several records share it.
                 addDiff(new DiffCode(1, 2, 2), new DiffDetails(), new DiffDetails((DiffDetails.Adr)(decimal?)record.OcAddress));
@@ -115,15 +104,15 @@ namespace CcModel.Verify
             // (1) 冷媒系統数に過不足がないか
             foreach (var rf in refSystems.Where(
                     rf => !xml_RefSystemList.Any(
-                        record => record.RfAddress == rf.ParentUnit.Address)))
+                        record => record.OcAddress == rf.ParentUnit.Address)))
             {
                 addDiff(new DiffCode(1, 2, 5), new DiffDetails((DiffDetails.Adr)(decimal?)rf.ParentUnit.Address), new DiffDetails());
             }
             // (2) 登録台数報告での対象ユニットが含まれているか
             foreach (var record in xml_RefSystemList.Where(
-                    record => Unit.IsOutdoorAddress(record.RfAddress)
-                        && !refSystems.Any(rf => record.RfAddress == rf.ParentUnit.Address))
-                    .Distinct(record => record.RfAddress))
+                    record => Unit.IsOutdoorAddress(record.OcAddress)
+                        && !refSystems.Any(rf => record.OcAddress == rf.ParentUnit.Address))
+                    .Distinct(record => record.OcAddress))
             {
                 addDiff(new DiffCode(1, 2, 6), new DiffDetails(), new DiffDetails((DiffDetails.Adr)(decimal?)record.OcAddress));
             }
@@ -131,13 +120,13 @@ namespace CcModel.Verify
             // The per-unit checks run only for systems whose parent address is also present in the
             // XML.
             foreach (var rf in refSystems.Where(
-                    rf => xml_RefSystemList.Any(record => record.RfAddress == rf.ParentUnit.Address)))
+                    rf => xml_RefSystemList.Any(record => record.OcAddress == rf.ParentUnit.Address)))
             {
                 // ・冷媒系統配下のIC数に過不足がなく、IC種別（PAC/BC/BS/HBC/SHAC/RHAC）が一致しているか
                 // ・冷媒系統配下のOC数に過不足があり、OC種別（PAC/BC/BS/HBC/SHAC/RHAC）が一致しているか
                 // ・冷媒系統配下のOC数に過不足があり、OC種別（一般/リバース）が一致しているか
                 // ・冷媒系統配下のOC数に過不足があり、OC種別（MPUかどうか/しない）が一致しているか
-                var records = xml_RefSystemList.Where(record => record.RfAddress == rf.ParentUnit.Address);
+                var records = xml_RefSystemList.Where(record => record.OcAddress == rf.ParentUnit.Address);
 
                 var rfUnitsIc = rf.Ics;
                 var rfUnitsOc = rf.SubOcs;
@@ -165,7 +154,7 @@ namespace CcModel.Verify
                 // neither list holds them. Within Any, a unit also matches whenever checkRefModel
                 // fails for it. So a record is reported only when no unit in the list has a
                 // different address while also having a matching model.
-                foreach (var record in records.Where(record => record.Model == RefSystemModelValues.PAC || record.Model == RefSystemModelValues.BC || record.Model == RefSystemModelValues.BS || record.Model == RefSystemModelValues.HBC || record.Model == RefSystemModelValues.VRF).Where(
+                foreach (var record in records.Where(record => record.Model == RefSystemModelValues.PAC || record.Model == RefSystemModelValues.BC || record.Model == RefSystemModelValues.BS || record.Model == RefSystemModelValues.HB || record.Model == RefSystemModelValues.VRF).Where(
                         record => !rfUnitsIc.Any(
                             rfUnit => record.Address == rfUnit.Address || !checkRefModel(record, rfUnit.RefModel)))
                         .Concat(records.Where(record => record.Model == RefSystemModelValues.SHAC).Where(
@@ -185,7 +174,7 @@ namespace CcModel.Verify
                 }
                 // Records of unit type OC, REVERSE or MPU must appear among the sub outdoor units
                 // by address alone. No model check is made.
-                foreach (var record in records.Where(record => record.UnitType == XmlData_RefSystemRecord.RefSystemUnitTypeValues.OC || record.UnitType == XmlData_RefSystemRecord.RefSystemUnitTypeValues.REVERSE || record.UnitType == XmlData_RefSystemRecord.RefSystemUnitTypeValues.MPU).Where(
+                foreach (var record in records.Where(record => record.Model == RefSystemModelValues.OS).Where(
                             record => !rfUnitsOc.Any(rfUnit => record.Address == rfUnit.Address)))
                 {
                     addDiff(new DiffCode(1, 2, 8), new DiffDetails(), new DiffDetails((DiffDetails.Adr)(decimal?)record.OcAddress, (DiffDetails.Adr)(decimal?)record.Address));
@@ -206,13 +195,13 @@ namespace CcModel.Verify
             {
                 case RefSystemModelValues.PAC:
                 case RefSystemModelValues.BC:
-                case RefSystemModelValues.HBC:
+                case RefSystemModelValues.HB:
                 case RefSystemModelValues.VRF:
                 case RefSystemModelValues.BS:
                     return (Unit.IsIndoorAddress(record.Address) && model == ApportionRefSystemModelValues.PAC);
 
                 case RefSystemModelValues.OTA:
-                    return (Unit.IsOutdoorAddress(record.Address) && model == ApportionRefSystemModelValues.OC);
+                    return (Unit.IsOutdoorAddress(record.Address) && model == ApportionRefSystemModelValues.OS);
 
                 case RefSystemModelValues.RHAC:
                 case RefSystemModelValues.SHEX:
@@ -235,7 +224,7 @@ namespace CcModel.Verify
             var mcpUnits = m_cc.Units.Where(mcp => mcp is MCp);
 
             // Only MC records of type P are compared with the MCp units.
-            var xmlMcListMcp = xml_McList.Where(udi => udi.Type == XmlData_McRecord.McTypeValues.P);
+            var xmlMcListMcp = xml_McList.Where(udi => udi.Model == McModelValues.MCp);
 
             foreach (var mcp in mcpUnits.Where(
                     mcp => !xmlMcListMcp.Any(
@@ -258,8 +247,8 @@ namespace CcModel.Verify
             {
                 // Either XML record may be absent. The lookups then give null for pulse and name,
                 // and the default UnitValues for the unit.
-                var xmlMeasure = xml_Measure.FirstOrDefault(udi => udi.PulseIoAddress == mcp.Address);
-                var xmlMcName = xml_McName.FirstOrDefault(udi => udi.PulseIoAddress == mcp.Address);
+                var xmlMeasure = xml_Measure.FirstOrDefault(udi => udi.Address == mcp.Address);
+                var xmlMcName = xml_McName.FirstOrDefault(udi => udi.Address == mcp.Address);
 
                 compareMCpCannels(mcp, 
                     ch => xmlMeasure?.GetPulse(ch), 

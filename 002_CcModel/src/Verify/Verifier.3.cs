@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using CcModel.Converter;
+using static CcModel.Converter;
 using XmlParser;
 using XmlParser.XML_ControlGroup;
 using XmlParser.XML_Measure;
@@ -63,7 +63,7 @@ namespace CcModel.Verify
 
             // XML records with No above the MCp device address are taken as MCt; a record equal to
             // that address is excluded.
-            var xmlMcListMct = xml_McList.Where(e => e.No > CcConst.DeviceAdr_MCp);
+            var xmlMcListMct = xml_McList.Where(e => e.Model == McModelValues.MCt);
 
             foreach (var notFoundXML in mctUnits.Where(e => !xmlMcListMct.Select(x => x.Address).Contains(e.Address)))
             {
@@ -92,27 +92,27 @@ namespace CcModel.Verify
                     var target = MCtCh.SensorType.NoUse;
 
                     // -> センサー接地タイプ
-                    if (ch.Sensor != getValueOrNull(() => xmlMeasure.GetSensor(ch.No)))
-                        this.addDiff(new DiffCode(1, 7, 3), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, ch.Sensor), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, getValueOrNull(() => xmlMeasure.GetSensor(ch.No))));
+                    if (ch.Sensor != getValueOrNull(() => MCtSensorValueConverter.toModel(xmlMeasure.GetSensor(ch.No))))
+                        this.addDiff(new DiffCode(1, 7, 3), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, ch.Sensor), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, getValueOrNull(() => MCtSensorValueConverter.toModel(xmlMeasure.GetSensor(ch.No)))));
 
                     target = ch.Sensor;
 
                     // Limits, offset, alarms and name are compared only when the sensor types
                     // agree and the channel is in use, because the values are shown with the
                     // sensor type and mean nothing under a mismatched one.
-                    if (ch.Sensor == getValueOrNull(() => xmlMeasure.GetSensor(ch.No)) && target != MCtCh.SensorType.NoUse)
+                    if (ch.Sensor == getValueOrNull(() => MCtSensorValueConverter.toModel(xmlMeasure.GetSensor(ch.No))) && target != MCtCh.SensorType.NoUse)
                     {
                         // 上下限値
-                        if (ch.BottomValue != getValueOrNull(() => xmlMeasure.GetBottom(ch.No)) || ch.TopValue != getValueOrNull(() => xmlMeasure.GetTop(ch.No)))
-                            this.addDiff(new DiffCode(1, 7, 4), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCt(ch.BottomValue, target), new DiffDetails.ValMCt(ch.TopValue, target)), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCt(getValueOrNull(() => xmlMeasure.GetBottom(ch.No)), target), new DiffDetails.ValMCt(getValueOrNull(() => xmlMeasure.GetTop(ch.No)), target)));
+                        if (ch.BottomValue != getValueOrNull(() => (decimal?)xmlMeasure.GetBottomValue(ch.No)) || ch.TopValue != getValueOrNull(() => (decimal?)xmlMeasure.GetTopValue(ch.No)))
+                            this.addDiff(new DiffCode(1, 7, 4), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCt(ch.BottomValue, target), new DiffDetails.ValMCt(ch.TopValue, target)), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCt(getValueOrNull(() => (decimal?)xmlMeasure.GetBottomValue(ch.No)), target), new DiffDetails.ValMCt(getValueOrNull(() => (decimal?)xmlMeasure.GetTopValue(ch.No)), target)));
 
                         // オフセット
-                        if ((ch.Offset ?? 0) != getValueOrNull(() => xmlMeasure.GetOffset(ch.No)))
-                            this.addDiff(new DiffCode(1, 7, 5), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCtOffset(ch.Offset ?? 0, target)), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCtOffset(getValueOrNull(() => xmlMeasure.GetOffset(ch.No)), target)));
+                        if ((ch.Offset ?? 0) != getValueOrNull(() => (decimal?)xmlMeasure.GetOffset(ch.No)))
+                            this.addDiff(new DiffCode(1, 7, 5), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCtOffset(ch.Offset ?? 0, target)), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCtOffset(getValueOrNull(() => (decimal?)xmlMeasure.GetOffset(ch.No)), target)));
 
                         // アラーム
-                        if (ch.AlarmHi != getValueOrNull(() => xmlMeasure.GetAlarmHi(ch.No)) || ch.RecovHi != getValueOrNull(() => xmlMeasure.GetRecoverHi(ch.No)) || ch.AlarmLo != getValueOrNull(() => xmlMeasure.GetAlarmLo(ch.No)) || ch.RecovLo != getValueOrNull(() => xmlMeasure.GetRecoverLo(ch.No)))
-                            this.addDiff(new DiffCode(1, 7, 6), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCt(ch.AlarmHi, target), new DiffDetails.ValMCt(ch.RecovHi, target), new DiffDetails.ValMCt(ch.AlarmLo, target), new DiffDetails.ValMCt(ch.RecovLo, target)), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCt(getValueOrNull(() => xmlMeasure.GetAlarmHi(ch.No)), target), new DiffDetails.ValMCt(getValueOrNull(() => xmlMeasure.GetRecoverHi(ch.No)), target), new DiffDetails.ValMCt(getValueOrNull(() => xmlMeasure.GetAlarmLo(ch.No)), target), new DiffDetails.ValMCt(getValueOrNull(() => xmlMeasure.GetRecoverLo(ch.No)), target)));
+                        if (ch.AlarmHi != getValueOrNull(() => (decimal?)xmlMeasure.GetAlarmHi(ch.No)) || ch.RecovHi != getValueOrNull(() => (decimal?)xmlMeasure.GetRecovHi(ch.No)) || ch.AlarmLo != getValueOrNull(() => (decimal?)xmlMeasure.GetAlarmLo(ch.No)) || ch.RecovLo != getValueOrNull(() => (decimal?)xmlMeasure.GetRecovLo(ch.No)))
+                            this.addDiff(new DiffCode(1, 7, 6), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCt(ch.AlarmHi, target), new DiffDetails.ValMCt(ch.RecovHi, target), new DiffDetails.ValMCt(ch.AlarmLo, target), new DiffDetails.ValMCt(ch.RecovLo, target)), new DiffDetails((DiffDetails.Adr)mct.Address, (DiffDetails.Ch)ch.No, new DiffDetails.ValMCt(getValueOrNull(() => (decimal?)xmlMeasure.GetAlarmHi(ch.No)), target), new DiffDetails.ValMCt(getValueOrNull(() => (decimal?)xmlMeasure.GetRecovHi(ch.No)), target), new DiffDetails.ValMCt(getValueOrNull(() => (decimal?)xmlMeasure.GetAlarmLo(ch.No)), target), new DiffDetails.ValMCt(getValueOrNull(() => (decimal?)xmlMeasure.GetRecovLo(ch.No)), target)));
 
                         // 名前
                         if (ch.Name != getValueOrNull(() => xmlMcName.GetName(ch.No)))
@@ -127,7 +127,7 @@ namespace CcModel.Verify
 
             // Missing groups are matched on Address__Logic here but on Address in the checks
             // below, so the two properties decide membership in different steps.
-            foreach (var notFoundXMLAdr in m_cc.InterlockLc.Settings.Where(e => !xml_InterlockList.Select(x => x.BaseAddress).Contains(e.InterlockOutUnit.Address__Logic)))
+            foreach (var notFoundXMLAdr in m_cc.InterlockLc.Settings.Where(e => !xml_InterlockList.Select(x => x.BaseAddress).Contains(e.InterlockOutUnit.Address)))
             {
                 // XMLに存在しないUnit
                 this.addDiff(new DiffCode(1, 3, 1), new DiffDetails((DiffDetails.Adr)notFoundXMLAdr.InterlockOutUnit.Address), new DiffDetails());
@@ -135,7 +135,7 @@ namespace CcModel.Verify
 
             // Only records of the InterlockLC area type count as groups, and Distinct reports each
             // base address once even when the XML lists several members under it.
-            foreach (var notFoundIL in xml_InterlockList.Where(e => e.GroupType == CcConst.AreaType_InterlockLC && !m_cc.InterlockLc.Settings.Select(x => x.InterlockOutUnit.Address).Contains(e.BaseAddress)).Distinct(x => x.BaseAddress))
+            foreach (var notFoundIL in xml_InterlockList.Where(e => e.Model == ILModelValues.LC && !m_cc.InterlockLc.Settings.Select(x => x.InterlockOutUnit.Address).Contains(e.BaseAddress)).Distinct(x => x.BaseAddress))
             {
                 // CC設定値に存在しないXMLデータ
                 this.addDiff(new DiffCode(1, 3, 2), new DiffDetails(), new DiffDetails((DiffDetails.Adr)notFoundIL.Address));
@@ -181,7 +181,7 @@ namespace CcModel.Verify
 
             // Blocks with no groups are skipped entirely, including the name check at the end of
             // the loop.
-            foreach (var settingBlock in m_cc.Block.Settings.Where(e=>e.Groups.Count>0 && xml_AreaGroupList.Select(x => x.Area).Contains(e.No)))
+            foreach (var settingBlock in m_cc.Block.Settings.Where(e=>e.Groups.Count()>0 && xml_AreaGroupList.Select(x => x.Area).Contains(e.No)))
             {
                 var xmlAreaGroups = xml_AreaGroupList.Where(e => e.Area == settingBlock.No);
 
@@ -198,7 +198,7 @@ namespace CcModel.Verify
                 // The area name record is matched with BaseAddress taken as the block number; when
                 // none matches, the XML name reads as null and any stored name is reported as
                 // different.
-                var record = xml_AreaList.FirstOrDefault(e => e.BaseAddress == settingBlock.No);
+                var record = xml_AreaList.FirstOrDefault(e => e.Area == settingBlock.No);
 
                 if(settingBlock.Name != getValueOrNull(()=>record.AreaName))
                 this.addDiff(new DiffCode(1, 4, 5),new DiffDetails((DiffDetails.Bno)settingBlock.No,settingBlock.Name),new DiffDetails((DiffDetails.Bno)settingBlock.No , getValueOrNull(()=>record.AreaName)));

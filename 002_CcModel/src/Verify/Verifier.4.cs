@@ -15,23 +15,23 @@ namespace CcModel.Verify
             if (!m_cc.Available_EneBlock) return;
 
             // 積算ブロック編集情報一覧をコンパリ
-            foreach (var blockNo in m_cc.EnergyBlock.Settings.Where(x => x.No == 0).Select(item => item.EneBlockNo))
+            foreach (var blockNo in m_cc.EnergyBlock.Settings.Where(x => x.EneBlockNo == 0).Select(item => item.EneBlockNo))
                 addDiff(new DiffCode(1, 5, 1), new DiffDetails((DiffDetails.Bno)blockNo), new DiffDetails());
             //  空きNO設定
             foreach (var blockNo in xml_EneAreaList.Where(x => 1 <= x.EneBlock && x.EneBlock <= 50 && x.Number == 0).Select(x => x.EneBlock).Distinct())
                 addDiff(new DiffCode(1, 5, 2), new DiffDetails(), new DiffDetails((DiffDetails.Bno)blockNo));
             //      - Block編集設定
-            foreach (var block in m_cc.EnergyBlock.Settings.Where(x => 1 <= x.No && x.No <= 50))
+            foreach (var block in m_cc.EnergyBlock.Settings.Where(x => 1 <= x.EneBlockNo && x.EneBlockNo <= 50))
             {
                 // 積算ブロック
-                foreach (var b in block.Blocks.Where(x => x.Ccbno == 0))
+                foreach (var b in block.Blocks.Where(x => x.No == 0))
                     addDiff(new DiffCode(1, 5, 3), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, (DiffDetails.CcSubNo)b.ParentCc.CcSubNo, (DiffDetails.Bno)b.No), new DiffDetails());
                 // 対象室外機
                 var xmlBlocks = xml_EneAreaList.Where(x => x.EneBlock == block.EneBlockNo);
                 foreach (var xml in xmlBlocks.Where(x => x.Number == 0))
                     addDiff(new DiffCode(1, 5, 4), new DiffDetails(), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, (DiffDetails.CcSubNo)xml.AeSubNo, (DiffDetails.Bno)xml.Number));
                 // 積算ユニット
-                foreach (var u in block.Units.Where(x => x.Unno == 0))
+                foreach (var u in block.Units.Where(x => x.Address == 0))
                     addDiff(new DiffCode(1, 5, 5), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, (DiffDetails.CcSubNo)u.ParentCc.CcSubNo, (DiffDetails.Adr)u.Address), new DiffDetails());
                 // 積算ユニット
                 var xmlUnits = xml_EneAreaList.Where(x => x.EneBlock == block.EneBlockNo);
@@ -42,7 +42,7 @@ namespace CcModel.Verify
                 var name = block.Name;
                 // A missing XML record or name becomes an empty string, so an empty model name
                 // matches a block absent from the XML, and a null model name is always reported.
-                var xmlName = getValueOrNull(() => record.EneName) ?? string.Empty;
+                var xmlName = getValueOrNull(() => record.EneBlockName) ?? string.Empty;
                 if (name != xmlName)
                     addDiff(new DiffCode(1, 5, 7), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, name), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, xmlName));
             }
@@ -90,7 +90,7 @@ namespace CcModel.Verify
                 // The day count is compared only when the model says Invalid and the XML says On,
                 // so it is checked only when the two modes already differ; in every other
                 // combination MeterWarningCount is not compared.
-                if (model == ApportionSetting.MeterWarningModeList.Invalid && xml == ApportionSetting.MeterWarningModeList.On)
+                if (model == ApportionSetting.MeterWarningModeList.Off && xml == ApportionSetting.MeterWarningModeList.On)
                 {
                     var t = m_cc.Charge.ApportionSetting.MeterWarningCount;
                     var xmlCount = getValueOrNull(() => xml_Apportion.WarnMeterCountDayNum);
@@ -131,9 +131,9 @@ namespace CcModel.Verify
                 // compared.
                 var xml = xml_OcApportionList.First(x => x.Address == oc.Address);
                 // 待機時(最大)消費電力量
-                if (parent.Charge.ApportionSetting.OcStandbyMode == ApportionSetting.OcStandbyModeList.Reference)
+                if (parent.Charge.ApportionSetting.OcStandbyMode == ApportionSetting.OcStandbyModeList.On)
                 {
-                    var model = getValueOrNull(() => oc.StageLmtPwr);
+                    var model = getValueOrNull(() => ((IUnitOutdoorCapacity)oc).OutdoorStandbyPowerConsumption);
                     // The XML value is cast to decimal so it compares against the nullable model
                     // value; a null model value therefore always differs from any XML value.
                     var xml1 = (decimal)xml.StandbyPowerConsumption;
@@ -184,23 +184,23 @@ namespace CcModel.Verify
                 var xml = xml_IcApportionList.First(x => x.Address == ic.Address);
                 // 冷房能力
                 {
-                    var model = getValueOrNull(() => ic.RatedCoolingCapacity);
+                    var model = getValueOrNull(() => ((IUnitIndoorCapacity)ic).CoolingCapacity);
                     var xml1 = (decimal)xml.CoolingCapacity;
                     if (model != xml1)
                         addDiff(new DiffCode(2, 3, 3), new DiffDetails((DiffDetails.Adr)ic.Address, (DiffDetails.ElecEnergy)model), new DiffDetails((DiffDetails.Adr)ic.Address, (DiffDetails.ElecEnergy)xml1));
                 }
                 // ファン消費電力量
-                if (parent.Charge.ApportionSetting.IcMode == ApportionSetting.IcModeList.Reference)
+                if (parent.Charge.ApportionSetting.IcMode == ApportionSetting.IcModeList.FanOn)
                 {
-                    var model = getValueOrNull(() => ic.FanLmtPwr);
+                    var model = getValueOrNull(() => ((IUnitIndoorCapacity)ic).FanPowerConsumption);
                     var xml1 = (decimal)xml.FanPowerConsumption;
                     if (model != xml1)
                         addDiff(new DiffCode(2, 3, 4), new DiffDetails((DiffDetails.Adr)ic.Address, (DiffDetails.ElecEnergy)model), new DiffDetails((DiffDetails.Adr)ic.Address, (DiffDetails.ElecEnergy)xml1));
                 }
                 // 待機時消費電力量
-                if (parent.Charge.ApportionSetting.IcStandbyMode == ApportionSetting.IcStandbyModeList.Reference)
+                if (parent.Charge.ApportionSetting.IcStandbyMode == ApportionSetting.IcStandbyModeList.On)
                 {
-                    var model = getValueOrNull(() => ic.StandbyLmtPwr);
+                    var model = getValueOrNull(() => ((IUnitIndoorCapacity)ic).IndoorStandbyPowerConsumption);
                     var xml1 = (decimal)xml.StandbyPowerConsumption;
                     if (model != xml1)
                         addDiff(new DiffCode(2, 3, 5), new DiffDetails((DiffDetails.Adr)ic.Address, (DiffDetails.ElecEnergy)model), new DiffDetails((DiffDetails.Adr)ic.Address, (DiffDetails.ElecEnergy)xml1));

@@ -1,8 +1,8 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using static XmlParser.XML_AccountMaster;
-using static XmlParser.XML_Apportion;
+using XmlParser.XML_AccountMaster;
+using XmlParser.XML_Apportion;
 
 namespace CcModel.Verify {
   public partial class Verifier {
@@ -17,7 +17,7 @@ namespace CcModel.Verify {
         // XML lists are numbered from 1 while CorePattern values start at 0, so pattern value 0
         // matches CoreTimeMasterNo 1. A pattern with no XML list is compared against an empty
         // list, so every model band is reported as added.
-        var xmlRecords = xml_YCoreTimeMasterLists.FirstOrDefault(p => p.Key.CoreTimeMasterNo == (int)pattern + 1).Value;
+        var xmlRecords = xml_YCoreTimeMasterLists.FirstOrDefault(p => p.Key.Pattern == Converter.YPatternIndexConverter.toParser(pattern)).Value;
         if (xmlRecords == null)
           xmlRecords = new List<XmlData_YCoreTimeMasterRecord>();
 
@@ -28,14 +28,14 @@ namespace CcModel.Verify {
         foreach (var c in coreSettings.Where(c => !xmlRecords.Any(r => c.StartHour == r.StartHour && c.StartMinute == r.StartMinute)))
           //追加 Add new
           addDiff( //部分負荷基準時間帯{0}は、保有していません。
-          new DiffCode(rule: 2, type: 5, code: 7),
+          new DiffCode(2, 5, 7),
           new DiffDetails(pattern, new DiffDetails.Time(c.StartHour, c.StartMinute)),
           new DiffDetails());
 
         foreach (var r in xmlRecords.Where(r => !coreSettings.Any(c => c.StartHour == r.StartHour && c.StartMinute == r.StartMinute)))
           //削除 Delete
           addDiff( //部分負荷基準時間帯{0}を、保有していません。
-          new DiffCode(rule: 2, type: 5, code: 8),
+          new DiffCode(2, 5, 8),
           new DiffDetails(),
           new DiffDetails(pattern, new DiffDetails.Time(r.StartHour, r.StartMinute)));
 
@@ -44,11 +44,11 @@ namespace CcModel.Verify {
           var model1 = c.CoreKind;
           // getValueOrNull lets a failed cast yield null, so an XML model that cannot be read
           // shows up as a mismatch instead of stopping verification.
-          var model2 = getValueOrNull(() => (CoreTimeKind)xmlCore.Model);
+          var model2 = getValueOrNull(() => Converter.CoreTimeKindConverter.toModel(xmlCore.CoreIndex));
           if (model1 != model2)
             //部分負荷基準時間帯{0}の{1}時{2}分の基準の区分は、{3}としていますが、{4}となっています。
             addDiff(
-            new DiffCode(rule: 2, type: 5, code: 9),
+            new DiffCode(2, 5, 9),
             new DiffDetails(pattern, new DiffDetails.Time(c.StartHour, c.StartMinute), model1),
             new DiffDetails(pattern, new DiffDetails.Time(c.StartHour, c.StartMinute), model2));
         }
@@ -65,7 +65,7 @@ namespace CcModel.Verify {
         //追加 Add new
         addDiff(
         //年間完全日となる月日{0}は、保有していません。
-        new DiffCode(rule: 2, type: 5, code: 10),
+        new DiffCode(2, 5, 10),
         new DiffDetails(new DiffDetails.Date(d.Year, d.Month, d.Day)),
         new DiffDetails());
 
@@ -73,7 +73,7 @@ namespace CcModel.Verify {
         //削除 Delete
         addDiff(
         //年間完全日となる月日{0}を、保有していません。
-        new DiffCode(rule: 2, type: 5, code: 11),
+        new DiffCode(2, 5, 11),
         new DiffDetails(),
         new DiffDetails(new DiffDetails.Date(r.Year, r.Month, r.Day)));
 
@@ -82,11 +82,11 @@ namespace CcModel.Verify {
         // duplicate dates, only the first one is compared.
         var xmlRecord = xml_YCoreDateList.First(r => d.Year == r.Year && d.Month == r.Month && d.Day == r.Day);
         var model1 = d.Pattern;
-        var model2 = getValueOrNull(() => (CorePattern)xmlRecord.Model);
+        var model2 = getValueOrNull(() => Converter.YPatternIndexConverter.toModel(xmlRecord.Pattern));
         if (model1 != model2)
           //年間完全日となる{0}年{1}月{2}日の部分負荷基準の区分は、{3}としていますが、{4}となっています。
           addDiff(
-          new DiffCode(rule: 2, type: 5, code: 12),
+          new DiffCode(2, 5, 12),
           new DiffDetails(new DiffDetails.Date(d.Year, d.Month, d.Day), model1),
           new DiffDetails(new DiffDetails.Date(d.Year, d.Month, d.Day), model2));
       }
@@ -119,13 +119,13 @@ namespace CcModel.Verify {
     protected void compare_PuApportionData(CC parent, IEnumerable<XmlData_PuApportionDataRecord> xml_PuApportionList) {
       foreach (var pu in puSettingTargets(m_cc).Where(i => !xml_PuApportionList.Any(r => i.Address == r.Address)))
         addDiff( //基本情報登録一覧にカウンタ用室内機アドレス{0}を登録していません。
-        new DiffCode(rule: 2, type: 2, code: 4),
+        new DiffCode(2, 2, 4),
         new DiffDetails((DiffDetails.Adr)pu.Address),
         new DiffDetails());
 
       foreach (var r in xml_PuApportionList.Where(r => !puSettingTargets(m_cc).Any(i => i.Address == r.Address)))
         addDiff( //基本情報登録一覧にカウンタ用室内機アドレス{0}を登録しています。
-        new DiffCode(rule: 2, type: 2, code: 5),
+        new DiffCode(2, 2, 5),
         new DiffDetails(),
         new DiffDetails((DiffDetails.Adr)r.Address));
 
@@ -133,12 +133,12 @@ namespace CcModel.Verify {
         var r = xml_PuApportionList.First(i => pu.Address == i.Address);
         // Standby consumption is compared only when the parent stops measurement in standby. In
         // any other mode a matched unit records no difference.
-        if (parent.Charge.ApportionSetting.OcStandbyMode == OcStandbyMode.StopMeasurement) {
+        if (parent.Charge.ApportionSetting.OcStandbyMode == ApportionSetting.OcStandbyModeList.On) {
           //「基本情報登録一覧」、「同時使用率データ」で設定しているカウンタ用室内機アドレス{0}の室内機のスタンバイ状態電力消費量は{1} kWh となっています。
-          var model1 = getValueOrNull(() => pu.StandbyPowerConsumption);
+          var model1 = getValueOrNull(() => ((IUnitOutdoorCapacity)pu).OutdoorStandbyPowerConsumption);
           var model2 = (decimal)r.StandbyPowerConsumption;
           if (model1 != model2)
-            addDiff(new DiffCode(rule: 2, type: 2, code: 6),
+            addDiff(new DiffCode(2, 2, 6),
             new DiffDetails((DiffDetails.Adr)pu.Address, (DiffDetails.ElecEnergy)model1),
             new DiffDetails((DiffDetails.Adr)pu.Address, (DiffDetails.ElecEnergy)model2));
         }

@@ -1,4 +1,4 @@
-using Converter;
+using static CcModel.Converter;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -71,7 +71,7 @@ namespace CcModel.Verify
             this.m_xml_WCoreTimeMasterLists = this.removeError(recordsEx, (l) => {
                 this.check(l.Season);
                 this.check(l.WIndex);
-            }, (r) => {
+            }, (XmlData_WCoreTimeMasterRecord r) => {
                 this.check(r.Index);
                 this.check(r.StartHour);
                 this.check(r.StartMinute);
@@ -91,7 +91,7 @@ namespace CcModel.Verify
             // Same two-level filter as the weekly list, with Pattern checked on the list header.
             this.m_xml_YCoreTimeMasterLists = this.removeError(recordsEx, (l) => {
                 this.check(l.Pattern);
-            }, (r) => {
+            }, (XmlData_YCoreTimeMasterRecord r) => {
                 this.check(r.Index);
                 this.check(r.StartHour);
                 this.check(r.StartMinute);
@@ -266,8 +266,8 @@ namespace CcModel.Verify
             foreach (var g in this.m_cc.Group.Settings.Where(g => xml_MnetGroupList.Any(r => g.GroupNo == r.Group)))
             {
                 // グループの情報を取得
-                var dcRecords = xml_MnetGroupList.Where(r => r.Group == g.GroupNo).Where(r => r.Individual == 1);
-                var unitRecords = xml_MnetGroupList.Where(r => r.Group == g.GroupNo).Where(r => r.Individual != 1);
+                var dcRecords = xml_MnetGroupList.Where(r => r.Group == g.GroupNo).Where(r => r.Model == GroupModelValues.DC);
+                var unitRecords = xml_MnetGroupList.Where(r => r.Group == g.GroupNo).Where(r => r.Model != GroupModelValues.DC);
 
                 if (g is DcGroup)
                 {
@@ -330,7 +330,7 @@ namespace CcModel.Verify
                 // FirstOrDefault gives null when the XML has no name row for the group; reading
                 // Name then throws, and getValueOrNull turns that into null, so a missing row is
                 // compared as a null name instead of stopping the check.
-                string valueText = this.getValueOrNull(() => xml_MnetGroupRecord.Name);
+                string valueText = this.getValueOrNull(() => xml_MnetGroupRecord.GroupNameWeb);
                 if (g.GroupName != valueText)
                 {
                     this.addDiff(new DiffCode(1, 1, 8), new DiffDetails((DiffDetails.Gno)g.GroupNo, g.GroupName), new DiffDetails((DiffDetails.Gno)g.GroupNo, valueText));
@@ -339,7 +339,7 @@ namespace CcModel.Verify
                 var xml_ViewInfoRecord = xml_ViewInfoList.FirstOrDefault(r => r.Group == g.GroupNo);
                 // Same null handling as the name: a missing view-info row gives a null image,
                 // which differs from any set icon and is then reported.
-                var imageValue = this.getValueOrNull(() => xml_ViewInfoRecord.Image);
+                var imageValue = this.getValueOrNull(() => xml_ViewInfoRecord.Icon);
                 if (g.Icon != imageValue)
                 {
                     this.addDiff(new DiffCode(1, 1, 9), new DiffDetails((DiffDetails.Gno)g.GroupNo, g.Icon), new DiffDetails((DiffDetails.Gno)g.GroupNo, imageValue));
@@ -354,13 +354,13 @@ namespace CcModel.Verify
                 
                 // The cast and read are wrapped so a missing DDC row becomes null instead of
                 // throwing; given the Any filter on the loop, the row should normally be present.
-                var opValue = this.getValueOrNull(() => (DcGroup.DcOperationType)xml_DdcInfoRecord.OperationType);
+                var opValue = this.getValueOrNull(() => DcOperationSwConverter.toModel(xml_DdcInfoRecord.OperationSW));
                 if (g.OperationType != opValue)
                 {
                     this.addDiff(new DiffCode(1, 1, 10), new DiffDetails((DiffDetails.Gno)g.GroupNo, g.OperationType), new DiffDetails((DiffDetails.Gno)g.GroupNo, opValue));
                 }
 
-                var viewValue = this.getValueOrNull(() => (DcGroup.DcViewType)xml_DdcInfoRecord.ViewType);
+                var viewValue = this.getValueOrNull(() => DcViewSwConverter.toModel(xml_DdcInfoRecord.ViewSW));
                 if (g.ViewType != viewValue)
                 {
                     this.addDiff(new DiffCode(1, 1, 11), new DiffDetails((DiffDetails.Gno)g.GroupNo, g.ViewType), new DiffDetails((DiffDetails.Gno)g.GroupNo, viewValue));

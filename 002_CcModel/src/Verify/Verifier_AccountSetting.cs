@@ -20,7 +20,7 @@ namespace CcModel.Verify
             var target = m_cc.IsSubCcOfUseApportion ? ((SubCC)m_cc).ParentCc : m_cc;
             
             //　締日
-            var account = target.Charge.AccountDayKind == AccountDayKind.Normal ? 0 : target.Charge.AccountDay;
+            var account = target.Charge.AccountDayKind == AccountKind.EndOfMonth ? 0 : target.Charge.AccountDay;
             // With AccountDayKind.Normal the stored day counts as 0, whatever AccountDay holds. A
             // missing XML day becomes null, so it never equals the stored value and is always
             // reported.
@@ -89,17 +89,17 @@ namespace CcModel.Verify
                 return s.StartHour == x.StartHour && s.StartMinute == x.StartMinute;
             };
 
-            // Normal maps to the normal-period settings and WCoreSeasonValues.Normal. Any other
+            // Normal maps to the normal-period settings and WCoreSeasonValues.NormalPeriod. Any other
             // season value maps to the seasonal ones.
             foreach (DiffDetails.CoreWeekSeason season in Enum.GetValues(typeof(DiffDetails.CoreWeekSeason)))
             {
                 var week = season == DiffDetails.CoreWeekSeason.Normal ? m_cc.Charge.CoreSetting.WeekSetting.NormalCoreTimeSetting : m_cc.Charge.CoreSetting.WeekSetting.SeasonalCoreTimeSetting;
-                var seasonXml = season == DiffDetails.CoreWeekSeason.Normal ? WCoreSeasonValues.Normal : WCoreSeasonValues.Seasonal;
+                var seasonXml = season == DiffDetails.CoreWeekSeason.Normal ? WCoreSeasonValues.NormalPeriod : WCoreSeasonValues.SeasonalPeriod;
 
                 foreach (CoreWeekday weekday in Enum.GetValues(typeof(CoreWeekday)))
                 {
                     var coreSettings = week[weekday].Settings;
-                    var xmlRecords = xml_WCoreTimeMasterLists.FirstOrDefault(km => km.Key.Season == seasonXml && km.Key.CoreWeekday == weekday).Value;
+                    var xmlRecords = xml_WCoreTimeMasterLists.FirstOrDefault(km => km.Key.Season == seasonXml && Converter.WCoreWIndexConverter.toModel(km.Key.WIndex) == weekday).Value;
                     // A season and weekday that is absent from the XML is treated as having no
                     // records, so every stored slot with a kind set is reported with a null XML
                     // kind.
@@ -128,7 +128,7 @@ namespace CcModel.Verify
                         // then yields null, and the kind is reported as differing.
                         var xmlCore = xmlRecords.FirstOrDefault(x => sameTime(s, x));
                         var ck = s.CoreKind;
-                        var xck = getValueOrNull(() => xmlCore.CoreKind);
+                        var xck = getValueOrNull(() => Converter.CoreTimeKindConverter.toModel(xmlCore.CoreIndex));
                         if (ck != xck)
                         {
                             addDiff(new DiffCode(2, 5, 6),

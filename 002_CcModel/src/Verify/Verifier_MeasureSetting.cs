@@ -19,7 +19,7 @@ namespace CcModel.Verify
             // from the plan, so no diffs are recorded in those cases.
             if (!m_cc.UseApportion) return;
 
-            if (m_cc.Charge.ApportionSetting.MeterConnection != ApportionSetting_MeterConnection.UsePlanning) return;
+            if (m_cc.Charge.ApportionSetting.MeterConnection != ApportionSetting.MeterConnectionList.Use) return;
 
             // A record belongs to a meter channel only when the controller sub number, the meter
             // address and the channel number all match.
@@ -83,7 +83,7 @@ namespace CcModel.Verify
         {
             if (!m_cc.UseApportion) return;
 
-            if (m_cc.Charge.ApportionSetting.MeterConnection != ApportionSetting_MeterConnection.UsePlanning) return;
+            if (m_cc.Charge.ApportionSetting.MeterConnection != ApportionSetting.MeterConnectionList.Use) return;
 
             Func<MCpCh, XmlData_MeterIcConnectionRecord, bool> sameWhm = (wch, im) =>
             {
@@ -136,7 +136,7 @@ namespace CcModel.Verify
         {
             if (!m_cc.UseApportion) return;
 
-            if (m_cc.Charge.ApportionSetting.MeterConnection != ApportionSetting_MeterConnection.UsePlanning) return;
+            if (m_cc.Charge.ApportionSetting.MeterConnection != ApportionSetting.MeterConnectionList.Use) return;
 
             Func<MCpCh, XmlData_MeterPuConnectionRecord, bool> sameWhm = (wch, pm) =>
             {

@@ -6,5 +6,7 @@ namespace XmlParser.XML_AccountSync
         /// Only one value is defined.
         /// </summary>
         CORETIME,
+        // 002 (model) names without wire text in this table: never written to or read from a controller
+        DoNothing,
     }
 }

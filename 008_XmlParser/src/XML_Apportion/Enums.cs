@@ -9,6 +9,11 @@ namespace XmlParser.XML_Apportion
         AIC, // サブ室内機	
         OS,	 // 室外機	
         PU,	 // PUMY	
+        // 002 (model) names without wire text in this table: never written to or read from a controller
+        FU,
+        PAC,
+        PI,
+        RHAC,
     }
 
     public enum MeterConnectionValues

@@ -34,6 +34,8 @@ namespace XmlParser.XML_ControlGroup
     public enum ModelIDValues
     {
         MNET,    // MNETアドレス
+        // 002 (model) names without wire text in this table: never written to or read from a controller
+        IdealI,
     }
 
     public enum ILModelValues
@@ -80,6 +82,26 @@ namespace XmlParser.XML_ControlGroup
         Unknown,// 不明
         None,   // 無し
         NoUse,  // 未使用
+        // 002 (model) names without wire text in this table: never written to or read from a controller
+        Rc2,
+        Rc3,
+        Rc4,
+        Sc1,
+        Sc2,
+        Sc3,
+        Sc4,
+        Sc5,
+        Sc6,
+        Sc7,
+        AALM,
+        AK,
+        AW,
+        BuGet,
+        BuEGet,
+        IcEOA,
+        IcFile,
+        SF,
+        WebBu,
     }
     public enum GroupSubModelValues
     {
@@ -89,6 +111,8 @@ namespace XmlParser.XML_ControlGroup
         HH,     // DC GROUP-HH
         EOA,    // DC GROUP-EOA
         None,   // 無し
+        // 002 (model) names without wire text in this table: never written to or read from a controller
+        SC,
     }
 
 }

@@ -19,5 +19,9 @@ namespace XmlParser.XML_GuiData
         SHOW_BOTH_ALW = 4,
         
         SHOW_BOTH_DRV = 5,
+        // 002 (model) names without wire text in this table: never written to or read from a controller
+        DualTmp,
+        DualTmp_With_Addres,
+        RemoteCtrl,
     }
 }

@@ -36,5 +36,19 @@ namespace XmlParser.XML_Mnet
         IU = 13,
         
         TU = 14,
+        // 002 (model) names without wire text in this table: never written to or read from a controller
+        BCM,
+        BCP,
+        FD,
+        FH,
+        FML,
+        FSL,
+        HEX,
+        OTA,
+        PAC,
+        RHAC,
+        SHAC,
+        SHEX,
+        VRF,
     }
 }

@@ -18,5 +18,10 @@ namespace XmlParser.XML_SystemData
         SHOW_BOTH_ALW = 4,
         
         SHOW_BOTH_DRV = 5,
+        // 002 (model) names without wire text in this table: never written to or read from a controller
+        DualTmp,
+        DualTmp_With_Addres,
+        RemoteCtrl,
+        RemoteCtrl_SetTemp,
     }
 }

@@ -1,0 +1,27 @@
+// Sub-namespaces of XmlParser that the model names as XML_X.Type
+global using XML_AE50SystemData = XmlParser.XML_AE50SystemData;
+global using XML_AHC = XmlParser.XML_AHC;
+global using XML_Account = XmlParser.XML_Account;
+global using XML_AccountMaster = XmlParser.XML_AccountMaster;
+global using XML_AccountSync = XmlParser.XML_AccountSync;
+global using XML_AdvancedWeb = XmlParser.XML_AdvancedWeb;
+global using XML_Alarm = XmlParser.XML_Alarm;
+global using XML_Apportion = XmlParser.XML_Apportion;
+global using XML_AutoChangeover = XmlParser.XML_AutoChangeover;
+global using XML_ControlGroup = XmlParser.XML_ControlGroup;
+global using XML_EneBlock = XmlParser.XML_EneBlock;
+global using XML_EnergyManagement = XmlParser.XML_EnergyManagement;
+global using XML_FunctionControl = XmlParser.XML_FunctionControl;
+global using XML_GeneralEquipment = XmlParser.XML_GeneralEquipment;
+global using XML_GuiData = XmlParser.XML_GuiData;
+global using XML_ISTool = XmlParser.XML_ISTool;
+global using XML_InterlockControl = XmlParser.XML_InterlockControl;
+global using XML_MailRouter = XmlParser.XML_MailRouter;
+global using XML_Measure = XmlParser.XML_Measure;
+global using XML_MeasureSelf = XmlParser.XML_MeasureSelf;
+global using XML_Mnet = XmlParser.XML_Mnet;
+global using XML_ScheduleControl = XmlParser.XML_ScheduleControl;
+global using XML_SensibleControl = XmlParser.XML_SensibleControl;
+global using XML_SystemData = XmlParser.XML_SystemData;
+global using XML_Unit = XmlParser.XML_Unit;
+global using XML_UserAuth = XmlParser.XML_UserAuth;

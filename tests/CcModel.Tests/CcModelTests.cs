@@ -1,0 +1,109 @@
+using System.Linq;
+using CcModel;
+using Xunit;
+
+namespace CcModel.Tests
+{
+    public class CcModelTests
+    {
+        /// <summary>主CC(M-NET無し)と子CCを1つずつ、子CCに室内機2台の群1つ</summary>
+        static CcData site()
+        {
+            var data = new CcData(CountryList.JA);
+            var main = data.AddParentCC(CcKind.AE200_NotuseMnet, 1);
+            main.SystemData.Name = "Main";
+            main.SystemData.IPAddress = "127.0.0.2";
+            var sub = data.AddSubCC(1, 1);
+            sub.SystemData.Name = "Sub";
+            sub.SystemData.IPAddress = "127.0.0.3";
+            sub.Group.AddUnit(1, "Hall", 2, new[] { sub.Units.Add(typeof(IC), 1), sub.Units.Add(typeof(IC), 2) }.ToList());
+            return data;
+        }
+
+        static string groupsXml(string name, params int[] adrs)
+        {
+            return "<?xml version=\"1.0\" encoding=\"UTF-8\"?><Packet><Command>getResponse</Command><DatabaseManager><ControlGroup><MnetGroupList>"
+                + string.Concat(adrs.Select(a => "<MnetGroupRecord Group=\"1\" Model=\"IC\" Address=\"" + a + "\" />"))
+                + "</MnetGroupList><ViewInfoList><ViewInfoRecord Group=\"1\" Icon=\"2\" /></ViewInfoList><MnetList><MnetRecord Group=\"1\" GroupNameWeb=\"" + name + "\" /></MnetList></ControlGroup></DatabaseManager></Packet>";
+        }
+
+        [Fact]
+        public void SettingFileRebuildsSameSettings()
+        {
+            var org = site();
+            var files = org.CCs.ToDictionary(c => c.ID.ToString(), c => c.CreateAllSettingXmlString());
+            Assert.All(files.Values, x => Assert.True(CC.CheckISToolVersion(x)));
+
+            var rebuilt = new CcData(CountryList.JA);
+            var main = rebuilt.AddParentCC(CcKind.AE200_UseMnet, 1);
+            var sub = rebuilt.AddSubCC(1, 1);
+            Assert.True(main.ConstructCommonSettingFromXml(files[main.ID.ToString()]));
+            Assert.True(sub.ConstructCommonSettingFromXml(files[sub.ID.ToString()]));
+            main.ConstructAE200SettingFromXml(files[main.ID.ToString()]);
+
+            Assert.Equal(CcKind.AE200_NotuseMnet, main.Kind);
+            Assert.Equal("127.0.0.3", sub.SystemData.IPAddress);
+            Assert.Equal("Hall", sub.Group.Get(1).GroupName);
+            foreach (var cc in rebuilt.CCs)
+                Assert.Equal(files[cc.ID.ToString()], cc.CreateAllSettingXmlString());
+            Assert.False(CC.CheckISToolVersion(files[sub.ID.ToString()].Replace("ISToolVersion=\"1.9\"", "ISToolVersion=\"9.9\"")));
+        }
+
+        [Fact]
+        public void GetRequestAndItsReply()
+        {
+            var sub = site().FindCC(1, 1);
+            var get = sub.CreateGetXml_MnetGroupList();
+            Assert.Contains("getRequest", get);
+            Assert.Contains("<MnetGroupList", get);
+            Assert.Null(site().FindCC(1).CreateGetXml_MnetGroupList());
+
+            sub.LoadXml_MnetGroupList(groupsXml("Office", 5, 6, 7));
+            Assert.Equal(new[] { 5, 6, 7 }, sub.Group.GetUnitGroup(1).Units.Select(u => u.Address).ToArray());
+            Assert.NotNull(sub.RecvXml.MnetGroupList.Value);
+        }
+
+        [Fact]
+        public void SettingDiffMarksOnlyChangedList()
+        {
+            var sub = site().FindCC(1, 1);
+            var controller = site().FindCC(1, 1);
+            // The controller holds what was sent to it.
+            controller.LoadXml_SystemData(controller.CreateSetXml_SystemData());
+            controller.LoadXml_MnetGroupList(controller.CreateSetXml_MnetGroupList());
+            controller.LoadXml_ScheduleControl(controller.CreateSetXml_SeasonType());
+
+            sub.UpdateDifferentXmlFlag(controller);
+            Assert.True(sub.Diff.MnetGroupList.Same);
+            Assert.True(sub.Diff.SystemData.Same);
+
+            sub.Group.AddUnit(1, sub.Units.Add(typeof(IC), 3));
+            sub.SystemData.Name = "Changed";
+            sub.UpdateDifferentXmlFlag(controller);
+            Assert.False(sub.Diff.MnetGroupList.Same);
+            Assert.False(sub.Diff.SystemData.Same);
+            Assert.True(sub.Diff.SeasonType.Same);
+            Assert.NotNull(sub.CreateSetXml_MnetGroupList());
+            Assert.Null(sub.CreateSetXml_SeasonType());
+        }
+
+        [Fact]
+        public void VerifierReportsDifferenceOnlyWhenTheyDisagree()
+        {
+            var sub = site().FindCC(1, 1);
+            sub.Verifier.Initialize();
+            sub.Verifier.LoadXml_MnetGroupList(groupsXml("Hall", 1, 2));
+            sub.Verifier.LoadXml_MnetList(groupsXml("Hall", 1, 2));
+            sub.Verifier.LoadXml_ViewInfoList(groupsXml("Hall", 1, 2));
+            sub.Verifier.CompareGroup();
+            Assert.Equal(0, sub.Verifier.DiffResult.InnerDataTable.Rows.Count);
+
+            sub.Verifier.Initialize();
+            sub.Verifier.LoadXml_MnetGroupList(groupsXml("Hall", 1, 2, 9));
+            sub.Verifier.LoadXml_MnetList(groupsXml("Office", 1, 2, 9));
+            sub.Verifier.LoadXml_ViewInfoList(groupsXml("Office", 1, 2, 9));
+            sub.Verifier.CompareGroup();
+            Assert.True(sub.Verifier.DiffResult.InnerDataTable.Rows.Count > 0);
+        }
+    }
+}
