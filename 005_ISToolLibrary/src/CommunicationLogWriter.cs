@@ -10,7 +10,7 @@ namespace ISToolLibrary
     internal static class CommunicationLogWriter
     {
         private static LogLevel m_level;
-        private static LogManager m_logMng;
+        private static Framework.Log.LogManager m_logMng;
 
         /// <summary>
         /// ログ出力先
@@ -37,9 +37,9 @@ namespace ISToolLibrary
         {
             // This is a separate manager with its own level, independent of
             // FunctionLogWriter.Level, though it writes into the same default folder.
-            m_logMng = new LogManager(LogOutLevel.Debug);
+            m_logMng = new Framework.Log.LogManager(LogOutLevel.Debug);
             m_logMng.Encryption = true;
-            OutputPath = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ISTool\\LOG");
+            OutputPath = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ISTool", "LOG");
         }
 
         /// <summary>
@@ -61,7 +61,7 @@ namespace ISToolLibrary
         /// <param name="args">可変引数</param>
         internal static void Std(IPAddress ipAddr, string logStr, params object[] args)
         {
-            write(LogOutLevel.Warn, ipAddr, logStr, args);
+            write(LogOutLevel.Standard, ipAddr, logStr, args);
         }
 
         /// <summary>

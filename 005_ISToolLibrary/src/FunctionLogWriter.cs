@@ -15,18 +15,18 @@ namespace ISToolLibrary
         /// <returns>LogOutLevelの値</returns>
         public static LogOutLevel toLogManagerLevel(this LogLevel value)
         {
-            // None maps to Assert. Any value other than None, Debug and Error falls back to Warn,
-            // the same level Std writes with.
+            // Any value other than None, Debug and Error falls back to Standard, the same level Std
+            // writes with.
             switch (value)
             {
                 case LogLevel.None:
-                    return LogOutLevel.Assert;
+                    return LogOutLevel.None;
                 case LogLevel.Debug:
                     return LogOutLevel.Debug;
                 case LogLevel.Error:
                     return LogOutLevel.Error;
                 default:
-                    return LogOutLevel.Warn;
+                    return LogOutLevel.Standard;
             }
         }
     }
@@ -37,7 +37,7 @@ namespace ISToolLibrary
     internal static class FunctionLogWriter
     {
         private static LogLevel m_level;
-        private static LogManager m_logMng;
+        private static Framework.Log.LogManager m_logMng;
 
         /// <summary>
         /// ログ出力先
@@ -66,11 +66,11 @@ namespace ISToolLibrary
         {
             // Debug is the manager's level until Level is first assigned. Until then the getter
             // returns default(LogLevel), which need not match.
-            m_logMng = new LogManager(LogOutLevel.Debug);
+            m_logMng = new Framework.Log.LogManager(LogOutLevel.Debug);
             m_logMng.Encryption = true;
             // OutputPath is read on every write, so changing it moves all later entries. The
             // communication log uses the same default folder.
-            OutputPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ISTool\\LOG");
+            OutputPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ISTool", "LOG");
         }
 
         /// <summary>
@@ -90,7 +90,7 @@ namespace ISToolLibrary
         /// <param name="args">可変引数</param>
         internal static void Std(string logStr, params object[] args)
         {
-            write(LogOutLevel.Warn, logStr, args);
+            write(LogOutLevel.Standard, logStr, args);
         }
 
         /// <summary>

@@ -149,8 +149,9 @@ namespace ISToolLibrary.Communication
         ~XmlQueManager()
         {
             // This only logs. It runs on the finalizer thread, and not while ScCommManager still
-            // holds the instance.
-            CommunicationLogWriter.Dbg(RemoteIpAddress, "[XmlQueManager] is deleted.");
+            // holds the instance. Not at process exit: no log thread can start then (Mono).
+            if (!Environment.HasShutdownStarted)
+                CommunicationLogWriter.Dbg(RemoteIpAddress, "[XmlQueManager] is deleted.");
         }
 
         /// <summary>
@@ -332,7 +333,7 @@ namespace ISToolLibrary.Communication
         /// <returns>ccommのxml種別</returns>
         private CcCommunication.XmlKind getXmlKind(XmlKind kind)
         {
-            // Kinds not listed here are sent as Enquiry.
+            // Kinds not listed here are sent as Common.
             switch (kind)
             {
                 case XmlKind.Account:
@@ -340,7 +341,7 @@ namespace ISToolLibrary.Communication
                 case XmlKind.AdvancedWeb:
                     return CcCommunication.XmlKind.AdvancedWeb;
                 default:
-                    return CcCommunication.XmlKind.Enquiry;
+                    return CcCommunication.XmlKind.Common;
             }
         }
 

@@ -134,17 +134,17 @@ namespace ISToolLibrary.Function
                 switch (m_cc.UserAuth.GetAuthResult((string)userData))
                 {
                     case UserAuth.AuthResult.Standard:
-                        this.AuthResult = AuthResult.Standard;
+                        this.AuthResult = AuthResult.OK_Maintenance;
                         break;
                     case UserAuth.AuthResult.Administrator:
-                        this.AuthResult = AuthResult.Admin;
+                        this.AuthResult = AuthResult.OK_Administrator;
                         break;
                     case UserAuth.AuthResult.NoAuthority:
-                        this.AuthResult = AuthResult.NoAuthority;
+                        this.AuthResult = AuthResult.OK_PublicUser;
                         break;
                     case UserAuth.AuthResult.AuthError:
                     default:
-                        this.AuthResult = AuthResult.AuthError;
+                        this.AuthResult = AuthResult.NG;
                         break;
                 }
 

@@ -292,16 +292,16 @@ namespace ISToolLibrary.Function
                 if (!this.m_cc.CheckModel_IsAE200(xml))
                 {
                     //AE-200ではない
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffModel_AE200;
+                    this.CheckResult = GUI.Interfaces.CheckResult.ModelError;
                 }
                 else if (!this.m_cc.CheckModel_Country(xml))
                 {
                     // 画面で選択した国違い
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffModel_Region;
+                    this.CheckResult = GUI.Interfaces.CheckResult.ModelCountryError;
                 }
                 else if (!this.m_cc.CheckCcVersionFromXml(xml))
                 {
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffModel_Version;
+                    this.CheckResult = GUI.Interfaces.CheckResult.CcVersionError;
                 }
                 else
                 {
@@ -346,7 +346,7 @@ namespace ISToolLibrary.Function
                 if (!CC.CheckISToolVersion(xml))
                 {
                     // 異常あり
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffISToolVersion;
+                    this.CheckResult = GUI.Interfaces.CheckResult.IsToolVersionError;
                     // The version is below what this function needs, so the remaining steps are
                     // skipped.
                     this.ChangeState(stmState.Completed);
@@ -378,7 +378,7 @@ namespace ISToolLibrary.Function
                 if (!this.m_cc.CheckAE50SystemData(xml))
                 {
                     // 画面で最初に選択した組合せと違う
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffModel;
+                    this.CheckResult = GUI.Interfaces.CheckResult.ConstructionError;
                     // The connected sub-units do not match the combination chosen on screen.
                     this.ChangeState(stmState.Completed);
                     this.OnCompleted?.Invoke(this, null);
@@ -406,9 +406,9 @@ namespace ISToolLibrary.Function
                 if (!this.m_cc.CheckUseMnetApportion(xml))
                 {
                     // 用途割合が「家電(個別接続)」ではない
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffApportion;
+                    this.CheckResult = GUI.Interfaces.CheckResult.CcKindError;
                     // Any usage share other than the one the check accepts stops the process here
-                    // with Alert_DiffApportion.
+                    // with CcKindError.
                     this.ChangeState(stmState.Completed);
                     this.OnCompleted?.Invoke(this, null);
                     return;

@@ -385,16 +385,16 @@ namespace ISToolLibrary.Function
                 if (!this.m_cc.CheckModel_IsAE200(xml))
                 {
                     //AE-200ではない
-                    CheckResult = GUI.Interfaces.CheckResult.Alert_DiffModel_AE200;
+                    CheckResult = GUI.Interfaces.CheckResult.ModelError;
                 }
                 else if (!this.m_cc.CheckModel_Country(xml))
                 {
                     // 画面で選択した国違い
-                    CheckResult = GUI.Interfaces.CheckResult.Alert_DiffModel_Region;
+                    CheckResult = GUI.Interfaces.CheckResult.ModelCountryError;
                 }
                 else if (!this.m_cc.CheckCcVersionFromXml(xml))
                 {
-                    CheckResult = GUI.Interfaces.CheckResult.Alert_DiffModel_Version;
+                    CheckResult = GUI.Interfaces.CheckResult.CcVersionError;
                 }
                 else
                 {
@@ -439,7 +439,7 @@ namespace ISToolLibrary.Function
                 if (!CC.CheckISToolVersion(xml))
                 {
                     // 異常あり
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffISToolVersion;
+                    this.CheckResult = GUI.Interfaces.CheckResult.IsToolVersionError;
                     // The version is too old for this function, so the address and group checks
                     // are not run.
                     this.ChangeState(stmState.Completed);
@@ -467,7 +467,7 @@ namespace ISToolLibrary.Function
                 if (!this.m_cc.CheckAE50SystemData(xml))
                 {
                     // 画面で最初に選択した組合せと違う
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffModel;
+                    this.CheckResult = GUI.Interfaces.CheckResult.ConstructionError;
                     // The connected sub-units do not match the combination chosen on screen.
                     this.ChangeState(stmState.Completed);
                     this.OnCompleted?.Invoke(this, null);
@@ -495,7 +495,7 @@ namespace ISToolLibrary.Function
                 if (!this.m_cc.CheckUseMnetApportion(xml))
                 {
                     // 用途割合が「家電(個別接続)」ではない
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_DiffApportion;
+                    this.CheckResult = GUI.Interfaces.CheckResult.CcKindError;
                     // The usage share is wrong, so the address checks are skipped.
                     this.ChangeState(stmState.Completed);
                     this.OnCompleted?.Invoke(this, null);
@@ -527,7 +527,7 @@ namespace ISToolLibrary.Function
                 if (!this.m_cc.CheckCEAddress(xml, out errorAddress))
                 {
                     // CEアドレス異常がある場合は終わり
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_IncorrectAddress_CE;
+                    this.CheckResult = GUI.Interfaces.CheckResult.CEAddressError;
                     // 異常アドレス保持
                     this.CeErrorAddress = errorAddress;
                     // A CE failure ends the process, so the CHM checks do not run and their lists
@@ -538,12 +538,12 @@ namespace ISToolLibrary.Function
                 }
 
                 // 欧州仕様の場合はCHM確認を行う
-                if (this.m_cc.Country == CountryList.Europe)
+                if (this.m_cc.Country == CountryList.EU_RU)
                 {
                     if (!this.m_cc.CheckCHMAddress(xml, out errorAddress))
                     {
                         // CHMインデックス異常がある場合は終わり
-                        this.CheckResult = GUI.Interfaces.CheckResult.Alert_IncorrectAddress_CHM;
+                        this.CheckResult = GUI.Interfaces.CheckResult.CHMAddressError;
                         // 異常アドレス保持
                         this.ChmErrorAddress = errorAddress;
                         // A CHM address failure ends the process before the group list is
@@ -584,7 +584,7 @@ namespace ISToolLibrary.Function
                 if(!this.m_cc.CheckCHMGroup(xml, out errorGroup))
                 {
                     // CHMグループ異常がある場合は終わり
-                    this.CheckResult = GUI.Interfaces.CheckResult.Alert_IncorrectGroup_CHM;
+                    this.CheckResult = GUI.Interfaces.CheckResult.CHMGroupError;
                     // 異常アドレス保持
                     this.ChmErrorGroup = errorGroup;
                     // Both branches end in Completed and raise OnCompleted, so the caller is

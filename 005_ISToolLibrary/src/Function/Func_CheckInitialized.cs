@@ -182,7 +182,7 @@ namespace ISToolLibrary.Function
                     // The stopwatch only runs while replies show a connection; any other status
                     // resets it, so success needs an unbroken run of connected replies lasting at
                     // least MnetStatus_NormalCheckSpan_ms.
-                    case CC.MnetStatusList.SCConnection:
+                    case CC.MnetStatusList.Normal:
                         //ステータス正常の場合、確認した時間を累積して指定時間以上が過ぎた場合は正常としcompleted
                         this.m_mnetNormalCounter.Start();
                         // The first connected reply starts the stopwatch near zero, so success

@@ -61,15 +61,15 @@ namespace ISToolLibrary.Function
             private FloorImageManager m_floorImage;
 
             /// <summary>
-            /// Only the web group image type maps to the web-group kind, and every other image type
+            /// Only the web image type maps to the web kind, and every other image type
             /// is fetched as an LCD image.
             /// </summary>
             private FloorImageKind _toFloorImageKind(FloorImageUtility.FloorImageType imageType)
             {
                 switch (imageType)
                 {
-                    case FloorImageUtility.FloorImageType.WebGroupImage:
-                        return FloorImageKind.WebGroup;
+                    case FloorImageUtility.FloorImageType.AdvancedWeb:
+                        return FloorImageKind.AdvancedWeb;
 
                     default:
                         return FloorImageKind.LCD;
@@ -172,7 +172,7 @@ namespace ISToolLibrary.Function
                 m_comm = new FloorImageComm(
                     ip,
                     data.Port,
-                    FloorCommKind.Monitor,
+                    FloorCommKind.Download,
                     Properties.Settings.Default.SendTimeout_ms,
                     new CommLogWriter(ip)
                     );

@@ -174,7 +174,7 @@ namespace ISToolLibrary.Function
 
                 // A CenterC controller takes this request as Common data, while every other kind
                 // takes it as Account data.
-                if (m_cc.Kind == CcModel.CcKind.CenterC)
+                if (m_cc.Kind == CcModel.CcKind.AE200_NotuseMnet)
                 {
                     m_functions.Enqueue(() =>
                     {

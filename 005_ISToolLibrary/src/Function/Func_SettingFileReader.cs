@@ -4,7 +4,6 @@ using System.ComponentModel;
 using System.IO;
 using System.Threading;
 using CcModel;
-using ISTool.Functions;
 using ISTool.GUI.Interfaces;
 using ISToolLibrary.FileIO;
 
@@ -60,7 +59,7 @@ namespace ISToolLibrary.Function
             {
                 FunctionLogWriter.Err(e.ToString());
                 var ex = new ExtendedFuctionResultException(e);
-                OnCompleted(this, new FunctionCompletedEventArgs(FunctionResult.Error, ex));
+                OnCompleted(this, new FunctionCompletedEventArgs(FunctionResult.NG, ex));
                 return;
             }
 
@@ -71,7 +70,7 @@ namespace ISToolLibrary.Function
                 if (!CC.CheckISToolVersion(d.Data))
                 {
                     var ex = new ExtendedFuctionResultException(ExtendedFuctionResult.VersionError, null);
-                    OnCompleted(this, new FunctionCompletedEventArgs(FunctionResult.Error, ex));
+                    OnCompleted(this, new FunctionCompletedEventArgs(FunctionResult.NG, ex));
                     return;
                 }
             }
@@ -175,7 +174,7 @@ namespace ISToolLibrary.Function
             if (no.CcSubNo == CcID.AESUBNO_NOUSE)
             {
                 //親局AE
-                cc = model.AddParentCC(CcKind.AE200, no.CcNo);
+                cc = model.AddParentCC(CcKind.AE200_UseMnet, no.CcNo);
             }
             else
             {

@@ -1,7 +1,6 @@
 using System.ComponentModel;
 using System.IO;
 using CcModel;
-using ISTool.Functions;
 using ISTool.GUI.Interfaces;
 using ISToolLibrary.FileIO;
 
@@ -62,7 +61,7 @@ namespace ISToolLibrary.Function
             {
                 FunctionLogWriter.Err(e.ToString());
                 // Unlike the reader, the raw exception is passed on without wrapping.
-                OnCompleted(this, new FunctionCompletedEventArgs(FunctionResult.Error, e));
+                OnCompleted(this, new FunctionCompletedEventArgs(FunctionResult.NG, e));
                 return;
             }
 

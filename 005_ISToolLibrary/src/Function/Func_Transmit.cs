@@ -479,7 +479,7 @@ namespace ISToolLibrary.Function
                         m_cc.SetCHM_MnetList((string)userData, m_groupCHM);
                         // Adds every group read from the controller into the local group model
                         // before the set messages below are built.
-                        foreach(var data in m_groupCHM.Settings)
+                        foreach(var data in m_groupCHM.UnitGroupSettings)
                         {
                             m_cc.Group.AddUnit(data.GroupNo, data.GroupName, data.Icon, data.Units.ToList());
                         }

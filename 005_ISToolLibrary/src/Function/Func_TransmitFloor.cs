@@ -73,7 +73,7 @@ namespace ISToolLibrary.Function
                 stmTable = createStmTable();
 
                 var ipAddr = data.IpAddress;
-                m_comm = new FloorImageComm(ipAddr, data.Port, FloorCommKind.Transmit, Settings.Default.SendTimeout_ms, new CommLogWriter(ipAddr));
+                m_comm = new FloorImageComm(ipAddr, data.Port, FloorCommKind.Upload, Settings.Default.SendTimeout_ms, new CommLogWriter(ipAddr));
                 m_comm.OnReceiveFloorImageDataResponse += m_comm_OnReceiveFloorImageDataResponse;
                 m_comm.OnCommError += m_comm_OnCommError;
                 m_comm.OnCommAborted += m_comm_OnCommAborted;
@@ -165,12 +165,12 @@ namespace ISToolLibrary.Function
                 // all floors in the file list are sent.
                 if (m_cc.DiffLcdFloors != null) 
                 {
-                    m_floorImage.SpecifySendFloor(FloorImageUtility.FloorImageType.Lcd, m_cc.DiffLcdFloors);
+                    m_floorImage.SpecifySendFloor(FloorImageUtility.FloorImageType.LCD, m_cc.DiffLcdFloors);
                 }
 
                 if (m_cc.DiffWebFloors != null)
                 {
-                    m_floorImage.SpecifySendFloor(FloorImageUtility.FloorImageType.Web, m_cc.DiffWebFloors);
+                    m_floorImage.SpecifySendFloor(FloorImageUtility.FloorImageType.AdvancedWeb, m_cc.DiffWebFloors);
                 }
 
                 SendNextData(false);
@@ -284,7 +284,7 @@ namespace ISToolLibrary.Function
                 switch (comm.Result)
                 {
                     case TransmitFloorManager.CommFunctionResult.OK: result = CommResult.OK; break;
-                    case TransmitFloorManager.CommFunctionResult.CommError: result = CommResult.Error; break;
+                    case TransmitFloorManager.CommFunctionResult.CommError: result = CommResult.CommError; break;
                     case TransmitFloorManager.CommFunctionResult.Aborted: result = CommResult.Aborted; break;
                 }
 

@@ -1,8 +1,6 @@
 using System;
 using System.Collections.Generic;
 using CcModel;
-using CcModel.FunctionList;
-using ISToolLibrary.Command;
 
 namespace ISToolLibrary.Function
 {
@@ -12,7 +10,7 @@ namespace ISToolLibrary.Function
         /// Runs one request at a time: each queued action sends one request, and each reply handler
         /// dequeues the next one.
         /// </summary>
-        private class TransmitRegistPINXmlManager : Command.stmBase, Command.IXmlManager
+        private class TransmitRegistPINXmlManager : stmBase, IXmlManager
         {
             private CC m_cc;
             private int m_functionMax = 0;
@@ -39,7 +37,7 @@ namespace ISToolLibrary.Function
             }
 
             private Queue<Action> m_functions = new Queue<Action>();
-            public event Command.SendRequestEventHandler OnSendNextXml = (c, e) => { return; };
+            public event SendRequestEventHandler OnSendNextXml = (c, e) => { return; };
             public event CompletedEventHandler OnCompleted = (c, e) => { return; };
 
             public TransmitRegistPINXmlManager(CC data)

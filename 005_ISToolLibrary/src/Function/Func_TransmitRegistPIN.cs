@@ -1,7 +1,5 @@
 using System.Collections.Generic;
 using CcModel;
-using CcModel.FunctionList;
-using ISToolLibrary.Command;
 
 namespace ISToolLibrary.Function
 {

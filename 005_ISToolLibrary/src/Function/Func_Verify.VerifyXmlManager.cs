@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using CcModel;
-using ISToolLibrary.Command;
 
 
 namespace ISToolLibrary.Function
@@ -12,7 +11,7 @@ namespace ISToolLibrary.Function
         /// Reads each list from the controller in a fixed order, one request per reply, and then
         /// runs the verifier on what it loaded.
         /// </summary>
-        private class VerifyXmlManager : Command.stmBase, Command.IXmlManager
+        private class VerifyXmlManager : stmBase, IXmlManager
         {
             private CC m_cc;
             private int m_functionMax = 0;
@@ -41,7 +40,7 @@ namespace ISToolLibrary.Function
             }
 
             private Queue<Action> m_functions = new Queue<Action>();
-            public event Command.SendRequestEventHandler OnSendNextXml = (c, e) => { return; };
+            public event SendRequestEventHandler OnSendNextXml = (c, e) => { return; };
             public event CompletedEventHandler OnCompleted = (c, e) => { return; };
 
             public VerifyXmlManager(CC data)

@@ -1,5 +1,4 @@
 using CcModel;
-using ISToolLibrary.Command;
 
 namespace ISToolLibrary.Function
 {

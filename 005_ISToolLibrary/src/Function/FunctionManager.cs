@@ -62,7 +62,7 @@ namespace ISToolLibrary.Function
             IFunction func_ = null;
             switch (func)
             {
-                case Functions.CheckForMonitor:
+                case Functions.MonitorCheck:
                     func_ = new Func_CheckForMonitor();
                     break;
                 case Functions.Monitor:
@@ -83,7 +83,7 @@ namespace ISToolLibrary.Function
                 case Functions.MonitorRegistPIN:
                     func_ = new Func_MonitorRegistPIN();
                     break;
-                case Functions.CheckForTransmit:
+                case Functions.TransmitCheck:
                     func_ = new Func_CheckForTransmit();
                     break;
                 case Functions.Transmit:
@@ -107,16 +107,16 @@ namespace ISToolLibrary.Function
                 case Functions.GetMCtValue:
                     func_ = new Func_GetMCtValue();
                     break;
-                case Functions.Authentication:
+                case Functions.Authenticate:
                     func_ = new Func_Authentication();
                     break;
-                case Functions.SettingFileReader:
+                case Functions.LoadSettingFile:
                     func_ = new Func_SettingFileReader();
                     break;
-                case Functions.SettingFileWriter:
+                case Functions.SaveSettingFile:
                     func_ = new Func_SettingFileWriter();
                     break;
-                case Functions.GetNetWork:
+                case Functions.GetNetwork:
                     func_ = new Func_GetNetWork();
                     break;
                 case Functions.SetNetwork:

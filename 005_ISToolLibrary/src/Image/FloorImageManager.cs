@@ -2,7 +2,7 @@ using System.Collections.Generic;
 using System.Linq;
 using System.IO;
 using CcModel;
-using CcModel.FloorImageUtility;
+using static CcModel.FloorImageUtility;
 
 namespace ISToolLibrary.Image
 {
@@ -125,12 +125,12 @@ namespace ISToolLibrary.Image
             // come before web ones, so GetNextFile returns them first.
             for (int i = 1; i <= lcdFloorNum; i++)
             {
-                FloorImageInfo info = new FloorImageInfo(FloorImageType.Lcd, i, "gif");
+                FloorImageInfo info = new FloorImageInfo(FloorImageType.LCD, i, "gif");
                 m_fileList.Add(info);
             }
             for (int i = 1; i <= webFloorNum; i++)
             {
-                FloorImageInfo info = new FloorImageInfo(FloorImageType.Web, i, "gif");
+                FloorImageInfo info = new FloorImageInfo(FloorImageType.AdvancedWeb, i, "gif");
                 m_fileList.Add(info);
             }
         }
@@ -172,16 +172,16 @@ namespace ISToolLibrary.Image
                 // a default, the caller's value is left unchanged.
                 if (floorImagePath != null)
                 {
-                    bool isEthernet = retVal.ImageType == FloorImageType.Web ? true : false;
+                    bool isEthernet = retVal.ImageType == FloorImageType.AdvancedWeb ? true : false;
                     // The last argument is false here and true in SaveTmpFloorImage, which names
                     // its result a temporary path.
                     string imagePath = FloorImageUtility.GetFloorImagePath(m_ccId.CcNo, m_ccId.CcSubNo, retVal.FileName, false);
                     ImageValidationResult imgResult = FloorImageUtility.IsValidImage(imagePath, isEthernet, retVal.ImageType);
-                    if (imgResult == ImageValidationResult.Valid)
+                    if (imgResult == ImageValidationResult.OK)
                     {
                         floorImagePath = imagePath;
                     }
-                    else if (imgResult == ImageValidationResult.Available &&
+                    else if (imgResult == ImageValidationResult.FileNotExist &&
                         FloorImageUtility.CreateDefaultFloorImageFile(imagePath, retVal.ImageType))
                     {
                         floorImagePath = imagePath;
@@ -199,12 +199,12 @@ namespace ISToolLibrary.Image
         /// <returns>保存に成功したかどうか</returns>
         public bool SaveTmpFloorImage(FloorImageInfo info, byte[] imageData)
         {
-            bool isEthernet = info.ImageType == FloorImageType.Web ? true : false;
+            bool isEthernet = info.ImageType == FloorImageType.AdvancedWeb ? true : false;
             string tmpImagePath = FloorImageUtility.GetFloorImagePath(m_ccId.CcNo, m_ccId.CcSubNo, info.FileName, true);
             bool isSaved = FloorImageUtility.SaveFloorImage(tmpImagePath, imageData);
             // An invalid file is deleted so it is not left behind. A delete failure is ignored,
             // since the result is false either way.
-            if (isSaved == true && FloorImageUtility.IsValidImage(tmpImagePath, isEthernet, info.ImageType) != ImageValidationResult.Valid)
+            if (isSaved == true && FloorImageUtility.IsValidImage(tmpImagePath, isEthernet, info.ImageType) != ImageValidationResult.OK)
             {
                 try
                 {
