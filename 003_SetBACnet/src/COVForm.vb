@@ -191,7 +191,7 @@ Public Class COVForm
             multiSort.Clear()
         End If
 
-        Dim arrCOV() As String = {"", ""}
+        Dim arrCOV() As String = {""}
         COVDataGridView.Rows.Clear()
         For Each COVEntry As COVList In mCOVList
             arrCOV(0) = COVEntry.COVNo

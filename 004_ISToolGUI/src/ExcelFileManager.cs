@@ -113,13 +113,13 @@ namespace ISTool.GUI
             { HorizontalAlignment.Center, Excel.Constants.xlCenter },
             { HorizontalAlignment.Right, Excel.Constants.xlRight },
         };
-        private Excel.Application m_App = null;
+        private dynamic m_App = null;
 
-        private Excel.Workbooks m_Workbooks = null;
+        private dynamic m_Workbooks = null;
 
-        private Excel.Workbook m_Workbook = null;
+        private dynamic m_Workbook = null;
 
-        private Excel.Workbook CurrentWorkbook
+        private dynamic CurrentWorkbook
         {
             get { return m_Workbook; }
         }
@@ -141,9 +141,7 @@ namespace ISTool.GUI
             {
                 // Any failure while creating the instance is swallowed and leaves m_App null,
                 // which callers detect through Initialized.
-                Guid guid = new Guid("00024500-0000-0000-C000-000000000046");
-                Type type = Marshal.GetTypeFromCLSID(guid);
-                m_App = (Excel.Application)Activator.CreateInstance(type);
+                m_App = Microsoft.VisualBasic.Interaction.CreateObject("Excel.Application");
 
                 // Excel をバックグラウンドで動かすためのセットアップ
                 m_App.Visible = false;
@@ -188,7 +186,7 @@ namespace ISTool.GUI
         /// </summary>
         private void Release(object obj)
         {
-            if (obj != null)
+            if (obj != null && Marshal.IsComObject(obj))
             {
                 Marshal.ReleaseComObject(obj);
                 obj = null;
@@ -236,7 +234,10 @@ namespace ISTool.GUI
 
         public static bool IsExcelInstalled()
         {
-            return (Type.GetTypeFromProgID("Excel.Application") != null);
+            using (var manager = new ExcelFileManager())
+            {
+                return manager.Initialized;
+            }
         }
 
         public static bool WriteExcelFile(DataView outputView, string filepath)

@@ -20,7 +20,7 @@ namespace ISTool.GUI.Controller {
 
             // Only sub-controllers whose parent is an account controller are checked; parent
             // controllers themselves are skipped.
-            foreach (SubCC cc in model.CCs.Where(cc => (cc is SubCC) && ((SubCC)cc).ParentCc.Kind == CcKind.Account)) {
+            foreach (SubCC cc in model.CCs.Where(cc => (cc is SubCC) && ((SubCC)cc).ParentCc.Kind == CcKind.AE200_Account)) {
                 var errUnits = new SortedSet<Unit>();
                 ParentCC accountCc = cc.ParentCc;
 
@@ -37,7 +37,7 @@ namespace ISTool.GUI.Controller {
                     bool checkFan = (refSys != null || groupType == Group.GroupTypeList.StandAlone);
                     // Standby power is checked only when the account's standby mode is
                     // UnCoolingOnlyUnit, and then under the same unit condition as fan power.
-                    bool checkSb = (accountCc.Charge.ApportionSetting.IcStandbyMode == ApportionSetting.IcStandbyModeList.UnCoolingOnlyUnit
+                    bool checkSb = (accountCc.Charge.ApportionSetting.IcStandbyMode == ApportionSetting.IcStandbyModeList.On
                         && (refSys != null || groupType == Group.GroupTypeList.StandAlone));
 
                     // A unit is listed once if any one required value is exactly zero; && binds
@@ -64,7 +64,7 @@ namespace ISTool.GUI.Controller {
             var nullUnits = new SortedDictionary<CcID_form, SortedSet<Unit>>();
 
             // Same controller filter as the indoor check, so both results have the same keys.
-            foreach (SubCC cc in model.CCs.Where(cc => (cc is SubCC) && (cc as SubCC).ParentCc.Kind == CcKind.Account)) {
+            foreach (SubCC cc in model.CCs.Where(cc => (cc is SubCC) && (cc as SubCC).ParentCc.Kind == CcKind.AE200_Account)) {
                 var errUnits = new SortedSet<Unit>();
                 ParentCC accountCc = cc.ParentCc;
 
@@ -72,7 +72,7 @@ namespace ISTool.GUI.Controller {
                     // A zero outdoor standby value counts as missing only in
                     // UnCountingInStandbyMode.
                     if (   odu.OutdoorStandbyPowerConsumption == 0m
-                        && accountCc.Charge.ApportionSetting.OcStandbyMode == ApportionSetting.OcStandbyModeList.UnCountingInStandbyMode)
+                        && accountCc.Charge.ApportionSetting.OcStandbyMode == ApportionSetting.OcStandbyModeList.On)
                         errUnits.Add((Unit)odu);
                 }
 
@@ -92,8 +92,8 @@ namespace ISTool.GUI.Controller {
 
             // Accounts whose meters are not on sub-controllers, or whose system controllers have
             // no WHM channel, get no entry at all, unlike the capacity checks.
-            foreach (ParentCC accountCc in model.CCs.Where(cc => cc.Kind == CcKind.Account).OfType<ParentCC>()) {
-                if (accountCc.Charge.ApportionSetting.MeterConnection != ApportionSetting.MeterConnectionList.OnSubCC
+            foreach (ParentCC accountCc in model.CCs.Where(cc => cc.Kind == CcKind.AE200_Account).OfType<ParentCC>()) {
+                if (accountCc.Charge.ApportionSetting.MeterConnection != ApportionSetting.MeterConnectionList.Use
                     || !existWhmMCpInSystemCcs(accountCc))
                     continue;
 
@@ -119,7 +119,7 @@ namespace ISTool.GUI.Controller {
             return accountCc.SystemCCs
                 .Any(cc => cc.AllMCps.Any(mcp => 
                     mcp.Channels.OfType<MCpCh>().Any(ch => 
-                            ch.Unit == MCpCh.UnitType.WHM)));
+                            ch.Unit == MCpCh.UnitType.kWh)));
         }
 
         /// <summary>

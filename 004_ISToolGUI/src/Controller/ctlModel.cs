@@ -52,7 +52,7 @@ namespace ISTool.GUI.Controller
         public static CcData CreateCcModel()
         {
             // Countries other than JA and NA fall back to ETC.
-            var country = CountryList.ETC;
+            var country = CountryList.OTHER;
             switch (AppSettings.CountrySetting) {
                 case AppSettings.Country.JA:
                     country = CountryList.JA;
@@ -61,7 +61,7 @@ namespace ISTool.GUI.Controller
                     country = CountryList.NA;
                     break;
                 default:
-                    country = CountryList.ETC;
+                    country = CountryList.OTHER;
                     break;
             }
             return new CcData(country);

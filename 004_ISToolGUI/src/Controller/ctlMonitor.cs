@@ -1,5 +1,4 @@
 using CcModel;
-using CommonUtility;
 using ISTool.GUI.Forms;
 using ISTool.GUI.Forms.Auth;
 using ISTool.GUI.Interfaces;
@@ -10,7 +9,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Text;
 using System.Windows.Forms;
-using static ISTool.GUI.Forms.Auth.dlgAuthInput;
 
 namespace ISTool.GUI.Controller
 {

@@ -286,7 +286,7 @@ namespace ISTool.GUI.Controller
                         // m_tbl_LicenseID, so every enum value needs an entry there.
                         var license = cc.FunctionList.GetLisenceInfo(toModel_LicenseID(licenseID));
                         if (license != null
-                            && license.RegistResult == CcModel.FunctionList.RegistResultList.UnBatable)
+                            && license.RegistResult == CcModel.FunctionList.RegistResultList.RegistErr)
                         {
                             // toString_LicenseName indexes the mark table for the current country
                             // and throws KeyNotFoundException if the licence is not listed there.
@@ -327,26 +327,26 @@ namespace ISTool.GUI.Controller
         /// </summary>
         private static Dictionary<CcModel.FunctionList.LicenseIndexList, FormData.RegistLicenseData.LicenseIDList> m_tbl_LicenseID = new Dictionary<CcModel.FunctionList.LicenseIndexList, FormData.RegistLicenseData.LicenseIDList>()
         {
-            { CcModel.FunctionList.LicenseIndexList.ChekerID, FormData.RegistLicenseData.LicenseIDList.Account },
-            { CcModel.FunctionList.LicenseIndexList.EnergyControl, FormData.RegistLicenseData.LicenseIDList.SaveEnergyControl },
-            { CcModel.FunctionList.LicenseIndexList.EnergyControlOption, FormData.RegistLicenseData.LicenseIDList.SaveEnergyControl_Peakcut },
+            { CcModel.FunctionList.LicenseIndexList.Account, FormData.RegistLicenseData.LicenseIDList.Account },
+            { CcModel.FunctionList.LicenseIndexList.SaveEnergyControl, FormData.RegistLicenseData.LicenseIDList.SaveEnergyControl },
+            { CcModel.FunctionList.LicenseIndexList.SaveEnergyControl_Peakcut, FormData.RegistLicenseData.LicenseIDList.SaveEnergyControl_Peakcut },
             { CcModel.FunctionList.LicenseIndexList.IndividualBrowser, FormData.RegistLicenseData.LicenseIDList.IndividualBrowser },
-            { CcModel.FunctionList.LicenseIndexList.ErrorHistoryServiceMode, FormData.RegistLicenseData.LicenseIDList.Maintenance_Simple },
-            { CcModel.FunctionList.LicenseIndexList.ErrorHistory, FormData.RegistLicenseData.LicenseIDList.Maintenance_Full },
-            { CcModel.FunctionList.LicenseIndexList.PLCGeneralContact, FormData.RegistLicenseData.LicenseIDList.GeneralContactPLC },
-            { CcModel.FunctionList.LicenseIndexList.LegacyLicensePack, FormData.RegistLicenseData.LicenseIDList.LicensePack_Energy },
+            { CcModel.FunctionList.LicenseIndexList.Maintenance_Simple, FormData.RegistLicenseData.LicenseIDList.Maintenance_Simple },
+            { CcModel.FunctionList.LicenseIndexList.Maintenance_Full, FormData.RegistLicenseData.LicenseIDList.Maintenance_Full },
+            { CcModel.FunctionList.LicenseIndexList.GeneralContactPLC, FormData.RegistLicenseData.LicenseIDList.GeneralContactPLC },
+            { CcModel.FunctionList.LicenseIndexList.LicensePack_Energy, FormData.RegistLicenseData.LicenseIDList.LicensePack_Energy },
             { CcModel.FunctionList.LicenseIndexList.InterLockControl, FormData.RegistLicenseData.LicenseIDList.InterLockControl },
-            { CcModel.FunctionList.LicenseIndexList.Econtrol, FormData.RegistLicenseData.LicenseIDList.EControl },
+            { CcModel.FunctionList.LicenseIndexList.EControl, FormData.RegistLicenseData.LicenseIDList.EControl },
             { CcModel.FunctionList.LicenseIndexList.SuperUser, FormData.RegistLicenseData.LicenseIDList.SuperUser },
             { CcModel.FunctionList.LicenseIndexList.OutdoorDriveMonitor, FormData.RegistLicenseData.LicenseIDList.OutdoorDriveMonitor },
-            { CcModel.FunctionList.LicenseIndexList.ErrorHistoryTransmitUpdateTime, FormData.RegistLicenseData.LicenseIDList.MaintenanceMonitor},
-            { CcModel.FunctionList.LicenseIndexList.RemoteMaintenance, FormData.RegistLicenseData.LicenseIDList.LicensePack_RMI },
+            { CcModel.FunctionList.LicenseIndexList.MaintenanceMonitor, FormData.RegistLicenseData.LicenseIDList.MaintenanceMonitor},
+            { CcModel.FunctionList.LicenseIndexList.LicensePack_RMI, FormData.RegistLicenseData.LicenseIDList.LicensePack_RMI },
             { CcModel.FunctionList.LicenseIndexList.ColdMeltouch, FormData.RegistLicenseData.LicenseIDList.ColdMeltouch },
             { CcModel.FunctionList.LicenseIndexList.HighSensibleHeatControl, FormData.RegistLicenseData.LicenseIDList.HighSensibleHeatControl },
             { CcModel.FunctionList.LicenseIndexList.BACnet, FormData.RegistLicenseData.LicenseIDList.BACnet },
-            { CcModel.FunctionList.LicenseIndexList.WebConnect_Browser, FormData.RegistLicenseData.LicenseIDList.NewWebBrowser },
+            { CcModel.FunctionList.LicenseIndexList.NewWebBrowser, FormData.RegistLicenseData.LicenseIDList.NewWebBrowser },
             { CcModel.FunctionList.LicenseIndexList.DTRConnect, FormData.RegistLicenseData.LicenseIDList.DTRConnect },
-            { CcModel.FunctionList.LicenseIndexList.ImprovementSaveEnergy, FormData.RegistLicenseData.LicenseIDList.HeatPumpWaterHeater },
+            { CcModel.FunctionList.LicenseIndexList.HeatPumpWaterHeater, FormData.RegistLicenseData.LicenseIDList.HeatPumpWaterHeater },
             { CcModel.FunctionList.LicenseIndexList.BrainCooler, FormData.RegistLicenseData.LicenseIDList.BrainCooler }
         };
 
@@ -656,7 +656,7 @@ namespace ISTool.GUI.Controller
             {
                 // A successful registration in this session takes precedence over the status read
                 // from the unit. A null value or an unhandled status gives an empty string.
-                if (value.RegistResult == CcModel.FunctionList.RegistResultList.Success)
+                if (value.RegistResult == CcModel.FunctionList.RegistResultList.RegistSuccess)
                 {
                     result = ISTool.GUI.Resources.StringResource.Resources_Etc.LicenseState_RegistComplete;
                 }
@@ -664,7 +664,7 @@ namespace ISTool.GUI.Controller
                 {
                     switch (value.Status)
                     {
-                        case CcModel.FunctionList.LicenseStatusList.Unlock:
+                        case CcModel.FunctionList.LicenseStatusList.Enable:
                             if (value.IsUnLimited)
                             {
                                 result = ISTool.GUI.Resources.StringResource.Resources_Etc.LicenseState_Enable_UnLimited;
@@ -676,10 +676,10 @@ namespace ISTool.GUI.Controller
                                 result = string.Format(ISTool.GUI.Resources.StringResource.Resources_Etc.LicenseState_Enable_Limited, value.Limit.ToString());
                             }
                             break;
-                        case CcModel.FunctionList.LicenseStatusList.Lock:
+                        case CcModel.FunctionList.LicenseStatusList.Disable:
                             result = ISTool.GUI.Resources.StringResource.Resources_Etc.LicenseState_Disable;
                             break;
-                        case CcModel.FunctionList.LicenseStatusList.ValidTrial:
+                        case CcModel.FunctionList.LicenseStatusList.Trial:
                             if (value.IsUnLimited)
                             {
                                 result = ISTool.GUI.Resources.StringResource.Resources_Etc.LicenseState_Trial_UnLimited;
@@ -689,7 +689,7 @@ namespace ISTool.GUI.Controller
                                 result = string.Format(ISTool.GUI.Resources.StringResource.Resources_Etc.LicenseState_Trial_Limited, value.Limit.ToString());
                             }
                             break;
-                        case CcModel.FunctionList.LicenseStatusList.Standby:
+                        case CcModel.FunctionList.LicenseStatusList.Reserved:
                             // result is still empty here, so += behaves the same as a plain
                             // assignment.
                             result += string.Format(ISTool.GUI.Resources.StringResource.Resources_Etc.LicenseState_Reserved, value.Limit.ToString());

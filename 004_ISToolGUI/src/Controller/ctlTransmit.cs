@@ -1,7 +1,6 @@
 using CcModel;
 using ISTool.GUI.Forms;
 using ISTool.GUI.Forms.Auth;
-using ISTool.GUI.Forms.Progress;
 using ISTool.GUI.Forms.SendTarget;
 using ISTool.GUI.Interfaces;
 using ISTool.GUI.Utility;
@@ -610,7 +609,7 @@ namespace ISTool.GUI.Controller {
 			CcData monitoredModel;
 			var ctlMon = new ctlMonitor(m_model, m_parent);
 			FunctionMonitorResult monResult = ctlMon.DoMonitor(out monitoredModel);
-			if (monResult != FunctionMonitorResult.MonitorOK) {
+			if (monResult != FunctionMonitorResult.OK) {
 				//キャンセル
 				if (monResult == FunctionMonitorResult.MonitorFailed) {
 					ctlMon.ShowMonitorErrorMessage();

@@ -4,10 +4,7 @@ namespace ISTool.GUI.Controller
   using System.Reflection;
 
   using CcModel;
-  using CcModel.BaseClass;
   using CcModel.Verify;
-  using CcModel.Verify.Converter;
-  using CcModel.Verify.Debug;
   using GUI.Resources.StringResource;
 
   public static class ctlVerify_StringConverter
@@ -292,9 +289,9 @@ namespace ISTool.GUI.Controller
       {
         case CcModel.DcGroup.DcOperationType.Batch:
           return Resources_Verify.Val_Grp_OperationSW_Batch;
-        case CcModel.DcGroup.DcOperationType.Group:
+        case CcModel.DcGroup.DcOperationType.GroupOnly:
           return Resources_Verify.Val_Grp_OperationSW_Group;
-        case CcModel.DcGroup.DcOperationType.Prohibit:
+        case CcModel.DcGroup.DcOperationType.Prohibited:
           return Resources_Verify.Val_Grp_OperationSW_Prohibit;
         default:
           return Resources_Verify.Val_Unknown;
@@ -306,9 +303,9 @@ namespace ISTool.GUI.Controller
     {
       switch (val)
       {
-        case CcModel.DcGroup.DcViewType.Output:
+        case CcModel.DcGroup.DcViewType.MonitorOuput:
           return Resources_Verify.Val_Grp_ViewSW_Output;
-        case CcModel.DcGroup.DcViewType.Input:
+        case CcModel.DcGroup.DcViewType.MonitorInput:
           return Resources_Verify.Val_Grp_ViewSW_Input;
         default:
           return Resources_Verify.Val_Unknown;
@@ -333,11 +330,11 @@ namespace ISTool.GUI.Controller
     {
       switch (val)
       {
-        case CcModel.MCpCh.UnitType.Kwh:
+        case CcModel.MCpCh.UnitType.kWh:
           return Resources_Verify.Val_MCp_Unit_Kwh;
-        case CcModel.MCpCh.UnitType.M3:
+        case CcModel.MCpCh.UnitType.m3:
           return Resources_Verify.Val_MCp_Unit_M3;
-        case CcModel.MCpCh.UnitType.Mj:
+        case CcModel.MCpCh.UnitType.mJ:
           return Resources_Verify.Val_MCp_Unit_Mj;
         case CcModel.MCpCh.UnitType.None:
           return Resources_Verify.Val_MCp_Unit_None;
@@ -355,7 +352,7 @@ namespace ISTool.GUI.Controller
           return Resources_Verify.Val_MCt_SensorType_Temp;
         case CcModel.MCtCh.SensorType.Humid:
           return Resources_Verify.Val_MCt_SensorType_Humid;
-        case CcModel.MCtCh.SensorType.NotUsed:
+        case CcModel.MCtCh.SensorType.NoUse:
           return Resources_Verify.Val_MCt_SensorType_Nouse;
         default:
           return Resources_Verify.Val_Unknown;
@@ -507,15 +504,15 @@ namespace ISTool.GUI.Controller
     {
       switch (val)
       {
-        case CcModel.CoreTimeKind.Time1:
+        case CcModel.CoreTimeKind.Kind1:
           return Resources_Verify.Val_Chg_CoreTime_1;
-        case CcModel.CoreTimeKind.Time2:
+        case CcModel.CoreTimeKind.Kind2:
           return Resources_Verify.Val_Chg_CoreTime_2;
-        case CcModel.CoreTimeKind.Time3:
+        case CcModel.CoreTimeKind.Kind3:
           return Resources_Verify.Val_Chg_CoreTime_3;
-        case CcModel.CoreTimeKind.Time4:
+        case CcModel.CoreTimeKind.Kind4:
           return Resources_Verify.Val_Chg_CoreTime_4;
-        case CcModel.CoreTimeKind.Time5:
+        case CcModel.CoreTimeKind.Kind5:
           return Resources_Verify.Val_Chg_CoreTime_5;
         default:
           return Resources_Verify.Val_Unknown;

@@ -1,6 +1,5 @@
 using ISTool.GUI.Resources.StringResource;
 using ISTool.GUI.Forms;
-using ISTool.GUI.Others;
 using System;
 using System.Linq;
 using System.Data;

@@ -1,6 +1,5 @@
 using ISTool.GUI.Resources.StringResource;
 using ISTool.GUI.Forms;
-using ISTool.GUI.Others;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -39,7 +38,7 @@ namespace ISTool.GUI.Data
 
             //フォルダのパス設定
             string modelDataFileName = Resources_Etc.Indoor_CsvFileDir;
-            if (AppSettings.CountrySetting == AppSettings.CountrySettings.Japan)
+            if (AppSettings.CountrySetting == AppSettings.Country.JA)
             {
                 modelDataFileName += Resources_Etc.Indoor_ModelData_FileName_JA;
             }

@@ -1,6 +1,5 @@
 using ISTool.GUI.Resources.StringResource;
 using ISTool.GUI.Forms;
-using ISTool.GUI.Others;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -34,7 +33,7 @@ namespace ISTool.GUI.Data
 
             //フォルダのパス設定
             string modelTypeFileName = Resources_Etc.Indoor_CsvFileDir;
-            if (AppSettings.CountrySetting == AppSettings.CountrySettings.Japan)
+            if (AppSettings.CountrySetting == AppSettings.Country.JA)
             {
                 modelTypeFileName += Resources_Etc.Indoor_ModelType_FileName_JA;
             }

@@ -1,4 +1,3 @@
-using ISTool.GUI.ResEnum;
 using System;
 using System.Collections.Generic;
 using System.Linq;

@@ -236,7 +236,7 @@ namespace ISTool.GUI.FormData
             }
             else
             {
-                return FloorImageUtility.FloorImageType.Web;
+                return FloorImageUtility.FloorImageType.AdvancedWeb;
             }
         }
 
@@ -440,17 +440,17 @@ namespace ISTool.GUI.FormData
             }
             else
             {
-                result = FloorImageUtility.IsValidImage(imageFile, true, FloorImageUtility.FloorImageType.Web);
+                result = FloorImageUtility.IsValidImage(imageFile, true, FloorImageUtility.FloorImageType.AdvancedWeb);
                 sizeX = LAYOUT_WIDTH;
                 sizeY = LAYOUT_HEIGHT;
             }
 
             switch (result)
             {
-                case FloorImageUtility.ImageValidationResult.ERR_INVALID_IMAGE:  // ファイルがビットマップではない
+                case FloorImageUtility.ImageValidationResult.FormatError:  // ファイルがビットマップではない
                     msg = Resources_Msg.Msg_Floorsetting_Err_Format;        // 画像ファイルの内容に問題があります
                     return false;
-                case FloorImageUtility.ImageValidationResult.ERR_OVER_SIZE:      // ファイルの横幅・縦幅が設定範囲を越えている
+                case FloorImageUtility.ImageValidationResult.SizeOverError:      // ファイルの横幅・縦幅が設定範囲を越えている
                     if (dataKind == DataKindList.LCDFloor)
                     {
                         msg = string.Format(Resources_Msg.Msg_Floorsetting_Err_OverSize_LCD, MAX_SIZE_X, MAX_SIZE_Y);
@@ -463,10 +463,10 @@ namespace ISTool.GUI.FormData
                             MAX_SIZE_X, MAX_SIZE_Y);
                     }
                     return false;
-                case FloorImageUtility.ImageValidationResult.ERR_OVER_CAPACITY:  // ファイルの容量が保存できる範囲を越えている
+                case FloorImageUtility.ImageValidationResult.CapacityOverError:  // ファイルの容量が保存できる範囲を越えている
                     msg = string.Format(Resources_Msg.Msg_Floorsetting_Err_OverCapacity, MAX_FILE_CAPACITY);
                     return false;
-                case FloorImageUtility.ImageValidationResult.ERR_UNKNOWN:       // 不明なエラー
+                case FloorImageUtility.ImageValidationResult.UnknownError:       // 不明なエラー
                     msg = Resources_Msg.Msg_Floorsetting_Err_Unknown;
                     return false;
                 default:

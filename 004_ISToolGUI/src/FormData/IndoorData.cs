@@ -91,7 +91,7 @@ namespace ISTool.GUI.FormData
                 
                 //==待機電力を編集不可にする場合をSWで変更
                 var icStandbyMode = (((CC)((SubCC)icUnit.ParentCc).ParentCc).Charge.ApportionSetting.IcStandbyMode);
-                IsEnableStandby = (icStandbyMode == ApportionSetting.IcStandbyModeList.IC_NORMAL);
+                IsEnableStandby = (icStandbyMode == ApportionSetting.IcStandbyModeList.On);
             }
 
             public void SetIndoorData(string modelname, decimal cool, decimal fan, decimal standby)
@@ -204,7 +204,7 @@ namespace ISTool.GUI.FormData
             // LC/CASの対応のためにLCも登録する
             foreach (UnitGroup ugp in this.ccData.Group.UnitGroupSettings)
             {
-                if (ugp.GroupType == Group.GroupTypeList.IC || ugp.GroupType == Group.GroupTypeList.CAS)
+                if (ugp.GroupType == Group.GroupTypeList.IC || ugp.GroupType == Group.GroupTypeList.LC)
                 {
                     foreach (IndoorUnit icUnit in ugp.IndoorUnits)
                     {
@@ -214,7 +214,7 @@ namespace ISTool.GUI.FormData
                             // Unlike the first loop, this lookup has no ContainsKey check and
                             // throws if the address has no icon entry.
                             IcDataList[icUnit.Address].LoadFromModel(icUnit, icons[icUnit.Address]);
-                            if (ugp.GroupType == Group.GroupTypeList.CAS)
+                            if (ugp.GroupType == Group.GroupTypeList.LC)
                             {
                                 // Units in CAS groups are flagged as LC, which makes their cooling
                                 // value editable.

@@ -110,18 +110,18 @@ namespace ISTool.GUI.FormData
             /// </summary>
             private static Dictionary<InputKindList, CcModel.InterlockCtrl.InputKindList> m_tbl_InputKind = new Dictionary<InputKindList, CcModel.InterlockCtrl.InputKindList>
             {
-                {InputKindList.GroupDriveStop   , CcModel.InterlockCtrl.InputKindList.GroupDriveStop},
-                {InputKindList.GroupDriveMode   , CcModel.InterlockCtrl.InputKindList.GroupDriveMode},
-                {InputKindList.GroupError       , CcModel.InterlockCtrl.InputKindList.GroupError},
-                {InputKindList.Contact          , CcModel.InterlockCtrl.InputKindList.Contact},
+                {InputKindList.GroupDriveStop   , CcModel.InterlockCtrl.InputKindList.Drive},
+                {InputKindList.GroupDriveMode   , CcModel.InterlockCtrl.InputKindList.Mode},
+                {InputKindList.GroupError       , CcModel.InterlockCtrl.InputKindList.ErrorSign},
+                {InputKindList.Contact          , CcModel.InterlockCtrl.InputKindList.FreeIn},
                 {InputKindList.Defrost          , CcModel.InterlockCtrl.InputKindList.Defrost}
             };
             private static Dictionary<InputCondList, CcModel.InterlockCtrl.InputCondList> m_tbl_InputCond = new Dictionary<InputCondList, CcModel.InterlockCtrl.InputCondList>
             {
-                {InputCondList.AllON    , CcModel.InterlockCtrl.InputCondList.AllON},
-                {InputCondList.AllOFF   , CcModel.InterlockCtrl.InputCondList.AllOFF},
-                {InputCondList.AnyON    , CcModel.InterlockCtrl.InputCondList.AnyON},
-                {InputCondList.AnyOFF   , CcModel.InterlockCtrl.InputCondList.AnyOFF}
+                {InputCondList.AllON    , CcModel.InterlockCtrl.InputCondList.AllOn},
+                {InputCondList.AllOFF   , CcModel.InterlockCtrl.InputCondList.AllOff},
+                {InputCondList.AnyON    , CcModel.InterlockCtrl.InputCondList.AnyOn},
+                {InputCondList.AnyOFF   , CcModel.InterlockCtrl.InputCondList.AnyOff}
             };
             private static Dictionary<ModeList, CcModel.InterlockCtrl.ModeList> m_tbl_Mode = new Dictionary<ModeList, CcModel.InterlockCtrl.ModeList>
             {
@@ -896,7 +896,7 @@ namespace ISTool.GUI.FormData
                     // The stored model value is Celsius. Fahrenheit display uses the conversion
                     // table, and ToData_SetTemp reverses it. The unit setting at call time decides
                     // the result, so the same stored value can display differently.
-                    if (AppSettings.TempUnitSettting == UnitSetting.Celsius)
+                    if (AppSettings.TempUnitSettting == AppSettings.TempUnit.C)
                     {
                         tempSetting = Temperature.ConvIntegerTempC(value.Value);
                     }
@@ -918,7 +918,7 @@ namespace ISTool.GUI.FormData
                 decimal? tempSetting = null;
                 if (value.HasValue)
                 {
-                    if (AppSettings.TempUnitSettting == UnitSetting.Celsius)
+                    if (AppSettings.TempUnitSettting == AppSettings.TempUnit.C)
                     {
                         // In Celsius mode the integer display value is stored unchanged as the
                         // decimal model value.

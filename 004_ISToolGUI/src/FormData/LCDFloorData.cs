@@ -1,5 +1,4 @@
 using CcModel;
-using ISTool.GUI.Common;
 using ISTool.GUI.Controller;
 using ISTool.GUI.Utility;
 using System;
@@ -116,7 +115,7 @@ namespace ISTool.GUI.FormData
             this.ccData.LCDFloor.InitAllSettings(this.FloorNum);
             // The model is reset and the stored floor images deleted before the loop, so a floor
             // that fails to save stays empty rather than keeping old data.
-            FloorImageUtility.DeleteCurrentImage(FloorImageUtility.FloorImageType.LCDFloor, this.ccData.ID.CcNo, this.ccData.ID.CcSubNo);
+            FloorImageUtility.DeleteCurrentImage(FloorImageUtility.FloorImageType.LCD, this.ccData.ID.CcNo, this.ccData.ID.CcSubNo);
 
             // Floors that failed to save are collected here and returned to the caller; the
             // remaining floors are still saved.

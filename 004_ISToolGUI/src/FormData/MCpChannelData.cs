@@ -26,10 +26,10 @@ namespace ISTool.GUI.FormData
 
             private static Dictionary<PulseUnitType, CcModel.MCpCh.UnitType> m_tbl = new()
             {
-                {PulseUnitType.kWh, CcModel.MCpCh.UnitType.Kwh},
-                {PulseUnitType.m3, CcModel.MCpCh.UnitType.M3},
-                {PulseUnitType.mJ, CcModel.MCpCh.UnitType.Mj},
-                {PulseUnitType.None, CcModel.MCpCh.UnitType.Nothing},
+                {PulseUnitType.kWh, CcModel.MCpCh.UnitType.kWh},
+                {PulseUnitType.m3, CcModel.MCpCh.UnitType.m3},
+                {PulseUnitType.mJ, CcModel.MCpCh.UnitType.mJ},
+                {PulseUnitType.None, CcModel.MCpCh.UnitType.None},
 
             };
         }

@@ -49,7 +49,7 @@ namespace ISTool.GUI.FormData
 
             //MailTitle・SendMailAddress
             int max = 0;
-            MailTypeSetting mailSet = m_currentCc.Mail.Get(MailSetting.TypeList.MC_MeasurePowerSetting);
+            MailTypeSetting mailSet = m_currentCc.Mail.Get(MailSetting.TypeList.Temp);
             if (mailSet != null)
             {
                 this.MailTitle = mailSet.MailTitle;
@@ -88,12 +88,12 @@ namespace ISTool.GUI.FormData
                 }
             }
 
-            MailTypeSetting mailSet = m_currentCc.Mail.Get(MailSetting.TypeList.MC_MeasurePowerSetting);
+            MailTypeSetting mailSet = m_currentCc.Mail.Get(MailSetting.TypeList.Temp);
             if (mailSet == null)
             {
                 // The mail entry is created on first save, so saving always leaves one
                 // MC_MeasurePowerSetting entry, even with an empty title.
-                mailSet = m_currentCc.Mail.Add(MailSetting.TypeList.MC_MeasurePowerSetting);
+                mailSet = m_currentCc.Mail.Add(MailSetting.TypeList.Temp);
             }
             mailSet.MailTitle = this.MailTitle;
             mailSet.ClearSendMailAddress();
@@ -251,7 +251,7 @@ namespace ISTool.GUI.FormData
                 //値取得(エラー時はnull)
                 setOk &= ch.CurrentValue.HasValue && ch.MonitorOffset.HasValue;
                 fdatCh.LoadSensorValue(ch);
-                fdatCh.MonitorResult = setOk ? MonitorResult.Ok : MonitorResult.Error;
+                fdatCh.MonitorResult = setOk ? MonitorResult.OK : MonitorResult.Error;
 
                 callback();
             };
@@ -419,7 +419,7 @@ namespace ISTool.GUI.FormData
             }
             foreach(MCtChannelData c in Channels.Values)
             {
-                if (c.SensorType != SensorTypes.NONE)
+                if (c.SensorType != MCtSensorType.Nouse)
                 {
                     return true;
                 }

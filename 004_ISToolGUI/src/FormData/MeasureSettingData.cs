@@ -28,7 +28,7 @@ namespace ISTool.GUI.FormData
         {
             get
             {
-                return m_currentCc.Charge.ApportionSetting.MeterConnection == ApportionSetting.MeterConnectionList.Normal;
+                return m_currentCc.Charge.ApportionSetting.MeterConnection == ApportionSetting.MeterConnectionList.NotUse;
             }
         }
 
@@ -726,7 +726,7 @@ namespace ISTool.GUI.FormData
             this.IsExistCh = true;
             // Only power-type channels are enabled; other channel types exist but cannot take
             // assignments.
-            if(chData.Unit == CcModel.MCpCh.UnitType.Power)
+            if(chData.Unit == CcModel.MCpCh.UnitType.kWh)
             {
                 this.IsEnableCh = true;
             }
@@ -738,7 +738,7 @@ namespace ISTool.GUI.FormData
             {
                 return;
             }
-            else if(this.m_chData.Whm.Unit == CcModel.MCpCh.UnitType.Power)
+            else if(this.m_chData.Whm.Unit == CcModel.MCpCh.UnitType.kWh)
             {
                 // With no connected units the kind stays Other even on a power channel.
                 if (this.m_chData.Units.Count() > 0)

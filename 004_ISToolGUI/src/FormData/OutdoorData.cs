@@ -173,7 +173,7 @@ namespace ISTool.GUI.FormData
                 // 室外機待機電力計算有無
                 var csc = (CC)((SubCC)ocUnit.ParentCc).ParentCc;
                 ApportionSetting.OcStandbyModeList mode = csc.Charge.ApportionSetting.OcStandbyMode;
-                this.IsEnableStandby = mode == ApportionSetting.OcStandbyModeList.EnableOcStandby;
+                this.IsEnableStandby = mode == ApportionSetting.OcStandbyModeList.On;
             }
             public void SetOutdoorData(string modelname)
             {

@@ -70,11 +70,11 @@ namespace ISTool.GUI.FormData
         // ピーク・コアタイム変更種別
         static  Dictionary<CoreTimeKindList, CcModel.CoreTimeKind> m_tbl_CoreTimeKind = new Dictionary<CoreTimeKindList, CcModel.CoreTimeKind>()
         {
-                 { CoreTimeKindList.Pattern1,           CcModel.CoreTimeKind.CoreTimePattern_1 },
-                 { CoreTimeKindList.Pattern2,           CcModel.CoreTimeKind.CoreTimePattern_2 },
-                 { CoreTimeKindList.Pattern3,           CcModel.CoreTimeKind.CoreTimePattern_3 },
-                 { CoreTimeKindList.Pattern4,           CcModel.CoreTimeKind.CoreTimePattern_4 },
-                 { CoreTimeKindList.Pattern5,           CcModel.CoreTimeKind.CoreTimePattern_5 },
+                 { CoreTimeKindList.Pattern1,           CcModel.CoreTimeKind.Kind1 },
+                 { CoreTimeKindList.Pattern2,           CcModel.CoreTimeKind.Kind2 },
+                 { CoreTimeKindList.Pattern3,           CcModel.CoreTimeKind.Kind3 },
+                 { CoreTimeKindList.Pattern4,           CcModel.CoreTimeKind.Kind4 },
+                 { CoreTimeKindList.Pattern5,           CcModel.CoreTimeKind.Kind5 },
         };
 
         // 週間ピーク・コアタイム曜日設定
@@ -92,11 +92,11 @@ namespace ISTool.GUI.FormData
         // 年ピーク・コアタイムパターン
         static  Dictionary<CorePatternList, CcModel.CorePattern> m_tbl_CorePattern = new Dictionary<CorePatternList, CcModel.CorePattern>()
         {
-                 { CorePatternList.PatternA,           CcModel.CorePattern.PatternA },
-                 { CorePatternList.PatternB,           CcModel.CorePattern.PatternB },
-                 { CorePatternList.PatternC,           CcModel.CorePattern.PatternC },
-                 { CorePatternList.PatternD,           CcModel.CorePattern.PatternD },
-                 { CorePatternList.PatternE,           CcModel.CorePattern.PatternE },
+                 { CorePatternList.PatternA,           CcModel.CorePattern.A },
+                 { CorePatternList.PatternB,           CcModel.CorePattern.B },
+                 { CorePatternList.PatternC,           CcModel.CorePattern.C },
+                 { CorePatternList.PatternD,           CcModel.CorePattern.D },
+                 { CorePatternList.PatternE,           CcModel.CorePattern.E },
         };
         #endregion
 

@@ -2,12 +2,10 @@ using CcModel;
 using ISTool.GUI.Controller;
 using ISTool.GUI.Interfaces;
 using ISTool.GUI.Resources;
-using ISTool.GUI.Resources.Messages;
 using ISTool.GUI.Resources.StringResource;
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using System.Text.RegularExpressions;
 using System.Windows.Forms;
 
 namespace ISTool.GUI.FormData
@@ -83,7 +81,7 @@ namespace ISTool.GUI.FormData
         {
             foreach (UnitGroup group in ccData.Group.UnitGroupSettings)
             {
-                if (group.GroupType == Group.GroupTypeList.Aic)
+                if (group.GroupType == Group.GroupTypeList.AIC)
                 {
                     foreach (CcModel.Unit unit in group.IndoorUnits)
                     {

@@ -1,6 +1,5 @@
 using CcModel;
 using ISTool.GUI.Controller;
-using ISTool.GUI.Resources.Messages;
 using ISTool.GUI.Resources.StringResource;
 using System;
 using System.Collections.Generic;
@@ -175,8 +174,8 @@ namespace ISTool.GUI.FormData
                         // Typed numbers are kept across reloads only while the license is
                         // unregistered or registered; any other result resets them to blank
                         // blocks.
-                        if (initialInfo.RegistResult == FunctionList.RegistResultList.Unregistered
-                            || initialInfo.RegistResult == FunctionList.RegistResultList.Registered)
+                        if (initialInfo.RegistResult == FunctionList.RegistResultList.Default
+                            || initialInfo.RegistResult == FunctionList.RegistResultList.MonitorSuccess)
                         {
                             RegistLicenseInfo licence = licenceInfo.FirstOrDefault((l) => l.LicenseID == licenseIndex);
                             if (licence != null) { no = licence.LicenseNo; }

@@ -171,7 +171,7 @@ namespace ISTool.GUI.FormData
 
             // Any SetTargetAdrs value other than Adrs is read as OC-system mode. SaveToModel only
             // ever writes back Adrs or OcSystem.
-            IsAdrsSetting = (ccData.SensibleCtrl.SetTargetAdrs == CcModel.SensibleCtrlSetting.SetTargetAdrsList.Adrs);
+            IsAdrsSetting = (ccData.SensibleCtrl.SetTargetAdrs == CcModel.SensibleCtrlSetting.SetTargetAdrsList.SetAddress);
 
             // Only settings whose parent unit is an OC get an entry here, one entry for each such
             // setting.
@@ -200,11 +200,11 @@ namespace ISTool.GUI.FormData
 
             if (IsAdrsSetting)
             {
-                ccData.SensibleCtrl.SetTargetAdrs = CcModel.SensibleCtrlSetting.SetTargetAdrsList.Adrs;
+                ccData.SensibleCtrl.SetTargetAdrs = CcModel.SensibleCtrlSetting.SetTargetAdrsList.SetAddress;
             }
             else
             {
-                ccData.SensibleCtrl.SetTargetAdrs = CcModel.SensibleCtrlSetting.SetTargetAdrsList.OcSystem;
+                ccData.SensibleCtrl.SetTargetAdrs = CcModel.SensibleCtrlSetting.SetTargetAdrsList.UnitSetting;
             }
 
             foreach (SensibleCtrlInfo sData in SensibleCtrlDataList)
@@ -939,7 +939,7 @@ namespace ISTool.GUI.FormData
                 // The address lists are written only in address-setting mode. SaveToModel on the
                 // outer class clears all settings and sets SetTargetAdrs before this runs, so in
                 // OC-system mode the saved lists stay empty.
-                if (ccData.SensibleCtrl.SetTargetAdrs == CcModel.SensibleCtrlSetting.SetTargetAdrsList.Adrs)
+                if (ccData.SensibleCtrl.SetTargetAdrs == CcModel.SensibleCtrlSetting.SetTargetAdrsList.SetAddress)
                 {
                     modelData.TempExcAdrs = TempExcAdrs.ToList();
                     modelData.TempOutAdrs = TempOutAdrs.ToList();

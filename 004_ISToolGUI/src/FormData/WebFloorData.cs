@@ -139,7 +139,7 @@ namespace ISTool.GUI.FormData
             }
 
             //取り込みを表す".image"ファイルを削除する
-            FloorImageUtility.DeleteCurrentImage(FloorImageUtility.FloorImageType.Web, ccData.ID.CcNo, ccData.ID.CcSubNo);
+            FloorImageUtility.DeleteCurrentImage(FloorImageUtility.FloorImageType.AdvancedWeb, ccData.ID.CcNo, ccData.ID.CcSubNo);
 
 
             // フロア設定をモデルに記録

@@ -5,7 +5,6 @@ using ISTool.GUI.Controller;
 using ISTool.GUI.Forms;
 using ISTool.GUI.FormData;
 using ISTool.GUI.Resources;
-using ISTool.GUI.Utils;
 using System.IO;
 using System.Globalization;
 using System.Threading;

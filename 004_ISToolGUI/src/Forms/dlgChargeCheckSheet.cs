@@ -3,6 +3,7 @@ using ISTool.GUI.FormData;
 using ISTool.GUI.Resources;
 using System;
 using System.Windows.Forms;
+using System.Linq;
 using System.ComponentModel;
 using System.Data;
 using System.Globalization;
@@ -34,7 +35,7 @@ namespace ISTool.GUI.Forms
             DataTable dtTypeKinds = new DataTable();
             // Value must stay the first column, because outputBatch reads the timing as column
             // index 0 of each row.
-            dtTypeKinds.Columns.Add("Value", typeof(ctlChargeCheckSheet.TrialKind));
+            dtTypeKinds.Columns.Add("Value", typeof(object)); // ctlChargeCheckSheet.TrialKind values; object, as Mono turns an enum column into int
             dtTypeKinds.Columns.Add("Text", typeof(String));
             dtTypeKinds.Rows.Add(ctlChargeCheckSheet.TrialKind.TrialDay, StringResource.Resources_Etc.CheckSheet_TrialKind_TrialDay);
             dtTypeKinds.Rows.Add(ctlChargeCheckSheet.TrialKind.TenDaysLater, StringResource.Resources_Etc.CheckSheet_TrialKind_TenDaysLater);
@@ -52,7 +53,7 @@ namespace ISTool.GUI.Forms
 
             cmbSelSC.Items.Clear();
             //課金対象のCC情報一覧 (シミュレーション、SRC接続を除いたCC情報)取得
-            List<ComboBoxData> lisAccontCc = model.EnumerateAccountCCs();
+            List<ComboBoxData> lisAccontCc = model.EnumerateAccountCCs().ToList();
             foreach (ComboBoxData comboboxData in lisAccontCc)
             {
                 cmbSelSC.Items.Add(comboboxData);

@@ -1,8 +1,8 @@
 using ISTool.GUI.Controller;
-using ISTool.GUI.FormData.InterLockCtrlData;
+using static ISTool.GUI.FormData.InterLockCtrlData;
 using ISTool.GUI.Forms.Controls;
 using ISTool.GUI.Resources.StringResource;
-using CCModel;
+using CcModel;
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -900,7 +900,7 @@ namespace ISTool.GUI.Forms
             tbl = new DataTable();
 
             // Typed enum columns let SelectedValue be cast straight to the enum elsewhere.
-            tbl.Columns.Add("Value", typeof(InputKindList));
+            tbl.Columns.Add("Value", typeof(object)); // InputKindList values; object, as Mono turns an enum column into int
             tbl.Columns.Add("Text", typeof(string));
 
             tbl.Rows.Add(InputKindList.GroupDriveStop, InputKindList.GroupDriveStop.ToString_Kind());
@@ -924,7 +924,7 @@ namespace ISTool.GUI.Forms
             //入力：状態(運転モードが発報の場合)
             tbl = new DataTable();
 
-            tbl.Columns.Add("Value", typeof(ModeList));
+            tbl.Columns.Add("Value", typeof(object)); // ModeList values; object, as Mono turns an enum column into int
             tbl.Columns.Add("Text", typeof(string));
 
             tbl.Rows.Add(ModeList.Cool, ModeList.Cool.ToString_Mode());
@@ -953,7 +953,7 @@ namespace ISTool.GUI.Forms
             //出力：出力設定方式
             tbl = new DataTable();
 
-            tbl.Columns.Add("Value", typeof(OutputModelList));
+            tbl.Columns.Add("Value", typeof(object)); // OutputModelList values; object, as Mono turns an enum column into int
             tbl.Columns.Add("Text", typeof(string));
 
             tbl.Rows.Add(OutputModelList.Group, OutputModelList.Group.ToString_Model());
@@ -968,7 +968,7 @@ namespace ISTool.GUI.Forms
             //出力：動作
             tbl = new DataTable();
 
-            tbl.Columns.Add("Value", typeof(OutputDriveList));
+            tbl.Columns.Add("Value", typeof(object)); // OutputDriveList values; object, as Mono turns an enum column into int
             tbl.Columns.Add("Text", typeof(string));
 
             tbl.Rows.Add(OutputDriveList.Drive, OutputDriveList.Drive.ToString_DriveStop());
@@ -994,7 +994,7 @@ namespace ISTool.GUI.Forms
             //出力：出力動作
             tbl = new DataTable();
 
-            tbl.Columns.Add("Value", typeof(OutputFreeOutList));
+            tbl.Columns.Add("Value", typeof(object)); // OutputFreeOutList values; object, as Mono turns an enum column into int
             tbl.Columns.Add("Text", typeof(string));
 
             tbl.Rows.Add(OutputFreeOutList.ON, OutputFreeOutList.ON.ToString_FreeOut());
@@ -1019,7 +1019,7 @@ namespace ISTool.GUI.Forms
 
             tbl = new DataTable();
 
-            tbl.Columns.Add("Value", typeof(InputCondList));
+            tbl.Columns.Add("Value", typeof(object)); // InputCondList values; object, as Mono turns an enum column into int
             tbl.Columns.Add("Text", typeof(string));
 
             tbl.Rows.Add(InputCondList.AllON, kind.ToString_Cond(InputCondList.AllON));

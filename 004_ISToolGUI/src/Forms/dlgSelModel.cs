@@ -92,7 +92,7 @@ namespace ISTool.GUI.Forms
             {
                 pnluctIndoor.Visible = true;
                 this.Height = formHeight;
-                this.uctSelNo_Indoor.SetSelected(null);
+                this.uctSelNo_Indoor.SetSelected((int?)null);
             }
             else
             {

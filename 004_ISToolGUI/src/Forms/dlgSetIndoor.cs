@@ -278,7 +278,7 @@ namespace ISTool.GUI.Forms
                 pnlAddress.Top -= rdoCHE.Height;
             }
             //国設定
-            if (AppSettings.CountrySetting == CountryType.JAPAN)
+            if (AppSettings.CountrySetting == AppSettings.Country.JA)
             {
                 // The DC button text is copied from a label that holds the wording for the country
                 // setting.

@@ -137,7 +137,7 @@ namespace ISTool.GUI.Forms
                 uctHumidRC.SetValue(null);
                 // In batch mode a blank field means "leave unchanged". updateFormdata skips any
                 // item that is still unselected or empty.
-                uctSelNo.SetSelected(null);
+                uctSelNo.SetSelected((int?)null);
             }
             else
             {

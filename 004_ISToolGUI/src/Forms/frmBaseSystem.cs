@@ -1,7 +1,6 @@
 using System;
 using System.Windows.Forms;
 
-using ISTool.Global;
 using ISTool.GUI.Controller;
 using ISTool.GUI.FormData;
 using ISTool.GUI.Resources;

@@ -1,11 +1,8 @@
 namespace ISTool.GUI.Forms
 {
-    using CommonDialog;
     using ISTool;
     using ISTool.GUI.Controller;
     using ISTool.GUI.FormData;
-    using ISTool.GUI.InformationDialog;
-    using ISTool.GUI.Resources.Stringtable;
     using ISTool.GUI.Resources.StringResource;
     using ISTool.GUI.Utility;
     using System;

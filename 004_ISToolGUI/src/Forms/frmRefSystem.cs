@@ -4,7 +4,6 @@ using System.Windows.Forms;
 using CcModel;
 using ISTool.GUI.Controller;
 using ISTool.GUI.Forms.Controls;
-using ISTool.GUI.Forms.Settings;
 using ISTool.GUI.FormData;
 using ISTool.GUI.Resources.StringResource;
 using ISTool.GUI.Utility;
@@ -64,8 +63,8 @@ namespace ISTool.GUI.Forms
 
             // monitor data
             var lResult = formData.MonitorRefSystemData( model, cc, this.FindForm() );
-            // Results other than Ok or MonitorFailed show no message and load nothing.
-            if( FunctionMonitorResult.Ok == lResult)
+            // Results other than OK or MonitorFailed show no message and load nothing.
+            if( FunctionMonitorResult.OK == lResult)
             {
                 var errList = new List<int>(formData.GetRefMonitorErrorAddress((CcID)cc));
                 // When there are invalid units, the question replaces the completion message.

@@ -56,7 +56,7 @@ namespace ISTool.GUI.Forms
             // Row order here must match the value GetCCKind returns, because DispData assigns that
             // value straight to SelectedIndex.
             var dt = new DataTable();
-            dt.Columns.Add("Value", typeof(CCKindList));
+            dt.Columns.Add("Value", typeof(object)); // CCKindList values; object, as Mono turns an enum column into int
             dt.Columns.Add("Text", typeof(string));
             dt.Rows.Add(CCKindList.AE200, Resources_Etc.CC_Kind_Mnet_Enable);
             dt.Rows.Add(CCKindList.AE200_NotUse, Resources_Etc.CC_Kind_Mnet_Disable);

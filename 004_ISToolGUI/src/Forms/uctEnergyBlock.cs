@@ -5,7 +5,6 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using ISTool.GUI.FormData;
-using ISTool.GUI.Property;
 using ISTool.GUI.Resources;
 
 #nullable disable

@@ -3,7 +3,7 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using ISTool.GUI.Resources.StringResource;
-using ISTool.GUI.FormData.IndoorData;
+using static ISTool.GUI.FormData.IndoorData;
 using ISTool.GUI.Forms.Controls;
 
 

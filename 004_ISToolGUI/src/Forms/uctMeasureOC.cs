@@ -1,7 +1,7 @@
 using System;
 using System.Drawing;
 using System.Windows.Forms;
-using ISTool.GUI.FormData.MeasureOCData;
+using static ISTool.GUI.FormData.MeasureOCData;
 using ISTool.GUI.Resources;
 using ISTool.GUI.Forms.Controls;
 

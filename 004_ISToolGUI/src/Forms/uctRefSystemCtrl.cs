@@ -5,8 +5,8 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
 
-using CCModel;
-using ISTool.GUI.FormData.RefSystemData;
+using CcModel;
+using static ISTool.GUI.FormData.RefSystemData;
 using ISTool.GUI.Resources;
 
 namespace ISTool.GUI.Forms {

@@ -1,7 +1,7 @@
 using System;
 using System.Windows.Forms;
 
-using ISTool.GUI.FormData.RegistLicenseData;
+using static ISTool.GUI.FormData.RegistLicenseData;
 using ISTool.GUI.Forms.Controls;
 
 namespace ISTool.GUI.Forms

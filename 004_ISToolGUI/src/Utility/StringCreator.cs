@@ -54,7 +54,7 @@ namespace ISTool.GUI.Utility
         /// <param name="maxCnt">最大表示数</param>
         /// <param name="abbFlg">省略フラグ(maxCntを超える場合に最後に省略記号を付けるかどうか)</param>
         /// <returns>番地名称</returns>
-        public static string CreateAdrsString(List<int> adrsList, int maxCnt, bool abbFlg)
+        public static string CreateAdrsString(List<int> adrsList, int maxCnt, bool abbFlg = true)
         {
             // A null list throws here. An empty list gives an empty string, with no ellipsis even
             // when abbFlg is set.
@@ -325,7 +325,7 @@ namespace ISTool.GUI.Utility
         /// <param name="delimiter">区切り文字</param>
         /// <param name="isSort">表示のソートフラグ</param>
         /// <returns>番号列</returns>
-        public static string CreateNoList<T>(IEnumerable<T> items, string delimiter, bool isSort) where T : System.IComparable<T>
+        public static string CreateNoList<T>(IEnumerable<T> items, string delimiter, bool isSort = false) where T : System.IComparable<T>
         {
             if (isSort)
             {
@@ -344,7 +344,7 @@ namespace ISTool.GUI.Utility
         /// <param name="displayCount">最大表示数</param>
         /// <param name="isSort">表示のソートフラグ</param>
         /// <returns>番号列</returns>
-        public static string CreateNoList<T>(IEnumerable<T> items, string delimiter, int displayCount, bool isSort) where T : System.IComparable<T>
+        public static string CreateNoList<T>(IEnumerable<T> items, string delimiter, int displayCount, bool isSort = false) where T : System.IComparable<T>
         {
             if (isSort)
             {

@@ -1,6 +1,6 @@
 using System;
 using System.Windows.Forms;
-using ISTool.GUI.FormData.ChangeOverData;
+using static ISTool.GUI.FormData.ChangeOverData;
 using ISTool.GUI.Resources;
 
 namespace ISTool.GUI.Forms.AutoChangeOver

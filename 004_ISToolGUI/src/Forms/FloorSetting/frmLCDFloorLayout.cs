@@ -8,7 +8,6 @@ using ISTool.GUI.Forms.Controls;
 using ISTool.GUI.Resources;
 using ISTool.GUI.Utility;
 using System.Collections.Generic;
-using ISTool.GUI.Common;
 
 namespace ISTool.GUI.Forms.FloorSetting
 {

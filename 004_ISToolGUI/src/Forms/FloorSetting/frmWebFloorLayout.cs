@@ -6,8 +6,6 @@ using ISTool.GUI.Utility;
 using ISTool.GUI.FormData;
 using ISTool.GUI.Forms;
 using ISTool.GUI.Controller;
-using ISTool.GUI.Exceptions;
-using ISTool.GUI.Enums;
 using ISTool.GUI.Resources;
 using ISTool.GUI.Forms.Controls;
 

@@ -2,7 +2,7 @@ using System;
 using System.Drawing;
 using System.Windows.Forms;
 using ISTool.GUI.Controller;
-using ISTool.GUI.FormData.InterLockCtrlData;
+using static ISTool.GUI.FormData.InterLockCtrlData;
 using ISTool.GUI.Resources;
 using ISTool.GUI.Resources.StringResource;
 

@@ -2,7 +2,7 @@ using System;
 using System.Linq;
 using System.Windows;
 using System.Windows.Forms;
-using CCModel;
+using CcModel;
 
 using ISTool.GUI.Controller;
 using ISTool.GUI.FormData;

@@ -43,7 +43,7 @@ namespace ISTool.GUI.Forms.MCpSetting
         {
             DataTable dt = new DataTable();
             // Rows are listed in dropdown order. The Value column is what SelectedValue returns.
-            dt.Columns.Add("Value", typeof(PulseUnitType));
+            dt.Columns.Add("Value", typeof(object)); // PulseUnitType values; object, as Mono turns an enum column into int
             dt.Columns.Add("Text", typeof(string));
             dt.Rows.Add(new object[]
             {

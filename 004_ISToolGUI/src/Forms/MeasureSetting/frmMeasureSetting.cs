@@ -9,7 +9,6 @@ using ISTool.GUI.FormData;
 using ISTool.GUI.Resources;
 using ISTool.GUI.Resources.StringResource;
 using ISTool.GUI.Utility;
-using ISTool.Utility;
 
 namespace ISTool.GUI.Forms.MeasureSetting
 {

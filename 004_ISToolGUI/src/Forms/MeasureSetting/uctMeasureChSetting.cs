@@ -4,7 +4,6 @@ using System.ComponentModel;
 using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
-using ISTool.GUI.Utility.icon;
 using ISTool.GUI.Resources;
 using ISTool.GUI.FormData;
 using ISTool.GUI.Resources.StringResource;
@@ -61,7 +60,7 @@ namespace ISTool.GUI.Forms.MeasureSetting
     private void initializeUnitKindCountCbx(IDictionary<UnitKindList, string> tbl)
     {
       DataTable dt = new DataTable();
-      dt.Columns.Add("Value", typeof(UnitKindList));
+      dt.Columns.Add("Value", typeof(object)); // UnitKindList values; object, as Mono turns an enum column into int
       dt.Columns.Add("Text", typeof(string));
       foreach (KeyValuePair<UnitKindList, string> pair in tbl)
       {

@@ -1,5 +1,5 @@
 using System;
-using ISTool.GUI.FormData.PriceSettingData;
+using static ISTool.GUI.FormData.PriceSettingData;
 
 
 namespace ISTool.GUI.Forms.PriceSetting

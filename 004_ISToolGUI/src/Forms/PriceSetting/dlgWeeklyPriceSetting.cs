@@ -1,5 +1,4 @@
-using ISTool.GUI.Forms.PatternSetting;
-using ISTool.GUI.FormData.PriceSettingData;
+using static ISTool.GUI.FormData.PriceSettingData;
 using ISTool.GUI.Resources;
 using System;
 using System.Windows.Forms;

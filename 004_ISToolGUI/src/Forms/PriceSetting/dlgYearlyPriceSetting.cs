@@ -1,6 +1,5 @@
-using CCModel;
-using ISTool.GUI.Forms.PatternSetting;
-using ISTool.GUI.FormData.PriceSettingData;
+using CcModel;
+using static ISTool.GUI.FormData.PriceSettingData;
 using ISTool.GUI.Resources;
 using System;
 using System.Collections.Generic;

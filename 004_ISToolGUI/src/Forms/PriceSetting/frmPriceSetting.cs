@@ -2,7 +2,6 @@ using ISTool.GUI.FormData;
 using ISTool.GUI.Forms;
 using ISTool.GUI.Forms.Controls;
 using ISTool.GUI.Resources.StringResource;
-using ISTool.Utility;
 using System;
 using System.ComponentModel;
 using System.Windows.Forms;

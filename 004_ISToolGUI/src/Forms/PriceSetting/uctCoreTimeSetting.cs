@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
-using ISTool.GUI.FormData.PriceSettingData;
+using static ISTool.GUI.FormData.PriceSettingData;
 using ISTool.GUI.Resources.StringResource;
 
 namespace ISTool.GUI.Forms.PriceSetting
@@ -44,7 +44,7 @@ namespace ISTool.GUI.Forms.PriceSetting
             // otherwise. dispData, saveData and the copy dialog must use keys of that same enum,
             // because a boxed key of the other enum never matches and the lookup throws. Call this
             // once, before any of them, since TimeBarControls is built only here.
-            if (type == CoreTimePatternType.CoreTimeSchedule)
+            if (type == CoreTimePatternType.Weekly)
             {
                 // コアタイム決定方法が年間の表示
                 TimeBarControls = new Dictionary<object, uctTimeBarControl>
@@ -97,7 +97,7 @@ namespace ISTool.GUI.Forms.PriceSetting
             }
 
             // Pattern Copyの初期化
-            if (type == CoreTimePatternType.CoreTimeSchedule)
+            if (type == CoreTimePatternType.Weekly)
             {
                 m_dlgCopyParttern.DisplayPattern = dlgCopyParttern.DisplayPatternList.WeekCopy;
             }

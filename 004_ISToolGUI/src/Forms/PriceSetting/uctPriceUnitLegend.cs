@@ -1,4 +1,4 @@
-using ISTool.GUI.FormData.PriceSettingData;
+using static ISTool.GUI.FormData.PriceSettingData;
 using Microsoft.VisualBasic.Logging;
 using System;
 using System.Collections.Generic;
