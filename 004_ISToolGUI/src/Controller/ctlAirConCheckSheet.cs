@@ -259,9 +259,9 @@ namespace ISTool.GUI.Controller
                 }
             }
             var all = titles.Concat(cols).ToList();
-            if (all.Count > 0)
+            int lastRow = Math.Max(titles.Select(p => p.Row).DefaultIfEmpty().Max(), cols.Select(p => p.Row + rows.Count - 1).DefaultIfEmpty().Max());
+            if (all.Count > 0 && lastRow >= all.Min(p => p.Row))
             {
-                int lastRow = Math.Max(all.Max(p => p.Row), cols.Count > 0 ? cols.Max(p => p.Row) + rows.Count - 1 : 0);
                 ok &= excel.SetGrid(all.Min(p => p.Row), lastRow, all.Min(p => p.ColumnNumber), all.Max(p => p.ColumnNumber), ExcelFileManager.BorderLineStyle.Line);
             }
             return ok;
