@@ -659,11 +659,10 @@ Public Class MainForm
         SetIFDatAcc(receivedDataAccess)
 
         ' Initial reopens the screens on the new data and clears the file name, so the window
-        ' shows no file after a Get.
-        Initial()
-
+        ' shows no file after a Get. The form is enabled first: Mono does not close a disabled form's screens.
         Me.TopMost = False
         Me.Enabled = True
+        Initial()
         Me.Focus()
     End Sub
 
