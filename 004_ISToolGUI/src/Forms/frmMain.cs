@@ -96,7 +96,7 @@ namespace ISTool.GUI.Forms
         }
 
         private void tvwMenu_BeforeSelect(object sender, TreeViewCancelEventArgs e)
-        {Console.WriteLine("before "+e.Node.Text+" "+DateTime.Now.ToString("ss.fff"));
+        {
             // 未確定の変更があれば確認し、キャンセルなら画面に留まる
             if ((e.Node.Tag != null) && (m_current != null) && !m_current.IsDecision())
             {
@@ -105,7 +105,7 @@ namespace ISTool.GUI.Forms
         }
 
         private void tvwMenu_AfterSelect(object sender, TreeViewEventArgs e)
-        {Console.WriteLine("after "+e.Node.Text+" "+DateTime.Now.ToString("ss.fff"));
+        {
             var create = e.Node.Tag as Func<uctBase>;
             if (create == null)
             {
@@ -131,7 +131,7 @@ namespace ISTool.GUI.Forms
         {
             m_current.Loading();
             m_current.UpdateDisplay(model);
-            m_current.Visible = true;Console.WriteLine("shown "+DateTime.Now.ToString("ss.fff"));
+            m_current.Visible = true;
             this.AcceptButton = m_current.DefaultButton;
         }
 
