@@ -30,7 +30,7 @@ namespace ISTool.GUI
                 Thread.CurrentThread.CurrentUICulture = new CultureInfo(AppSettings.LanguageCulture);
             }
 
-            ThreadPool.GetMinThreads(out int workerThreads, out int ioThreads);
+            ThreadPool.GetMinThreads(out _, out int ioThreads);
             ThreadPool.SetMinThreads(Settings.Default.MinWorkerThreads, ioThreads);
 
             FunctionManager.Instance.LogLevel = (Interfaces.LogLevel)Enum.Parse(typeof(Interfaces.LogLevel), AppSettings.LogLevelSetting.ToString());
