@@ -134,6 +134,8 @@ class Controller(XElement db) {
     public IEnumerable<XElement> Get(XElement r, XElement s) {
         if (r.Name == "Clock") return new[] { ClockAnswer(r) };
         var ms = s?.Elements(r.Name).Where(c => Match(r, c)).ToList();
+        // a request for child elements (Mnet > RefSystemList) is answered by the records that hold them
+        if (r.HasElements && ms?.Any(c => c.HasElements) == true) ms = ms.Where(c => r.Elements().Any(e => c.Element(e.Name) != null)).ToList();
         return ms == null || ms.Count == 0 ? new[] { Fill(r, null) } : ms.Select(c => Fill(r, c));
     }
 
