@@ -271,6 +271,7 @@ namespace CcModel
         public void CopyCommInfo(CC org)
         {
             IpAddress = org.IpAddress;
+            SystemData.IPAddress = org.SystemData.IPAddress;
             Port = org.Port;
             Model_xml = org.Model_xml;
             Version_xml = org.Version_xml;

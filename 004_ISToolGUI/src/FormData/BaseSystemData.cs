@@ -172,7 +172,6 @@ namespace ISTool.GUI.FormData
                 bool ok = e.Result == FunctionResult.OK && res.Where(r => r.Key.Equals(cc.ID)).All(r => r.Value == CommResult.OK);
                 if (ok)
                 {
-                    Number = cc.SystemData.Number;
                     Version = cc.SystemData.Version;
                     VersionIF = cc.SystemData.VersionIF;
                 }

@@ -36,6 +36,8 @@ namespace ISTool.GUI.Forms
         public uctComposition(int no)
         {
             this.InitializeComponent();
+            // Mono makes a text box's window when its Visible changes; made before this control's window, a hidden one stays off screen
+            this.CreateControl();
 
             this.CcNo = no;
             this.isInit = true;
