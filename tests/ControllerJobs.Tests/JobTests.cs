@@ -66,12 +66,14 @@ namespace ControllerJobs.Tests
         }
 
         // as ctlCommunicationBase.communicate: Start, then wait for OnCompleted
-        static T Run<T>(Functions kind, System.Collections.Generic.IEnumerable<CC> ccs) where T : class
+        static T Run<T>(Functions kind, System.Collections.Generic.IEnumerable<CC> ccs) where T : class =>
+            Run<T>(kind, f => ((IFunc_OperateSc)f).Start(ccs));
+        static T Run<T>(Functions kind, Action<IFunction> start) where T : class
         {
             var f = Manager.CreateFunction(kind);
             var done = new ManualResetEvent(false);
             f.OnCompleted += (o, e) => done.Set();
-            ((IFunc_OperateSc)f).Start(ccs);
+            start(f);
             Assert.True(done.WaitOne(60000), kind + " did not complete");
             return f as T;
         }
@@ -131,9 +133,13 @@ namespace ControllerJobs.Tests
             Assert.Empty(check.ChmErrorAddress);
             AllOk(Run<IFunction>(Functions.TransmitFloor, m.CCs));
             AllOk(Run<IFunction>(Functions.Transmit, m.CCs));
+            // the floor image uploaded (the default one: none was there to download) comes back in the new read
+            var img = FloorImageUtility.GetFloorImagePath(1, new CcID(1).CcSubNo, FloorImageUtility.ComposeImageFileName(FloorImageUtility.FloorImageType.LCD, 1, "gif"), true);
+            File.Delete(img);
             var back = Site();
             Read(back);
             Assert.Equal("Site B", back.FindCC(new CcID(1)).SystemData.Name);
+            Assert.Equal(FloorImageUtility.GetDefaultFloorImage(FloorImageUtility.FloorImageType.LCD), File.ReadAllBytes(img));
 
             // Send changes (ctlTransmit.DoTransmitIndividual): the new read is the comparison model, the changed controllers are sent
             m.FindCC(new CcID(1)).SystemData.Name = "Site C";
@@ -150,6 +156,27 @@ namespace ControllerJobs.Tests
             Assert.All(Run<IFuncCheck>(Functions.MonitorCheck, again.CCs).CheckResult, r => Assert.Equal(CheckResult.OK, r.Value));
             AllOk(Run<IFunction>(Functions.Monitor, again.CCs));
             Assert.Equal("Site C", again.FindCC(new CcID(1)).SystemData.Name);
+        }
+
+        [Fact]
+        public void VerifyReportsTheDifferencesOfAChangedModel()
+        {
+            var m = Site();
+            Read(m);
+            var main = m.FindCC(new CcID(1));
+            main.Group.Get(1).GroupName = "changed";
+            AllOk(Run<IFunction>(Functions.Verify, new[] { main }));
+            Assert.Contains(main.Verifier.DiffResult.InnerDataTable.Rows.Cast<System.Data.DataRow>(), r => r[1].Equals(new CcModel.Verify.DiffCode(1, 1, 8)));
+        }
+
+        [Fact]
+        public void CurrentSensorValuesOfAnMCt()
+        {
+            var main = Site().FindCC(new CcID(1));
+            var ch = ((MCt)main.Units.Add(typeof(MCt), 10)).GetChannel(1);
+            AllOk(Run<IFunction>(Functions.GetMCtValue, f => ((IFunc_OperateChannel)f).Start(new McChannel[] { ch })));
+            Assert.Equal(21.5m, ch.CurrentValue);
+            Assert.Equal(0.5m, ch.MonitorOffset);
         }
 
         [Fact]

@@ -101,7 +101,7 @@ namespace CcModel.Verify
             }
         }
 
-        public void LoadXml_McList(string xml) { m_xml_McList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_McList()); }
+        public void LoadXml_McList(string xml) { m_xml_McList = removeError(getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_McList()), r => { check(r.Address); check(r.Model); }); }
         public void LoadXml_MnetGroupList(string xml) { m_xml_MnetGroupList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_MnetGroupList()); }
         public void LoadXml_DdcInfoList(string xml) { m_xml_DdcInfoList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_DdcInfoList()); }
         public void LoadXml_ViewInfoList(string xml) { m_xml_ViewInfoList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_ViewInfoList()); }
