@@ -136,8 +136,8 @@ namespace CcModel
 
                 try
                 {
-                    // sensibleSW becomes true when the reply says Off, so the stored flag is the
-                    // inverse of an On/Off reading; if the field cannot be read it stays false.
+                    // sensibleSW becomes true when the reply says Disable, so the stored flag is the
+                    // inverse of an Enable/Disable reading; if the field cannot be read it stays false.
                     sensibleSW = paraData.SensibleSW == SensibleSWValues.Disable;
                     hasData = true;
                 }
