@@ -19,7 +19,7 @@ Public Class XmlSettingsAccesser
     Sub New()
         ' The file sits next to the executing assembly. Loading happens at construction, so
         ' the properties already reflect the file.
-        Me.mXmlPath = GetMyPath() & "\Settings.xml"
+        Me.mXmlPath = Path.Combine(GetMyPath(), "Settings.xml")
         Me.LoadXml()
     End Sub
 

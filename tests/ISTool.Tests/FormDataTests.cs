@@ -1,6 +1,8 @@
+using System;
 using System.Collections.Generic;
 using System.Linq;
 using CcModel;
+using ISTool.GUI.Data;
 using ISTool.GUI.FormData;
 using Xunit;
 
@@ -13,6 +15,22 @@ namespace ISTool.Tests
             var m = new CcData(CountryList.OTHER);
             cc = m.AddParentCC(CcKind.AE200_UseMnet, 1);
             return m;
+        }
+
+        [Fact]
+        public void IndoorModelLists_LoadFromProgramFolder()
+        {
+            string cwd = Environment.CurrentDirectory;
+            // as Program.Main sets it
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory;
+            try
+            {
+                KisyuModel.ReadData();
+                KisyuData.ReadData();
+            }
+            finally { Environment.CurrentDirectory = cwd; }
+            Assert.NotEqual(0, KisyuModel.KisyuModelDataTable.Rows.Count);
+            Assert.NotEqual(0, KisyuData.KisyuDataTable.Rows.Count);
         }
 
         [Fact]

@@ -61,9 +61,10 @@ namespace ISTool.GUI.Forms
                 this.cmbSyubetsu.SelectedIndex = 0;
             }
 
+            // The KEY columns hold Int64, and Mono matches SelectedValue by Equals, so the saved keys go back as Int64.
             if (this.selLastKatashiki != -1)
             {
-                this.cmbKatashiki.SelectedValue = this.selLastKatashiki;
+                this.cmbKatashiki.SelectedValue = (Int64)this.selLastKatashiki;
             }
             else if (this.cmbKatashiki.Items.Count > 0)
             {
@@ -72,7 +73,7 @@ namespace ISTool.GUI.Forms
 
             if (this.selLastKatamei != -1)
             {
-                this.cmbKatamei.SelectedValue = this.selLastKatamei;
+                this.cmbKatamei.SelectedValue = (Int64)this.selLastKatamei;
             }
             else if (this.cmbKatamei.Items.Count > 0)
             {
