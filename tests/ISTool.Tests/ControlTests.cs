@@ -3,6 +3,7 @@ using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 using ISTool.GUI.Forms.Controls;
+using ISTool.GUI.Forms.FloorSetting;
 using ISTool.GUI.Forms.PriceSetting;
 using Xunit;
 using static ISTool.GUI.FormData.PriceSettingData;
@@ -71,6 +72,18 @@ namespace ISTool.Tests
             Assert.Equal((780, 990, CoreTimeKindList.Pattern3), (s, e, kind));
             for (int h = 0; h < 17; h++) bar.SetTimeZone(null, h, 0, h, 30, CoreTimeKindList.Pattern2);
             Assert.False(bar.CanAddTimeZone(20, 0, 20, 30, CoreTimeKindList.Pattern4));
+        }
+
+        [Fact]
+        public void FloorNumberDialog_TakesTypedNumber()
+        {
+            using (var dlg = new dlgSetFloorNum(10))
+            {
+                dlg.FloorNum = 0;
+                dlg.Show();
+                dlg.Controls.OfType<uctIntegerUpDown>().Single().Controls.OfType<TextBox>().Single().Text = "2";
+                Assert.Equal(2, dlg.FloorNum);
+            }
         }
     }
 }

@@ -19,5 +19,15 @@ namespace ISTool.GUI.Forms.FloorSetting
             bool full = MaxLength > 0 && box != null && box.TextLength - box.SelectionLength >= MaxLength;
             e.Handled = !char.IsDigit(e.KeyChar) || full;
         }
+
+        /// <summary>
+        /// Mono leaves ChangingText set when the text it writes is unchanged (as at EndInit), so the
+        /// next typed number would not count as a user edit and Value would ignore it.
+        /// </summary>
+        protected override void UpdateEditText()
+        {
+            base.UpdateEditText();
+            ChangingText = false;
+        }
     }
 }

@@ -13,7 +13,7 @@ namespace ISTool.GUI.Forms.MCtSetting
     public class uctMCtChSetting : UserControl
     {
         private readonly Label lblCh = new Label { Location = new Point(4, 8), Size = new Size(40, 20) };
-        private readonly ComboBox cmbSensor = new ComboBox { Location = new Point(48, 4), Size = new Size(110, 21), DropDownStyle = ComboBoxStyle.DropDownList };
+        private readonly ComboBox cmbSensor = new ComboBox { Location = new Point(48, 4), Size = new Size(110, 21), DropDownStyle = ComboBoxStyle.DropDownList, FormattingEnabled = true };
         private readonly TextBox txtName = new TextBox { Location = new Point(164, 4), Size = new Size(150, 20), MaxLength = 20 };
         private readonly Button btnGet = new Button { Location = new Point(320, 3), Size = new Size(60, 24), Text = "Get" };
         private readonly Label lblValue = new Label { Location = new Point(386, 8), Size = new Size(110, 20) };
@@ -32,6 +32,8 @@ namespace ISTool.GUI.Forms.MCtSetting
         {
             Size = new Size(500, 32);
             cmbSensor.Items.AddRange(new object[] { MCtSensorType.Nouse, MCtSensorType.Temperature, MCtSensorType.Humidity });
+            cmbSensor.Format += (s, e) => e.Value = (MCtSensorType)e.ListItem == MCtSensorType.Temperature ? Resources_Verify.Val_MCt_SensorType_Temp
+                : (MCtSensorType)e.ListItem == MCtSensorType.Humidity ? Resources_Verify.Val_MCt_SensorType_Humid : Resources_Verify.Val_MCt_SensorType_Nouse;
             Controls.AddRange(new Control[] { lblCh, cmbSensor, txtName, btnGet, lblValue });
             btnGet.Click += btnGet_Click;
         }
