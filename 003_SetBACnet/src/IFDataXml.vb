@@ -786,6 +786,10 @@ Public Class IFDataXml
         Me.mIFDatAcc.SystemData.SubnetMaskLan2.Use = True
         Me.mIFDatAcc.SystemData.GwLan2.Use = True
         Me.mIFDatAcc.SystemData.MacAddress2.Use = Me.UseGetRequest Or Me.UseALL
+        ' The M-NET items are included in every mode, except where the EC case below drops them.
+        Me.mIFDatAcc.SystemData.MnetAdrs.Use = True
+        Me.mIFDatAcc.SystemData.KaAdrs.Use = True
+        Me.mIFDatAcc.SystemData.Prohibit.Use = True
 
         ' UseEc and SettingMode are never requested or written here, although their values
         ' steer this method and the response checks.
@@ -833,8 +837,9 @@ Public Class IFDataXml
     Private Shared Function IsNotResponcedSystemDataAE200(ByVal ifdatAcc As IFDataAccess) As Boolean
         ' Set-reply check. GwLan and the secondary LAN items are required whatever mIPver
         ' holds; the primary address and mask are required only when mIPver is not "IPV6".
-        ' With UseEC, all three EC slots must be present. With SettingMode "ON", each slot
-        ' also needs its MnetAdrsEc, KaAdrsEc, ProhibitEc and ExternalEc.
+        ' With UseEC, all three EC slots must be present, otherwise MnetAdrs, KaAdrs and
+        ' Prohibit. With SettingMode "ON", each slot also needs its MnetAdrsEc, KaAdrsEc,
+        ' ProhibitEc and ExternalEc.
         If Not ifdatAcc.Packet.Use Then Return True
         If Not ifdatAcc.Command.Use Then Return True
         If Not ifdatAcc.DatabaseManager.Use Then Return True
@@ -866,6 +871,8 @@ Public Class IFDataXml
                     End If
                 End If
             Next
+        ElseIf Not (ifdatAcc.SystemData.MnetAdrs.Use AndAlso ifdatAcc.SystemData.KaAdrs.Use AndAlso ifdatAcc.SystemData.Prohibit.Use) Then
+            Return True
         End If
 
 
@@ -890,6 +897,7 @@ Public Class IFDataXml
         If Not ifdatAcc.SystemData.GwLan.Use Then Return True
 
         If Not ifdatAcc.SystemData.OldTypeMode.Use Then Return True
+        If Not (ifdatAcc.SystemData.MnetAdrs.Use AndAlso ifdatAcc.SystemData.KaAdrs.Use AndAlso ifdatAcc.SystemData.Prohibit.Use) Then Return True
 
         ' Number gates the rest: without it the reply counts as incomplete. With it,
         ' VersionDetail, VersionDb and both MAC addresses must also be present. EC items are

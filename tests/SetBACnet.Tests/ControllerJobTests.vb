@@ -75,10 +75,15 @@ Public Class ControllerJobTests
         Dim f = Main()
         Menu(f, "GetSettingsToolStripMenuItem_Click")
         f.GetIFDatAcc.BACnet.DeviceObjectIdentifier.Value = "1234"
+        Dim mnet = f.GetIFDatAcc.SystemData
+        mnet.MnetAdrs.Value = "201" : mnet.KaAdrs.Value = "202" : mnet.Prohibit.Value = "RC_ONLY"
         Assert.Empty(Menu(f, "PutSettingsToolStripMenuItem_Click"))
         f.GetIFDatAcc.BACnet.DeviceObjectIdentifier.Value = "7"
-        Menu(f, "GetSettingsToolStripMenuItem_Click")
+        mnet.MnetAdrs.Value = "0" : mnet.KaAdrs.Value = "" : mnet.Prohibit.Value = "SC_ALL"
+        Assert.Empty(Menu(f, "GetSettingsToolStripMenuItem_Click"))
         Assert.Equal("1234", f.GetIFDatAcc.BACnet.DeviceObjectIdentifier.Value)
+        mnet = f.GetIFDatAcc.SystemData
+        Assert.Equal({"201", "202", "RC_ONLY"}, {mnet.MnetAdrs.Value, mnet.KaAdrs.Value, mnet.Prohibit.Value})
         f.Dispose()
     End Sub
 

@@ -31,6 +31,9 @@ Public Class JobTests
         Assert.IsType(Of BasicSystemForm)(Shown(f))
         Assert.Equal(69, f.GetIFDatAcc.GetObjectRecords.Length)
         f.GetIFDatAcc.BACnet.DeviceObjectIdentifier.Value = "1234"
+        With f.GetIFDatAcc.SystemData
+            .MnetAdrs.Value = "201" : .KaAdrs.Value = "202" : .Prohibit.Value = "RC_ONLY"
+        End With
         Dim path = IO.Path.GetTempFileName
         Invoke(f, "SaveSettings", path, True)
         Dim major As String = "", minor As String = ""
@@ -39,6 +42,7 @@ Public Class JobTests
         Dim opened As New IFDataAccess
         Assert.True(opened.SetXml(File.ReadAllText(path)))
         Assert.Equal("1234", opened.BACnet.DeviceObjectIdentifier.Value)
+        Assert.Equal({"201", "202", "RC_ONLY"}, {opened.SystemData.MnetAdrs.Value, opened.SystemData.KaAdrs.Value, opened.SystemData.Prohibit.Value})
         Assert.Equal(New IFDataXml(f.GetIFDatAcc).GetSaveXml, New IFDataXml(opened).GetSaveXml)
         f.Dispose()
     End Sub
@@ -100,7 +104,7 @@ Public Class JobTests
     <Theory>
     <InlineData("MGroupButton", "GroupForm", "", "", "", "")>
     <InlineData("MBasicSystemButton", "BasicSystemForm", "IP2Text", "0.1.2.3", "192.168.3.10", "IPAdrsLan2=""192.168.3.10""")>
-    <InlineData("MMNETButton", "MNETForm", "MNETAdrsText", "300", "201", "")>
+    <InlineData("MMNETButton", "MNETForm", "MNETAdrsText", "300", "201", "MnetAdrs=""201""")>
     <InlineData("MBACnetButton", "BACnetForm", "DeviceIDText", "9999999", "1234", "DeviceObjectIdentifier=""1234""")>
     <InlineData("MDeviceButton", "DeviceAddressForm", "", "", "", "")>
     <InlineData("MCOVButton", "COVForm", "", "", "", "")>
