@@ -599,16 +599,16 @@ namespace CcModel {
                     // ch毎に値を取得
                     switch (ch.No) {
                         case 1:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse1;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse1MC;
                             break;
                         case 2:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse2;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse2MC;
                             break;
                         case 3:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse3;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse3MC;
                             break;
                         case 4:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse4;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse4MC;
                             break;
                         default:
                             continue;

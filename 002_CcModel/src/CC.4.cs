@@ -407,7 +407,7 @@ namespace CcModel {
             var xml = new XML_ControlGroup.XmlData_MnetGroupList();
             foreach (var mg in Group.Settings) {
                 // DC groups are listed per contact, using the parent DC's address and the contact
-                // number, with model DC; the sub-model SC is added only when outputModelType is
+                // number, with model DC; the empty sub-model is added only when outputModelType is
                 // true.
                 if (mg is DcGroup) {
                     // DC
@@ -419,7 +419,7 @@ namespace CcModel {
                                 mg.GroupNo,
                                 c.ParentDC.Address, c.No,
                                 XML_ControlGroup.GroupModelValues.DC,
-                                XML_ControlGroup.GroupSubModelValues.SC);
+                                XML_ControlGroup.GroupSubModelValues.None);
                         } else {
                             x = new XML_ControlGroup.XmlData_MnetGroupRecord(
                                 mg.GroupNo,
@@ -434,7 +434,7 @@ namespace CcModel {
                         // outputModelType = falseの場合
                         //when false - GroupSubModelはあるけど不要。(RC,DC以外から送ってくるけど送らなくていい)
                         var WgroupModel = XML_ControlGroup.GroupModelValues.None;
-                        var WgroupSubModel = XML_ControlGroup.GroupSubModelValues.SC;
+                        var WgroupSubModel = XML_ControlGroup.GroupSubModelValues.None;
                         bool isEOA = false;
                         if (unit is IndoorUnit) {
                             // When outputModelType is false, indoor units keep the NULL model and
@@ -455,7 +455,7 @@ namespace CcModel {
                         } else if (unit is RCUnit) {
                             WgroupModel = XML_ControlGroup.GroupModelValues.RC;
                         } else if (unit is SCUnit) {
-                            WgroupModel = XML_ControlGroup.GroupModelValues.SF;
+                            WgroupModel = XML_ControlGroup.GroupModelValues.SC;
                         } else if (unit is AHC) {
                             WgroupModel = XML_ControlGroup.GroupModelValues.AHC;
                         }
@@ -520,9 +520,9 @@ namespace CcModel {
             foreach (var a in Block.Settings) {
                 var aNo = a.No;
                 foreach (var g in a.Groups) {
-                    // Every area-to-group record uses the model ID IdealI, whatever the group
+                    // Every area-to-group record uses the model ID MNET, whatever the group
                     // contains.
-                    var x = new XML_ControlGroup.XmlData_AreaGroupRecord(aNo, g.GroupNo, XML_ControlGroup.ModelIDValues.IdealI);
+                    var x = new XML_ControlGroup.XmlData_AreaGroupRecord(aNo, g.GroupNo, XML_ControlGroup.ModelIDValues.MNET);
                     xml.AddRecord(x);
                 }
             }

@@ -111,7 +111,7 @@ namespace CcModel
             for (int i = 1; i <= 4; i++)
             {
                 xmlRecord.SetPulse(i, null);
-                xmlRecord.SetUnit(i, XmlParser.XML_Measure.UnitValues.kW);
+                xmlRecord.SetUnit(i, XmlParser.XML_Measure.UnitValues.kWh);
                 xmlRecord.SetName(i, string.Empty);
             }
             //内蔵パルスチャンネル設定情報あり

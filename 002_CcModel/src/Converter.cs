@@ -1985,7 +1985,7 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<SE.SensibleLevelValues, SensibleCtrl.CtrlLevelList> m_tbl = new System.Collections.Generic.Dictionary<SE.SensibleLevelValues, SensibleCtrl.CtrlLevelList>
             {
-                { SE.SensibleLevelValues.Auto, SensibleCtrl.CtrlLevelList.Auto },
+                { SE.SensibleLevelValues.Off, SensibleCtrl.CtrlLevelList.Auto },
                 { SE.SensibleLevelValues.Low, SensibleCtrl.CtrlLevelList.Low },
                 { SE.SensibleLevelValues.High, SensibleCtrl.CtrlLevelList.High }
             };

@@ -34,8 +34,6 @@ namespace XmlParser.XML_ControlGroup
     public enum ModelIDValues
     {
         MNET,    // MNETアドレス
-        // 002 (model) names without wire text in this table: never written to or read from a controller
-        IdealI,
     }
 
     public enum ILModelValues
@@ -100,7 +98,6 @@ namespace XmlParser.XML_ControlGroup
         BuEGet,
         IcEOA,
         IcFile,
-        SF,
         WebBu,
     }
     public enum GroupSubModelValues
@@ -111,8 +108,6 @@ namespace XmlParser.XML_ControlGroup
         HH,     // DC GROUP-HH
         EOA,    // DC GROUP-EOA
         None,   // 無し
-        // 002 (model) names without wire text in this table: never written to or read from a controller
-        SC,
     }
 
 }

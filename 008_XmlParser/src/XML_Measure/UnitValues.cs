@@ -16,7 +16,5 @@ namespace XmlParser.XML_Measure
         mJ = 3,
         
         Other = 4,
-        // 002 (model) names without wire text in this table: never written to or read from a controller
-        kW,
     }
 }

@@ -12,7 +12,5 @@ namespace XmlParser.XML_SensibleControl
         Low = 1,
         
         High = 2,
-        // 002 (model) names without wire text in this table: never written to or read from a controller
-        Auto,
     }
 }
