@@ -712,7 +712,7 @@ namespace CcModel
                                         ic = Units.Add(typeof(OC), address);
                                     break;
 
-                                case ApportionRefSystemModelValues.PI:
+                                case ApportionRefSystemModelValues.PU:
                                     // ポンプユニットの場合
                                     if (!Available_ApportionRefSystem_PumpUnit || !Unit.IsOutdoorAddress(address)) continue;
                                     ic = Units[address];
@@ -722,7 +722,7 @@ namespace CcModel
                                     }
                                     break;
 
-                                case ApportionRefSystemModelValues.FU:
+                                case ApportionRefSystemModelValues.IC:
                                     if (!Unit.IsIndoorAddress(address)) continue;
                                     ic = Units[address];
                                     if (ic == null)

@@ -146,7 +146,8 @@ namespace CcModel
         public bool Available_GuiData { get { return ISToolVersion_xml >= 1.1; } }
         public bool Available_ExOutput { get { return ISToolVersion_xml >= 1.1; } }
         public bool Available_EneBlock { get { return IsParent && SystemCCs.Any(c => c.UseMnet); } }
-        public bool Available_ApportionRefSystemList { get { return UseApportion; } }
+        /// <summary>AE200の冷媒系統一覧 (AeSubNo 0 は親CC自身のM-NET)</summary>
+        public bool Available_ApportionRefSystemList { get { return IsAE200; } }
         public bool Available_ModelName { get { return UseApportion; } }
         public bool Available_InterlockControl { get { return UseMnet && ISToolVersion_xml >= 1.2; } }
         public bool Available_InterlockInputList_DefrostStatus { get { return ISToolVersion_xml >= 1.5; } }
@@ -180,11 +181,11 @@ namespace CcModel
             Charge = new ChargeSetting();
         }
 
-        /// <summary>どのグループにも属さないユニットを削除する</summary>
+        /// <summary>どのグループにも冷媒系統にも属さないユニットを削除する</summary>
         public void RemoveVacantUnits()
         {
             var used = new HashSet<int>(Group.UnitGroupSettings.SelectMany(g => g.Units).Select(u => u.Address));
-            foreach (var u in Units.Where(u => !used.Contains(u.Address) && !(u is MC)).ToArray())
+            foreach (var u in Units.Where(u => !used.Contains(u.Address) && !(u is MC) && RefSystem.FindByUnitAddress(u.Address) == null).ToArray())
                 Units.RemoveAt(u.Address);
         }
 

@@ -139,6 +139,8 @@ namespace ControllerJobs.Tests
             var back = Site();
             Read(back);
             Assert.Equal("Site B", back.FindCC(new CcID(1)).SystemData.Name);
+            // group 1 holds the remote controller 101 besides its indoor units
+            Assert.Contains(((UnitGroup)back.FindCC(new CcID(1)).Group.Get(1)).Units, u => u is RC && u.Address == 101);
             Assert.Equal(FloorImageUtility.GetDefaultFloorImage(FloorImageUtility.FloorImageType.LCD), File.ReadAllBytes(img));
 
             // Send changes (ctlTransmit.DoTransmitIndividual): the new read is the comparison model, the changed controllers are sent
@@ -166,7 +168,8 @@ namespace ControllerJobs.Tests
             var main = m.FindCC(new CcID(1));
             main.Group.Get(1).GroupName = "changed";
             AllOk(Run<IFunction>(Functions.Verify, new[] { main }));
-            Assert.Contains(main.Verifier.DiffResult.InnerDataTable.Rows.Cast<System.Data.DataRow>(), r => r[1].Equals(new CcModel.Verify.DiffCode(1, 1, 8)));
+            // only the change: what was read (icons and sensor names the controller has no record of, the refrigerant system) agrees
+            Assert.Equal(new[] { "1-1-8" }, main.Verifier.DiffResult.InnerDataTable.Rows.Cast<System.Data.DataRow>().Select(r => r[1].ToString()));
         }
 
         [Fact]

@@ -104,12 +104,12 @@ namespace CcModel.Verify
         public void LoadXml_McList(string xml) { m_xml_McList = removeError(getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_McList()), r => { check(r.Address); check(r.Model); }); }
         public void LoadXml_MnetGroupList(string xml) { m_xml_MnetGroupList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_MnetGroupList()); }
         public void LoadXml_DdcInfoList(string xml) { m_xml_DdcInfoList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_DdcInfoList()); }
-        public void LoadXml_ViewInfoList(string xml) { m_xml_ViewInfoList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_ViewInfoList()); }
+        public void LoadXml_ViewInfoList(string xml) { m_xml_ViewInfoList = addAbsent(getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_ViewInfoList()), r => r.Group, m_xml_MnetGroupList.Select(r => (Func<int>)(() => r.Group)), g => new XmlData_ViewInfoRecord(g, 0)); }
         public void LoadXml_MnetList(string xml) { m_xml_MnetList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_MnetList()); }
         public void LoadXml_InterlockList(string xml) { m_xml_InterlockList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_InterlockList()); }
         public void LoadXml_AreaGroupList(string xml) { m_xml_AreaGroupList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_AreaGroupList()); }
         public void LoadXml_AreaList(string xml) { m_xml_AreaList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_AreaList()); }
-        public void LoadXml_McNameList(string xml) { m_xml_McNameList = getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_McNameList()); }
+        public void LoadXml_McNameList(string xml) { m_xml_McNameList = addAbsent(getFirstRecords(getLoadedParser<XMLParser_ControlGroup>(xml).GetData_McNameList()), r => r.Address, m_xml_McList.Select(r => (Func<int>)(() => r.Address)), a => new XmlData_McNameRecord(a)); }
         public void LoadXml_MeasureMCt(string xml) { m_xml_MeasureMCt = getLoadedParser<XMLParser_Measure>(xml).GetData_MeasureMct().ToArray(); }
         public void LoadXml_MeasureMCp(string xml) { m_xml_MeasureMCp = getLoadedParser<XMLParser_Measure>(xml).GetData_MeasureMcp().ToArray(); }
         public void LoadXml_MeasureSelf(string xml) { m_xml_MeasureSelf = getLoadedParser<XMLParser_MeasureSelf>(xml).GetData_MeasureSelfMcp().FirstOrDefault(); }
@@ -149,6 +149,16 @@ namespace CcModel.Verify
             var result = new Dictionary<TList, IEnumerable<TRecord>>();
             foreach (var l in removeError(lists, listChecker)) result[l] = removeError(l.Records, checker);
             return result;
+        }
+
+        /// <summary>
+        /// 先に読んだ一覧(群・MC)の番号で記録の無いものに、読込(CC)が記録無しでモデルに残す値(アイコン0・名称"")の記録を足す
+        /// </summary>
+        IEnumerable<TRecord> addAbsent<TRecord>(IEnumerable<TRecord> records, Func<TRecord, int> no, IEnumerable<Func<int>> known, Func<int, TRecord> create)
+        {
+            Func<Func<int>, int?> read = f => { try { return f(); } catch (Exception) { return null; } };
+            var have = records.Select(r => read(() => no(r))).ToArray();
+            return records.Concat(known.Select(read).Where(n => n != null && !have.Contains(n)).Distinct().Select(n => create(n.Value))).ToArray();
         }
 
         /// <summary>値を読む (無い/読めない値は例外)</summary>

@@ -10,9 +10,7 @@ namespace XmlParser.XML_Apportion
         OS,	 // 室外機	
         PU,	 // PUMY	
         // 002 (model) names without wire text in this table: never written to or read from a controller
-        FU,
         PAC,
-        PI,
         RHAC,
     }
 
