@@ -956,7 +956,7 @@ namespace CcModel
             foreach (int adrs in targetAdrs)
             {
                 var subData = new XmlData_MnetAddress(adrs);
-                subData.AddMonitorValue(XmlData_MnetAddress.MonitorValue.Model);
+                subData.AddMonitorValue(XmlData_MnetAddress.MonitorValue.CapacityCode);
                 xml.AddData_MnetAddress(subData);
             }
             string result = xml.ToFullXmlString(XmlCommandType.GetRequest);

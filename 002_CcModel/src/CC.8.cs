@@ -106,9 +106,9 @@ namespace CcModel
                 try
                 {
                     group = data.Group;
-                    if (data.AutoModeSWEx != XmlParser.XML_Mnet.AutoModeSWExValues.AUTO) // マニュアル(COOL/DRY/FAN/HEAT)
+                    if (data.AutoModeSWEx == XmlParser.XML_Mnet.AutoModeSWExValues.DISABLE) // マニュアル(COOL/DRY/FAN/HEAT)
                     {
-                        // Any mode other than AUTO takes the group out of the weighting targets;
+                        // A group whose auto mode is DISABLE is taken out of the weighting targets;
                         // removing a key that is not present does nothing.
                         targetGroup.Remove(group);
                     }

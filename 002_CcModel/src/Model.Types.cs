@@ -192,7 +192,7 @@ namespace CcModel
         SortedDictionary<int, AutoChangeOver> m_settings = new SortedDictionary<int, AutoChangeOver>();
         public IEnumerable<AutoChangeOver> Settings { get { return m_settings.Values; } }
         public bool IsUpdate { get; set; }
-        /// <summary>ブロックにグループ(群番号→重みコード)を加える。重みコード0のグループを代表とする</summary>
+        /// <summary>ブロックにグループ(群番号→重みコード)を加える。重みコード100のグループを代表とする (ほかは送信時に容量比1～99)</summary>
         public void AddGroupByWeightCode(int blockNo, Dictionary<int, int> groups)
         {
             AutoChangeOver aco;
@@ -200,7 +200,7 @@ namespace CcModel
             foreach (var g in groups)
             {
                 aco.Groups[g.Key] = g.Value;
-                if (g.Value == 0) { aco.RepGroupNo = g.Key; aco.ChangeMode = ChangeoverMode.RepGroup; }
+                if (g.Value == 100) { aco.RepGroupNo = g.Key; aco.ChangeMode = ChangeoverMode.RepGroup; }
                 else if (aco.ChangeMode == ChangeoverMode.Off) aco.ChangeMode = ChangeoverMode.Auto;
             }
         }

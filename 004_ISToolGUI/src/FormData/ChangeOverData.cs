@@ -28,7 +28,10 @@ namespace ISTool.GUI.FormData
                 ChangeOverInfo info;
                 if (!m_infos.TryGetValue(s.ModeBlockNo, out info)) continue;
                 s.ChangeMode = (ChangeoverMode)info.ChageMode;
-                s.RepGroupNo = info.RepGroupNo;
+                s.RepGroupNo = s.ChangeMode == ChangeoverMode.RepGroup ? info.RepGroupNo : 0;
+                // 代表グループの重みコードは100、ほかのグループは送信時に容量比(1～99)を決める
+                foreach (var g in s.Groups.Keys.ToList())
+                    s.Groups[g] = g == s.RepGroupNo ? 100 : s.Groups[g] == 100 ? 0 : s.Groups[g];
             }
             m_currentCc.AutoChangeOver.IsUpdate = true;
         }

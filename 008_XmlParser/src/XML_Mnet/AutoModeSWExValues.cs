@@ -11,7 +11,5 @@ namespace XmlParser.XML_Mnet
         ONE_SETPOINT = 1,
         
         DISABLE = 2,
-        // 002 (model) names without wire text in this table: never written to or read from a controller
-        AUTO,
     }
 }
