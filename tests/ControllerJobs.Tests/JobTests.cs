@@ -18,7 +18,8 @@ namespace ControllerJobs.Tests
     {
         readonly Process[] procs;
         public readonly string Data = Path.Combine(Path.GetTempPath(), "ctljobs-" + Guid.NewGuid().ToString("N") + ".xml");
-        public StandIn()
+        public StandIn() : this("127.0.0.71,127.0.0.72") { }
+        protected StandIn(string ips)
         {
             var dir = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(typeof(StandIn).Assembly.Location), "../../../../stubs/Controller/bin"));
             File.Copy(Path.Combine(dir, "Site.xml"), Data, true);
@@ -27,7 +28,7 @@ namespace ControllerJobs.Tests
             var set = (System.Configuration.ApplicationSettingsBase)typeof(ISToolLibrary.Function.FunctionManager).Assembly
                 .GetType("ISToolLibrary.Properties.Settings").GetProperty("Default").GetValue(null);
             set["MnetStatus_WatchInterval_ms"] = 200; set["MnetStatus_NormalCheckSpan_ms"] = 500; set["MnetStatus_NormalCheckTimeout_ms"] = 10000; set["SendTimeout_ms"] = 5000;
-            procs = new[] { Start(dir, "127.0.0.71,127.0.0.72", "--data " + Data), Start(dir, "127.0.0.73", "--fail 500") };
+            procs = new[] { Start(dir, ips, "--data " + Data), Start(dir, "127.0.0.73", "--fail 500") };
         }
         static Process Start(string dir, string ips, string more)
         {
@@ -216,6 +217,60 @@ namespace ControllerJobs.Tests
                 m.AddParentCC(CcKind.AE200_UseMnet, no++).SystemData.IPAddress = ip;
             var r = ((IFuncCommunication)Run<IFunction>(Functions.GetVersion, m.CCs)).ScCommResults;
             Assert.Equal(new[] { CommResult.OK, CommResult.CommError, CommResult.CommError }, r.OrderBy(p => p.Key.CcNo).Select(p => p.Value).ToArray());
+        }
+
+        // an independent controller (EW-50), whose Read brings its refrigerant systems, on a stand-in of its own at 127.0.0.74
+        public class EW50StandIn : StandIn { public EW50StandIn() : base("127.0.0.71,127.0.0.72,127.0.0.74") { } }
+        public class IndependentController : IClassFixture<EW50StandIn>
+        {
+            static CcData ReadSite()
+            {
+                var m = new CcData(CountryList.OTHER);
+                var cc = m.AddParentCC(CcKind.EW50, 1);
+                cc.SystemData.IPAddress = "127.0.0.74";
+                cc.UserAuth.UserID = cc.UserAuth.Password = "maintenance";
+                Read(m);
+                return m;
+            }
+
+            // Send changes (ctlTransmit.DoTransmitIndividual): a new read is the comparison model; the controllers that differ
+            static CC[] Changed(CcData m)
+            {
+                var back = ReadSite();
+                m.CopyCommInfo(back);
+                m.UpdateBeforeCcData(back);
+                m.UpdateDifferentXmlFlag();
+                return m.GetChangedCC().ToArray();
+            }
+
+            [Fact]
+            public void ChangesOnlySendAfterAReadSendsTheAutoChangeOverAndMeasurementChangesAlone()
+            {
+                var m = ReadSite();
+                var cc = m.FindCC(new CcID(1));
+                Assert.Empty(Changed(m));
+
+                // Apply on the auto change-over and outdoor-unit measurement screens
+                var aco = new ISTool.GUI.FormData.ChangeOverData(m);
+                aco.LoadFromModel(cc.ID);
+                aco.GetChangeOverInfo(1).ChageMode = ISTool.GUI.FormData.ChangeOverData.ChangeOverInfo.ChangeModeList.Auto;
+                aco.SaveToModel();
+                var oc = new ISTool.GUI.FormData.MeasureOCData(m);
+                oc.LoadFromModel(cc.ID);
+                oc.GetMeasureOCInfo(51).IsEnableMeasurement = true;
+                oc.SaveToModel();
+                Assert.Equal(new[] { cc }, Changed(m));
+                Assert.Equal(new[] { "ChangeoverList", "MeasureOC" }, typeof(SettingDiff).GetFields()
+                    .Where(f => f.FieldType == typeof(SettingDiff.Item) && !((SettingDiff.Item)f.GetValue(cc.Diff)).Same).Select(f => f.Name).OrderBy(n => n));
+                AllOk(Run<IFunction>(Functions.Transmit, new[] { cc }));
+
+                var again = ReadSite().FindCC(new CcID(1));
+                var block = again.AutoChangeOver.Settings.Single();
+                Assert.Equal(ChangeoverMode.Auto, block.ChangeMode);
+                Assert.Equal(new System.Collections.Generic.Dictionary<int, int> { { 1, 40 }, { 2, 60 } }, block.Groups);
+                Assert.True(again.MeasureOC.Get(51).IsEnableMeasurement);
+                Assert.Equal("Roof OC", again.MeasureOC.Get(51).OCName);
+            }
         }
     }
 }

@@ -134,7 +134,7 @@ namespace ISTool.Tests
         public void ChangeOver_LoadChangeSave()
         {
             var m = model(out var cc);
-            cc.AutoChangeOver.AddGroupByWeightCode(1, new Dictionary<int, int> { { 5, 0 }, { 6, 30 } });
+            cc.AutoChangeOver.AddGroupByWeightCode(1, new Dictionary<int, int> { { 5, 100 }, { 6, 30 } });
             var d = new ChangeOverData(m);
             d.LoadFromModel(cc.ID);
             Assert.Null(d.GetChangeOverInfo(2));
@@ -146,6 +146,12 @@ namespace ISTool.Tests
             Assert.True(d.IsDataChanged());
             d.SaveToModel();
             Assert.Equal(ChangeoverMode.Auto, cc.AutoChangeOver.Settings.Single().ChangeMode);
+            // the weight codes the sender and the changes-only comparison read: no representative (100) left
+            Assert.Equal(new Dictionary<int, int> { { 5, 0 }, { 6, 30 } }, cc.AutoChangeOver.Settings.Single().Groups);
+            info.ChageMode = ChangeOverData.ChangeOverInfo.ChangeModeList.RepGroup;
+            info.RepGroupNo = 6;
+            d.SaveToModel();
+            Assert.Equal(new Dictionary<int, int> { { 5, 0 }, { 6, 100 } }, cc.AutoChangeOver.Settings.Single().Groups);
         }
 
         [Fact]
