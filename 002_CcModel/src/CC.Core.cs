@@ -90,7 +90,7 @@ namespace CcModel
             IpAddress = ip;
             return ip;
         }
-        public IPAddress GetConnectionIpAddr() { return IpAddress ?? CreateAndUpdateIpAddress(); }
+        public IPAddress GetConnectionIpAddr() { return CreateAndUpdateIpAddress(); }
         #endregion
 
         #region 設定

@@ -41,9 +41,12 @@ namespace ISTool.Tests
         public void Composition_AddKindIpSave_AndCountLimit()
         {
             var m = model(out var cc);
+            cc.SystemData.IPAddress = "127.0.0.140";
+            Assert.Equal("127.0.0.140", cc.GetConnectionIpAddr().ToString());
             var d = new CompositionData(m);
             d.LoadFromModel();
             Assert.True(d.IsExistData(1, 0));
+            d.SetIPAdrs(1, 0, "127.0.0.147");
             d.AddCCList(2, 0);
             d.SetCCKind(2, 0, CCKindList.AE200_NotUse);
             d.AddCCList(2, 1);
@@ -52,8 +55,12 @@ namespace ISTool.Tests
             d.SaveToModel();
             Assert.Equal(CcKind.AE200_NotuseMnet, m.FindCC(2).Kind);
             Assert.Equal("127.0.0.2", m.FindCC(2, 1).SystemData.IPAddress);
+            // a later request goes to the applied address
+            Assert.Equal("127.0.0.147", cc.GetConnectionIpAddr().ToString());
             d.DelCCList(2, 0);
             Assert.False(d.IsExistData(2, 1));
+            d.SaveToModel();
+            Assert.Equal(new[] { cc }, m.CCs);
             for (int no = 3; !d.IsMaxCnt(); no++) d.AddCCList(no, 0);
             Assert.Equal(CompositionData.CC_MAX, Enumerable.Range(1, 45).Count(n => d.IsExistData(n, 0)));
             Assert.False(d.CanChangeKind(45, CCKindList.EW50));
@@ -202,6 +209,20 @@ namespace ISTool.Tests
             for (int i = 0; i < PriceSettingData.MAX_PATTERN_NUM; i++, day = day.AddDays(1))
                 Assert.True(d.YearCoreDateList.AddSetting(PriceSettingData.CorePatternList.PatternA, day.Year, day.Month, day.Day));
             Assert.False(d.YearCoreDateList.AddSetting(PriceSettingData.CorePatternList.PatternB, day.Year, day.Month, day.Day));
+        }
+
+        [Fact]
+        public void MeasureSetting_EnabledOnlyWithMeterConnected()
+        {
+            var m = new CcData(CountryList.OTHER);
+            var cc = m.AddParentCC(CcKind.AE200_Account, 2);
+            m.AddSubCC(2, 1);
+            var d = new MeasureSettingData(m);
+            d.LoadFromModel(cc.ID);
+            cc.Charge.ApportionSetting.MeterConnection = ApportionSetting.MeterConnectionList.Use;
+            Assert.True(d.IsEnableSetting);
+            cc.Charge.ApportionSetting.MeterConnection = ApportionSetting.MeterConnectionList.NotUse;
+            Assert.False(d.IsEnableSetting);
         }
 
         [Fact]

@@ -49,6 +49,9 @@ namespace ISTool.GUI.Forms
 			m_model.AuthInfo.RenewScComposition(m_model.DataModel.CCs);
 
             FunctionManager.Instance.ClearXmlEndPoint();
+
+            // CC選択リストを新しい機器構成で作り直す
+            UpdateDisplay(m_model);
         }
 
 
