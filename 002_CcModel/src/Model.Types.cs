@@ -166,11 +166,11 @@ namespace CcModel
             return m_settings[icAdrs] = new EnergyManagement { IcUnitAdrs = icAdrs, MCpAdrs = mcpAdrs, MCpCh = mcpCh };
         }
         public void ClearAllSettings() { m_settings.Clear(); }
-        public bool IsExistCh(CC cc, int mcpAdrs, int mcpCh) { return Settings.Any(e => e.MCpAdrs == mcpAdrs && e.MCpCh == mcpCh); }
+        public bool IsExistCh(CC cc, int mcpAdrs, int mcpCh) { var ch = GetMCpChData(cc, mcpAdrs, mcpCh); return ch != null && ch.HasSetting; }
         public static bool IsTargetGroup(UnitGroup group) { return group.Units.Any(u => u is IUnitEnergyManagement); }
         public static McChannel GetMCpChData(CC cc, int mcpAdrs, int mcpCh)
         {
-            var mcp = cc.Units[mcpAdrs] as MCp;
+            var mcp = cc.getMCp(mcpAdrs);
             return mcp == null ? null : mcp.GetChannel(mcpCh);
         }
     }

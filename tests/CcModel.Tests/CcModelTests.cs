@@ -105,5 +105,20 @@ namespace CcModel.Tests
             sub.Verifier.CompareGroup();
             Assert.True(sub.Verifier.DiffResult.InnerDataTable.Rows.Count > 0);
         }
+
+        [Fact]
+        public void EnergyManagementOffersOnlyDefinedMCpChannels()
+        {
+            var sub = site().FindCC(1, 1);
+            var ch2 = ((MCp)sub.Units.Add(typeof(MCp), 20)).GetChannel(2);
+            ch2.Pulse = 1m; ch2.Unit = MCpCh.UnitType.kWh;
+            var pi = sub.InternalMCp.Create().GetChannel(1);
+            pi.Pulse = 1m; pi.Unit = MCpCh.UnitType.kWh;
+            sub.EnergyManagement.Add(1, 20, 2);
+            Assert.True(sub.EnergyManagement.IsExistCh(sub, 20, 2));
+            Assert.True(sub.EnergyManagement.IsExistCh(sub, 0, 1));
+            Assert.False(sub.EnergyManagement.IsExistCh(sub, 20, 1));
+            Assert.False(sub.EnergyManagement.IsExistCh(sub, 21, 2));
+        }
     }
 }
