@@ -28,7 +28,7 @@ namespace ISTool.GUI.FormData
         {
             get
             {
-                return m_currentCc.Charge.ApportionSetting.MeterConnection == ApportionSetting.MeterConnectionList.NotUse;
+                return m_currentCc.Charge.ApportionSetting.MeterConnection == ApportionSetting.MeterConnectionList.Use;
             }
         }
 
