@@ -216,13 +216,19 @@ namespace ISTool.Tests
         {
             var m = new CcData(CountryList.OTHER);
             var cc = m.AddParentCC(CcKind.AE200_Account, 2);
-            m.AddSubCC(2, 1);
+            ((MCp)m.AddSubCC(2, 1).Units.Add(typeof(MCp), 30)).GetChannel(1).Name = "Meter B";
             var d = new MeasureSettingData(m);
             d.LoadFromModel(cc.ID);
             cc.Charge.ApportionSetting.MeterConnection = ApportionSetting.MeterConnectionList.Use;
             Assert.True(d.IsEnableSetting);
             cc.Charge.ApportionSetting.MeterConnection = ApportionSetting.MeterConnectionList.NotUse;
             Assert.False(d.IsEnableSetting);
+            // the meter's row, filled before the screen shows it, shows its channels
+            var row = new ISTool.GUI.Forms.MeasureSetting.uctMeasureUnitSetting(1) { Visible = false };
+            row.DispData(d.MCpUnitDatas.Single());
+            System.Func<System.Windows.Forms.Control, IEnumerable<System.Windows.Forms.Control>> all = null;
+            all = c => c.Controls.Cast<System.Windows.Forms.Control>().SelectMany(x => all(x).Concat(new[] { x }));
+            Assert.Contains(all(row), c => c.Text == "Meter B");
         }
 
         [Fact]

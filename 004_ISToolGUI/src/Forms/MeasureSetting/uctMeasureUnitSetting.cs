@@ -55,7 +55,8 @@ namespace ISTool.GUI.Forms.MeasureSetting
             foreach (var c in chCtls)
             {
                 c.Visible = data.Channels.ContainsKey(c.ChNo);
-                if (c.Visible) c.DispData(data.Channels[c.ChNo]);
+                // Visible reads false while this row is still hidden, so the data decides
+                if (data.Channels.ContainsKey(c.ChNo)) c.DispData(data.Channels[c.ChNo]);
             }
         }
 
