@@ -469,16 +469,16 @@ namespace CcModel {
                             // Only channels 1 to 4 have a monitor key. Any other channel is reset
                             // and then left empty.
                             case 1:
-                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse1;
+                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse1MC;
                                 break;
                             case 2:
-                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse2;
+                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse2MC;
                                 break;
                             case 3:
-                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse3;
+                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse3MC;
                                 break;
                             case 4:
-                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse4;
+                                measureKey = XmlParser.XML_Measure.XmlData_MeasureMCp.MonitorValue.Pulse4MC;
                                 break;
                             default:
                                 continue;
@@ -599,16 +599,16 @@ namespace CcModel {
                     // ch毎に値を取得
                     switch (ch.No) {
                         case 1:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse1;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse1MC;
                             break;
                         case 2:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse2;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse2MC;
                             break;
                         case 3:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse3;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse3MC;
                             break;
                         case 4:
-                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse4;
+                            measureKey = XmlParser.XML_MeasureSelf.XmlData_MeasureSelfMCp.MonitorValue.Pulse4MC;
                             break;
                         default:
                             continue;

@@ -434,7 +434,7 @@ namespace CcModel {
                         // outputModelType = falseの場合
                         //when false - GroupSubModelはあるけど不要。(RC,DC以外から送ってくるけど送らなくていい)
                         var WgroupModel = XML_ControlGroup.GroupModelValues.None;
-                        var WgroupSubModel = XML_ControlGroup.GroupSubModelValues.SC;
+                        var WgroupSubModel = XML_ControlGroup.GroupSubModelValues.None;
                         bool isEOA = false;
                         if (unit is IndoorUnit) {
                             // When outputModelType is false, indoor units keep the NULL model and
@@ -522,7 +522,7 @@ namespace CcModel {
                 foreach (var g in a.Groups) {
                     // Every area-to-group record uses the model ID IdealI, whatever the group
                     // contains.
-                    var x = new XML_ControlGroup.XmlData_AreaGroupRecord(aNo, g.GroupNo, XML_ControlGroup.ModelIDValues.IdealI);
+                    var x = new XML_ControlGroup.XmlData_AreaGroupRecord(aNo, g.GroupNo, XML_ControlGroup.ModelIDValues.MNET);
                     xml.AddRecord(x);
                 }
             }

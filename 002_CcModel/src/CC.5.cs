@@ -419,7 +419,7 @@ namespace CcModel
                         // If looking up another controller or its address throws, that controller
                         // is dropped from the list entirely, not written with an empty IP. The
                         // record count can therefore be smaller than MngCCList.
-                        ip = this.GetCc(id).IpAddress.ToString();
+                        ip = this.GetCc(id).GetConnectionIpAddr().ToString();
                     }
                     catch (Exception)
                     {

@@ -184,7 +184,7 @@ namespace CcModel
         public void RemoveVacantUnits()
         {
             var used = new HashSet<int>(Group.UnitGroupSettings.SelectMany(g => g.Units).Select(u => u.Address));
-            foreach (var u in Units.Where(u => !used.Contains(u.Address) && !(u is MC)).ToArray())
+            foreach (var u in Units.Where(u => !used.Contains(u.Address) && !(u is MC) && RefSystem.FindByUnitAddress(u.Address) == null).ToArray())
                 Units.RemoveAt(u.Address);
         }
 

@@ -438,7 +438,7 @@ namespace CcModel
                 tool.SetData_ISTool(new XmlData_ISTool { ISToolVersion = CcData.ISTOOL_VERSION.ToString("0.0", System.Globalization.CultureInfo.InvariantCulture) });
                 var xmls = new List<string> { tool.ToFullXmlString(XmlCommandType.SetRequest),
                     fileSystemDataXml(), CreateSetXml_GuiData(), CreateSetXml_SeasonType(), CreateSetXml_McList(), CreateSetXml_MnetGroupList(),
-                    CreateSetXml_DdcInfoList(), CreateSetXml_ViewInfoList(), CreateSetXml_MnetList(), CreateSetXml_InterlockList(),
+                    CreateSetXml_DdcInfoList(), CreateSetXml_ViewInfoList(), CreateSetXml_MnetList(), fileRefSystemListXml(), CreateSetXml_InterlockList(),
                     CreateSetXml_AreaGroupList(), CreateSetXml_AreaList(), CreateSetXml_OcNameList(), CreateSetXml_IoNameList(), CreateSetXml_MeasureMCt(),
                     CreateSetXml_MeasureMCp(), CreateSetXml_MeasureOC(), CreateSetXml_McNameList(), CreateSetXml_MeasureSelf(),
                     CreateSetXml_InterlockControl(), CreateSetXml_InterlockIndexList() };
@@ -482,6 +482,20 @@ namespace CcModel
             return p.ToFullXmlString(XmlCommandType.SetRequest);
         }
 
+        /// <summary>設定ファイルの冷媒系統: LoadXml_RefSystemListが読む1つの一覧 (AIC系統はAIC群から作られるので書かない)</summary>
+        string fileRefSystemListXml()
+        {
+            if (!UseMnet) return null;
+            var list = new XmlData_RefSystemList();
+            foreach (var rf in RefSystem.Settings.Where(r => !(r is RefSystemACtrl)))
+                list.AddRecords(rf.Ics.Select(u => new XmlData_RefSystemRecord(rf.ParentUnit.Address, u.Address, RefSystemModelValues.FU))
+                    .Concat(rf.SubOcs.Select(u => new XmlData_RefSystemRecord(rf.ParentUnit.Address, u.Address, RefSystemModelValues.OS)))
+                    .Concat(rf.Pumps.Select(u => new XmlData_RefSystemRecord(rf.ParentUnit.Address, u.Address, RefSystemModelValues.BC))));
+            var p = new XMLParser_Mnet();
+            p.AddData_RefSystemList(list);
+            return p.ToFullXmlString(XmlCommandType.SetRequest);
+        }
+
         /// <summary>設定ファイルの種別と接続先アドレスを読む</summary>
         void loadFileSystemData(string xml)
         {
@@ -502,7 +516,7 @@ namespace CcModel
             try
             {
                 loadFileSystemData(xml); LoadXml_SystemData(xml); LoadXml_GuiData(xml); LoadXml_ScheduleControl(xml); LoadXml_McList(xml); LoadXml_MnetGroupList(xml);
-                LoadXml_DdcInfoList(xml); LoadXml_ViewInfoList(xml); LoadXml_MnetList(xml); LoadXml_InterlockList(xml); LoadXml_AreaGroupList(xml);
+                LoadXml_DdcInfoList(xml); LoadXml_ViewInfoList(xml); LoadXml_MnetList(xml); LoadXml_RefSystemList(xml, out IEnumerable<int> _); LoadXml_InterlockList(xml); LoadXml_AreaGroupList(xml);
                 LoadXml_AreaList(xml); LoadXml_OcNameList(xml); LoadXml_IoNameList(xml); LoadXml_MeasureMCt(xml); LoadXml_MeasureMCp(xml);
                 LoadXml_MeasureOC(xml); LoadXml_McNameList(xml); LoadXml_MeasureSelf(xml); LoadXml_InterlockControl(xml);
                 LoadXml_InterlockIndexList(xml); LoadXml_InterlockInputList(xml); LoadXml_InterlockOutputList(xml);
