@@ -181,11 +181,11 @@ namespace CcModel
             Charge = new ChargeSetting();
         }
 
-        /// <summary>どのグループにも冷媒系統にも属さないユニットを削除する</summary>
+        /// <summary>どのグループにも冷媒系統にもLCインターロックにも属さないユニットを削除する</summary>
         public void RemoveVacantUnits()
         {
             var used = new HashSet<int>(Group.UnitGroupSettings.SelectMany(g => g.Units).Select(u => u.Address));
-            foreach (var u in Units.Where(u => !used.Contains(u.Address) && !(u is MC) && RefSystem.FindByUnitAddress(u.Address) == null).ToArray())
+            foreach (var u in Units.Where(u => !used.Contains(u.Address) && !(u is MC) && RefSystem.FindByUnitAddress(u.Address) == null && InterlockLc.GetSettingByOutAddress(u.Address) == null).ToArray())
                 Units.RemoveAt(u.Address);
         }
 
