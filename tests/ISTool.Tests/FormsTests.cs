@@ -3,6 +3,9 @@ using System.Linq;
 using System.Windows.Forms;
 using Xunit;
 
+// Mono's Windows Forms starts X from one thread only: the test classes, which all make controls, run one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace ISTool.Tests
 {
     public class FormsTests
