@@ -7,7 +7,7 @@ Public Class BinFileAccess
     Private mRecData() As Byte
 
     Public Sub New(ByVal fpath As String, ByVal fname As String, ByVal fsize As Integer)
-        mFilePath = fpath & "\" & fname
+        mFilePath = System.IO.Path.Combine(fpath, fname)
         mFileName = fname
         mFileSize = fsize
         ' checkfile messages use this display name, which DspMsg can replace; read and write

@@ -1357,7 +1357,7 @@ Public Class MainForm
     Private Sub ManualToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManualToolStripMenuItem.Click
         Dim s As String = ""
         'read pdf help file
-        Dim pdfName As String = My.Application.Info.DirectoryPath & "\" & "WT07921X05.pdf"
+        Dim pdfName As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "WT07921X05.pdf")
         Dim fileInfo As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(pdfName)
         Dim ret As Integer = 0
 

@@ -4,7 +4,6 @@
 // SpreadsheetML 2003 XML (any extension), close, quit. Only the members ExcelFileManager reaches are here.
 using System;
 using System.Collections.Generic;
-using System.IO;
 using System.Linq;
 using System.Runtime.InteropServices;
 using System.Xml.Linq;
@@ -43,7 +42,7 @@ namespace ExcelStub
         public Workbook Open(string Filename)
         {
             XNamespace ss = Workbook.SS;
-            var doc = XDocument.Load(Workbook.Local(Filename));
+            var doc = XDocument.Load(Filename);
             var styles = doc.Root.Elements(ss + "Styles").Elements(ss + "Style").ToDictionary(s => (string)s.Attribute(ss + "ID"),
                 s => s.Descendants(ss + "Border").ToDictionary(b => (string)b.Attribute(ss + "Position"), b => (int)b.Attribute(ss + "Weight")));
             var wb = new Workbook(m_app, this, new List<Worksheet>());
@@ -117,11 +116,8 @@ namespace ExcelStub
                             new XAttribute(ss + "Position", b.Substring(0, b.Length - 1)), new XAttribute(ss + "LineStyle", "Continuous"),
                             new XAttribute(ss + "Weight", b.Substring(b.Length - 1)))))))),
                     sheets));
-            doc.Save(Local(Filename.ToString()));
+            doc.Save(Filename.ToString());
         }
-
-        /// <summary>A Windows path such as "dir\name.xlsx" names the same file here.</summary>
-        internal static string Local(string path) => Path.DirectorySeparatorChar == '/' ? path.Replace('\\', '/') : path;
     }
 
     public class Sheets

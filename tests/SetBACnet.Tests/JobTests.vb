@@ -184,4 +184,29 @@ Public Class JobTests
             End Using
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The Group screen's Read File: Tag1+0 in the chosen folder (50 records of 18 bytes after the version byte).
+    ''' </summary>
+    <Fact>
+    Sub GroupImportReadsTag1FromTheChosenFolder()
+        Dim folder = Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString)
+        Directory.CreateDirectory(folder)
+        Dim data(900) As Byte
+        For rec = 0 To 49
+            data(rec * 18 + 1) = 101 : data(rec * 18 + 2) = 254 : data(rec * 18 + 3) = 254 : data(rec * 18 + 4) = 254
+            data(rec * 18 + 17) = CByte(rec + 1)
+        Next
+        File.WriteAllBytes(Path.Combine(folder, "Tag1+0"), data)
+        Dim tag1 As New Tag1File(folder)
+        Assert.True(tag1.checkfile AndAlso tag1.readfile AndAlso tag1.checkFileData, tag1.ErrMsg)
+        Assert.Equal(New Byte() {101, 254, 50}, {tag1.getRCSC(0, 0), tag1.getRCSC(0, 1), tag1(49)})
+        data(17) = 0
+        File.WriteAllBytes(Path.Combine(folder, "Tag1+0"), data)
+        tag1 = New Tag1File(folder)
+        Assert.True(tag1.checkfile AndAlso tag1.readfile)
+        Assert.False(tag1.checkFileData)
+        Assert.StartsWith("Group No. Error.", tag1.ErrMsg)
+        Directory.Delete(folder, True)
+    End Sub
 End Class

@@ -331,9 +331,9 @@ namespace ISTool.GUI.Forms
                     {
                         // File names come from each controller's number, so every controller gets
                         // its own file in the chosen folder.
-                        filepath = dlg.SelectedPath + @"\" +
+                        filepath = Path.Combine(dlg.SelectedPath,
                             ctlAirConCheckSheet
-                            .GetDefaultCheckSheetName(ccToShow.NoData.CcNo);
+                            .GetDefaultCheckSheetName(ccToShow.NoData.CcNo));
                         Path.GetFullPath(filepath);
                     }
                     catch (PathTooLongException)
@@ -403,9 +403,9 @@ namespace ISTool.GUI.Forms
                         }
 
                         // ファイルのフルパスを取得する
-                        filepath = dlg.SelectedPath + @"\" +
+                        filepath = Path.Combine(dlg.SelectedPath,
                             ctlAirConCheckSheet.GetDefaultCheckSheetName(
-                            ccToShow.NoData.CcNo);
+                            ccToShow.NoData.CcNo));
 
 
                         errCode = airconCheckSheetCtl.LoadData(ccToShow.NoData);

@@ -245,7 +245,7 @@ namespace ISTool.GUI.Forms
 
                         try
                         {
-                            filepath = dlg.SelectedPath + "\\" + ctlChargeCheckSheet.GetDefaultCheckSheetName(ccInfo.NoData.CcNo, trialKind);
+                            filepath = Path.Combine(dlg.SelectedPath, ctlChargeCheckSheet.GetDefaultCheckSheetName(ccInfo.NoData.CcNo, trialKind));
                             Path.GetFullPath(filepath);
                         }
                         catch (PathTooLongException)
@@ -307,7 +307,7 @@ namespace ISTool.GUI.Forms
                                 }
                                 ctlChargeCheckSheet.TrialKind trialKind = (ctlChargeCheckSheet.TrialKind)trialKindInfo[0];
 
-                                filepath = dlg.SelectedPath + "\\" + ctlChargeCheckSheet.GetDefaultCheckSheetName(ccInfo.NoData.CcNo, trialKind);
+                                filepath = Path.Combine(dlg.SelectedPath, ctlChargeCheckSheet.GetDefaultCheckSheetName(ccInfo.NoData.CcNo, trialKind));
                                 result = chargeCheckSheetCtrl.LoadData(m_ccData.FindCC(ccInfo.NoData), trialKind, AppSettings.IsJapanese());
                                 if (result != ctlChargeCheckSheet.CreateResult.OK || bgwWorker.CancellationPending)
                                 {
