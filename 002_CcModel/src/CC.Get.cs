@@ -426,7 +426,7 @@ namespace CcModel
 
         #region 設定ファイル
         /// <summary>
-        /// このCCの全設定を1つのsetRequest XMLにする (設定ツール版数付き)。差分に関係なくすべての一覧を含む。
+        /// このCCの全設定を1つのsetRequest XMLにする (設定ツール版数付き)。差分に関係なくすべての一覧を含む (潜顕協調の対象アドレス一覧は読み込むとアドレス指定になるので、アドレス指定のときだけ)。
         /// </summary>
         public string CreateAllSettingXmlString()
         {
@@ -444,8 +444,9 @@ namespace CcModel
                     CreateSetXml_InterlockControl(), CreateSetXml_InterlockIndexList() };
                 xmls.AddRange(CreateSetXml_InterlockInputList());
                 xmls.AddRange(CreateSetXml_InterlockOutputList());
-                xmls.AddRange(new[] { CreateSetXml_SensibleControlList(), CreateSetXml_SensibleControl(), CreateSetXml_SensibleTempExceptList(), CreateSetXml_SensibleHumidExceptList() });
-                xmls.AddRange(CreateSetXml_SensibleTempInceptList().Concat(CreateSetXml_SensibleHumidInceptList()).Concat(CreateSetXml_SensibleHumidRcList()));
+                xmls.AddRange(new[] { CreateSetXml_SensibleControlList(), CreateSetXml_SensibleControl() });
+                if (SensibleCtrl.SetTargetAdrs == SensibleCtrlSetting.SetTargetAdrsList.SetAddress)
+                    xmls.AddRange(new[] { CreateSetXml_SensibleTempExceptList(), CreateSetXml_SensibleHumidExceptList() }.Concat(CreateSetXml_SensibleTempInceptList()).Concat(CreateSetXml_SensibleHumidInceptList()).Concat(CreateSetXml_SensibleHumidRcList()));
                 xmls.AddRange(new[] { CreateSetXml_EnergyManagement(), CreateSetXml_UnitSourceList(),
                     CreateSetXml_MailRouteList(), CreateSetXml_MailTitleList(), CreateSetXml_MailRouter(), CreateSetXml_AlarmRouteList(),
                     CreateSetXml_AlarmCodeList(), CreateSetXml_PLCList(),

@@ -7,6 +7,7 @@ using System.Threading;
 using System.Windows.Forms;
 using CcModel;
 using ISTool.GUI.Controller;
+using ISTool.GUI.FormData;
 using ISTool.GUI.Forms;
 using ISTool.GUI.Interfaces;
 using Xunit;
@@ -108,6 +109,37 @@ namespace ISToolStart.Tests
             foreach (var c in data.CCs) c.EnsureConsistencyOfMonitorResult();
         }
 
+        /// <summary>
+        /// A ja site for the sensible heat control screen: refrigerant system 51 with indoor units 1-4, unit 5 outside it;
+        /// the screen's entries: enabled, 2 °C, Low, 60 %, 5 %, address setting "Set" (inlet 1-3, outlet 5) or "Not set".
+        /// </summary>
+        static void FillSensibleSite(CcData data, bool adrsSetting)
+        {
+            CC cc = data.AddParentCC(CcKind.AE200_UseMnet, 1);
+            var ics = Enumerable.Range(1, 5).Select(a => cc.Units.Add(typeof(IC), a)).ToList();
+            cc.Group.AddUnit(1, "Office 1", 2, ics.Take(4).ToList());
+            cc.Group.AddUnit(2, "Fresh air", 2, ics.Skip(4).ToList());
+            cc.RefSystem.Add((OutdoorUnit)cc.Units.Add(typeof(OC), 51), ics.Take(4).ToList());
+            data.EnsureConsistencyOfSetting();
+            var screen = new SensibleCtrlData(data);
+            screen.LoadFromModel(cc.ID);
+            screen.IsAdrsSetting = adrsSetting;
+            var oc = screen.OCUnitDatas.Single();
+            oc.IsActive = true;
+            oc.TempDiff = 2m;
+            oc.CtrlLevel = SensibleCtrlData.CtrlLevelList.Low;
+            oc.HumidRC = 60;
+            oc.HumidDiff = 5;
+            if (adrsSetting)
+            {
+                oc.TempInAdrs.Remove(4);
+                oc.TempExcAdrs.Add(4);
+                oc.TempOutAdrs.Add(5);
+            }
+            screen.SaveToModel();
+            cc.EnsureConsistencyOfMonitorResult();
+        }
+
         /// <summary>What each screen shows of the site, by screen</summary>
         static Dictionary<string, string> Screens(CcData data)
         {
@@ -140,13 +172,18 @@ namespace ISToolStart.Tests
                     + join(week.NormalCoreTimeSetting[CoreWeekday.Monday].Settings.Select(t => t.CoreKind + "@" + t.StartHour + ":" + t.StartMinute))
                     + join(ap.Charge.CoreSetting.YearSetting.DateSetting.Settings.Select(d => d.Pattern + "@" + d.Year + "." + d.Month + "." + d.Day)); } },
                 { "measurement", () => join(ap.Charge.MeterConnection.OcSettings.Select(m => m.Whm.ParentMc.Address + "/" + m.Whm.No + "->" + join(m.Units.Select(u => u.Address)))) },
+                { "sensible heat control", () => { var s = new SensibleCtrlData(data); s.LoadFromModel(cc.ID); return (s.IsAdrsSetting ? "Set" : "Not set") + join(s.OCUnitDatas.Select(o => " " + o.OCAdrsNo + ":"
+                    + o.IsActive + o.TempDiff + o.CtrlLevel + o.HumidRC + "/" + o.HumidDiff + " inlet " + join(o.TempInAdrs) + " except " + join(o.TempExcAdrs) + " outlet " + join(o.TempOutAdrs))); } },
             };
             // a controller that did not come back shows as "(none)" on its screens
             return screens.ToDictionary(s => s.Key, s => { try { return s.Value(); } catch (NullReferenceException) { return "(none)"; } });
         }
 
-        [Fact]
-        public void SavedFile_OpensAgainWithSameData_AndTitleNamesIt()
+        [Theory]
+        [InlineData(null)]  // the site of every screen (country other)
+        [InlineData(false)] // a ja site, sensible heat control "Not set"
+        [InlineData(true)]  // a ja site, sensible heat control "Set" with chosen inlet and outlet units
+        public void SavedFile_OpensAgainWithSameData_AndTitleNamesIt(bool? sensibleAdrsSetting)
         {
             string path = Path.Combine(Path.GetTempPath(), "ISToolStart_" + Guid.NewGuid().ToString("N") + ".ist");
             Sta(() =>
@@ -156,12 +193,15 @@ namespace ISToolStart.Tests
                 using (var form = new frmMain())
                 {
                     ctlModel model = form.MainController.DataModel;
-                    FillSite(model.DataModel);
+                    if (sensibleAdrsSetting == null) FillSite(model.DataModel);
+                    else { model.SetDataModel(new CcData(CountryList.JA)); FillSensibleSite(model.DataModel, sensibleAdrsSetting.Value); }
                     Assert.True(model.FileInfo.OpenReadWrite(path));
                     Assert.True(form.MainController.SaveOverwriteFile());
                     saved = model.DataModel.CCs.Select(c => c.CreateAllSettingXmlString()).ToArray();
                     screens = Screens(model.DataModel);
-                    Assert.All(screens, s => Assert.Matches("[0-9A-Za-z]", s.Value));
+                    if (sensibleAdrsSetting == null) Assert.All(screens, s => Assert.Matches("[0-9A-Za-z]", s.Value));
+                    else Assert.Equal(sensibleAdrsSetting.Value ? "Set 51:True2Low60/5 inlet 1 2 3 except 4 outlet 5" : "Not set 51:True2Low60/5 inlet 1 2 3 4 except  outlet ",
+                        screens["sensible heat control"]);
                     Assert.StartsWith(Path.GetFileName(path) + " - ", form.Text);
                     form.MainController.CloseFile();
                 }
@@ -169,6 +209,7 @@ namespace ISToolStart.Tests
                 using (var form = new frmMain())
                 {
                     ctlModel model = form.MainController.DataModel;
+                    if (sensibleAdrsSetting != null) model.SetDataModel(new CcData(CountryList.JA));
                     Assert.True(model.FileInfo.OpenReadonly(path));
                     // OpenFile without its file dialog.
                     var read = typeof(ctlMain).GetMethod("readFromFile", BindingFlags.NonPublic | BindingFlags.Instance);
