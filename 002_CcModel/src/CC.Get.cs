@@ -104,7 +104,7 @@ namespace CcModel
             var mcts = Units.OfType<MCt>().ToArray();
             if (!UseMnet || mcts.Length == 0) return null;
             var p = new XMLParser_Measure(Model_xml, Version_xml);
-            foreach (var u in mcts) p.AddData_MeasureMct(monitor(new XmlData_MeasureMCt(u.Address)));
+            foreach (var u in CreateXmlData_MeasureMCts()) p.AddData_MeasureMct(like(new XmlData_MeasureMCt(u.Address), u));
             return get(p);
         }
         public string CreateGetXml_MeasureMCp()

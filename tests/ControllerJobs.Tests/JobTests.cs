@@ -126,6 +126,18 @@ namespace ControllerJobs.Tests
         {
             var m = Site();
             Read(m);
+            // Send changes after one change on the fresh site (a new read is the comparison model): controller 1's group names alone
+            m.FindCC(new CcID(1)).Group.Get(2).GroupName = "Office 2b";
+            var fresh = Site();
+            Read(fresh);
+            m.CopyCommInfo(fresh);
+            m.UpdateBeforeCcData(fresh);
+            m.UpdateDifferentXmlFlag();
+            Assert.Equal(new[] { m.FindCC(new CcID(1)) }, m.GetChangedCC());
+            Assert.Equal(new[] { "MnetList" }, typeof(SettingDiff).GetFields()
+                .Where(f => f.FieldType == typeof(SettingDiff.Item) && !((SettingDiff.Item)f.GetValue(m.FindCC(new CcID(1)).Diff)).Same).Select(f => f.Name));
+            m.ClearBeforeCcData();
+            m.ClearDifferentXmlFlag();
             m.FindCC(new CcID(1)).SystemData.Name = "Site B";
             var check = Run<IFuncCheck>(Functions.TransmitCheck, m.CCs);
             AllOk((IFunction)check);
