@@ -121,21 +121,30 @@ namespace ControllerJobs.Tests
             foreach (var cc in m.CCs) cc.EnsureConsistencyOfMonitorResult();
         }
 
+        // Send changes (ctlTransmit.DoTransmitIndividual): a new read is the comparison model; the controllers that differ
+        static CC[] Changed(CcData m, CcData back)
+        {
+            m.CopyCommInfo(back);
+            m.UpdateBeforeCcData(back);
+            m.UpdateDifferentXmlFlag();
+            return m.GetChangedCC().ToArray();
+        }
+
+        // the items of a controller that the comparison found different
+        static string[] Differing(CC cc) => typeof(SettingDiff).GetFields()
+            .Where(f => f.FieldType == typeof(SettingDiff.Item) && !((SettingDiff.Item)f.GetValue(cc.Diff)).Same).Select(f => f.Name).OrderBy(n => n).ToArray();
+
         [Fact]
         public void SendAllAndSendChangesStoreTheModelAndANewReadShowsIt()
         {
             var m = Site();
             Read(m);
-            // Send changes after one change on the fresh site (a new read is the comparison model): controller 1's group names alone
+            // Send changes after one change on the fresh site: controller 1's group names alone
             m.FindCC(new CcID(1)).Group.Get(2).GroupName = "Office 2b";
             var fresh = Site();
             Read(fresh);
-            m.CopyCommInfo(fresh);
-            m.UpdateBeforeCcData(fresh);
-            m.UpdateDifferentXmlFlag();
-            Assert.Equal(new[] { m.FindCC(new CcID(1)) }, m.GetChangedCC());
-            Assert.Equal(new[] { "MnetList" }, typeof(SettingDiff).GetFields()
-                .Where(f => f.FieldType == typeof(SettingDiff.Item) && !((SettingDiff.Item)f.GetValue(m.FindCC(new CcID(1)).Diff)).Same).Select(f => f.Name));
+            Assert.Equal(new[] { m.FindCC(new CcID(1)) }, Changed(m, fresh));
+            Assert.Equal(new[] { "MnetList" }, Differing(m.FindCC(new CcID(1))));
             m.ClearBeforeCcData();
             m.ClearDifferentXmlFlag();
             m.FindCC(new CcID(1)).SystemData.Name = "Site B";
@@ -248,22 +257,12 @@ namespace ControllerJobs.Tests
                 return m;
             }
 
-            // Send changes (ctlTransmit.DoTransmitIndividual): a new read is the comparison model; the controllers that differ
-            static CC[] Changed(CcData m)
-            {
-                var back = ReadSite();
-                m.CopyCommInfo(back);
-                m.UpdateBeforeCcData(back);
-                m.UpdateDifferentXmlFlag();
-                return m.GetChangedCC().ToArray();
-            }
-
             [Fact]
             public void ChangesOnlySendAfterAReadSendsTheAutoChangeOverAndMeasurementChangesAlone()
             {
                 var m = ReadSite();
                 var cc = m.FindCC(new CcID(1));
-                Assert.Empty(Changed(m));
+                Assert.Empty(Changed(m, ReadSite()));
 
                 // Apply on the auto change-over and outdoor-unit measurement screens
                 var aco = new ISTool.GUI.FormData.ChangeOverData(m);
@@ -274,9 +273,8 @@ namespace ControllerJobs.Tests
                 oc.LoadFromModel(cc.ID);
                 oc.GetMeasureOCInfo(51).IsEnableMeasurement = true;
                 oc.SaveToModel();
-                Assert.Equal(new[] { cc }, Changed(m));
-                Assert.Equal(new[] { "ChangeoverList", "MeasureOC" }, typeof(SettingDiff).GetFields()
-                    .Where(f => f.FieldType == typeof(SettingDiff.Item) && !((SettingDiff.Item)f.GetValue(cc.Diff)).Same).Select(f => f.Name).OrderBy(n => n));
+                Assert.Equal(new[] { cc }, Changed(m, ReadSite()));
+                Assert.Equal(new[] { "ChangeoverList", "MeasureOC" }, Differing(cc));
                 AllOk(Run<IFunction>(Functions.Transmit, new[] { cc }));
 
                 var again = ReadSite().FindCC(new CcID(1));
