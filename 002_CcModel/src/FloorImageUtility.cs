@@ -452,7 +452,7 @@ namespace CcModel
 
             // - 終了済みのプロセス対応用の削除対象一時フォルダを除外するために
             //  起動中のプロセスのIdリストを作成
-            List<int> alivedProcesses = Process.GetProcessesByName("ISTool")
+            List<int> alivedProcesses = Process.GetProcesses()
                                             .Select(p => p.Id)
                                             .ToList();
 

@@ -1,3 +1,5 @@
+using System.Diagnostics;
+using System.IO;
 using System.Linq;
 using CcModel;
 using Xunit;
@@ -119,6 +121,21 @@ namespace CcModel.Tests
             Assert.True(sub.EnergyManagement.IsExistCh(sub, 0, 1));
             Assert.False(sub.EnergyManagement.IsExistCh(sub, 20, 1));
             Assert.False(sub.EnergyManagement.IsExistCh(sub, 21, 2));
+        }
+
+        [Fact]
+        public void StartDeletesOnlyTheFloorImageFoldersOfEndedProcesses()
+        {
+            var living = Path.GetDirectoryName(FloorImageUtility.GetFloorImageTempDirPath());
+            var ended = Path.Combine(Path.GetDirectoryName(living), "ISTool_" + int.MaxValue);
+            Directory.CreateDirectory(living);
+            Directory.CreateDirectory(ended);
+
+            FloorImageUtility.DeleteNonUsedTempProcDirs();
+
+            Assert.True(Directory.Exists(living), "folder of process " + Process.GetCurrentProcess().Id);
+            Assert.False(Directory.Exists(ended));
+            Directory.Delete(living, true);
         }
     }
 }
