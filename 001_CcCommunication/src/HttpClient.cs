@@ -46,8 +46,6 @@ namespace CcCommunication
             Timeout = 10000;
             ContentType = "text";
             ConnectionGroupName = Guid.NewGuid().ToString();
-            ServicePointManager.ServerCertificateValidationCallback
-                = new System.Net.Security.RemoteCertificateValidationCallback(validCallback);
         }
 
         //trust any certificate
@@ -171,6 +169,7 @@ namespace CcCommunication
             req.Timeout = Timeout;
             req.KeepAlive = false;
             req.ConnectionGroupName = ConnectionGroupName;
+            req.ServerCertificateValidationCallback = validCallback;
             status.Request = req;
 
             ServicePoint svp = ServicePointManager.FindServicePoint(status.UriObject);
