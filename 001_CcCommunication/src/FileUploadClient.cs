@@ -107,6 +107,7 @@ namespace CcCommunication {
                 if (request != null) {
                     request.Timeout = Timeout;
                     request.KeepAlive = KeepAlive;
+                    request.ServerCertificateValidationCallback = validCallback;
                 }
                 return request;
             }

@@ -34,6 +34,7 @@ namespace CcCommunication {
             req.Timeout = Timeout;
             req.KeepAlive = false;
             req.ConnectionGroupName = ConnectionGroupName;
+            req.ServerCertificateValidationCallback = validCallback;
             status.Request = req;
 
             ServicePointManager.FindServicePoint(status.UriObject).Expect100Continue = false;

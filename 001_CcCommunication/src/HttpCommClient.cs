@@ -145,7 +145,6 @@ namespace CcCommunication {
             Timeout = 10000;   // 10secs.
             ContentType = "application/octet-stream";
             ConnectionGroupName = Guid.NewGuid().ToString();
-            ServicePointManager.ServerCertificateValidationCallback = validCallback;
 
         }
 
@@ -168,7 +167,7 @@ namespace CcCommunication {
         public event HttpCommDataCommAbortedEventHandler OnHttpCommAborted = delegate { };
 
         /// HttpServerへの送受信のバリデーション
-        private bool validCallback(Object sender, System.Security.Cryptography.X509Certificates.X509Certificate certificate,
+        protected static bool validCallback(Object sender, System.Security.Cryptography.X509Certificates.X509Certificate certificate,
             System.Security.Cryptography.X509Certificates.X509Chain chain, System.Net.Security.SslPolicyErrors sslPolicyErrors) {
             return true;
         }
