@@ -417,14 +417,14 @@ namespace CcModel
                     try
                     {
                         // If looking up another controller or its address throws, that controller
-                        // is dropped from the list entirely, not written with an empty IP. The
-                        // record count can therefore be smaller than MngCCList.
+                        // is written with an empty IP. The record count therefore matches
+                        // MngCCList.
                         ip = this.GetCc(id).GetConnectionIpAddr().ToString();
                     }
                     catch (Exception)
                     {
                         //無視する
-                        continue;
+                        ip = "";
                     }
                 }
 
