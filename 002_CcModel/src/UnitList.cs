@@ -178,6 +178,12 @@ namespace CcModel
             // as a duplicate and would reject the new unit.
             var newUnit = this.Add(newUnitType, address);
 
+            if (newUnit == null)
+            {
+                m_units.Add(targetUnit);
+                return null;
+            }
+
             // 新規作成したUnitに不定の値を移す
             newUnit.CopyPropertiesFrom(targetUnit);
 
