@@ -79,14 +79,7 @@ namespace CcModel.Verify
                     addDiff(new DiffCode(1, 2, 4), new DiffDetails(), new DiffDetails((DiffDetails.Adr)(decimal?)record.OcAddress, (DiffDetails.Adr)(decimal?)record.Address));
                 }
                 foreach (var record in records.Where(record => Unit.IsOutdoorAddress(record.Address)).Where(record => !rfUnitsOc.Any(
-                        rfUnit => record.Address == rfUnit.Address)))
-                {
-                    addDiff(new DiffCode(1, 2, 4), new DiffDetails(), new DiffDetails((DiffDetails.Adr)(decimal?)record.OcAddress, (DiffDetails.Adr)(decimal?)record.Address));
-                }
-                // Runs the same outdoor-address records again, this time against the pumps. One
-                // outdoor record can be reported twice, once for missing from the sub outdoor
-                // units and once for missing from the pumps.
-                foreach (var record in records.Where(record => Unit.IsOutdoorAddress(record.Address)).Where(record => !rfUnitsPump.Any(
+                        rfUnit => record.Address == rfUnit.Address) && !rfUnitsPump.Any(
                         rfUnit => record.Address == rfUnit.Address)))
                 {
                     addDiff(new DiffCode(1, 2, 4), new DiffDetails(), new DiffDetails((DiffDetails.Adr)(decimal?)record.OcAddress, (DiffDetails.Adr)(decimal?)record.Address));
@@ -151,24 +144,25 @@ namespace CcModel.Verify
                 // Collects XML units the controller lacks. Indoor-side models (PAC, BC, BS, HBC,
                 // VRF) are checked only against the indoor units. SHAC records are checked against
                 // both the sub outdoor units and the indoor units, and count as missing only when
-                // neither list holds them. Within Any, a unit also matches whenever checkRefModel
-                // fails for it. So a record is reported only when no unit in the list has a
-                // different address while also having a matching model.
+                // neither list holds them. Indoor-side records match a unit only when the address
+                // is the same and checkRefModel passes. SHAC records match by address alone.
+                // Indoor-side records at an outdoor address (a BC record there is a pump) are not
+                // checked here.
                 foreach (var record in records.Where(record => record.Model == RefSystemModelValues.PAC || record.Model == RefSystemModelValues.BC || record.Model == RefSystemModelValues.BS || record.Model == RefSystemModelValues.HB || record.Model == RefSystemModelValues.VRF).Where(
-                        record => !rfUnitsIc.Any(
-                            rfUnit => record.Address == rfUnit.Address || !checkRefModel(record, rfUnit.RefModel)))
+                        record => Unit.IsIndoorAddress(record.Address) && !rfUnitsIc.Any(
+                            rfUnit => record.Address == rfUnit.Address && checkRefModel(record, rfUnit.RefModel)))
                         .Concat(records.Where(record => record.Model == RefSystemModelValues.SHAC).Where(
                             record => !rfUnitsOc.Any(
-                                rfUnit => record.Address == rfUnit.Address || !checkRefModel(record, rfUnit.RefModel))
+                                rfUnit => record.Address == rfUnit.Address)
                                 && !rfUnitsIc.Any(
-                                rfUnit => record.Address == rfUnit.Address || !checkRefModel(record, rfUnit.RefModel)))))
+                                rfUnit => record.Address == rfUnit.Address))))
                 {
                     addDiff(new DiffCode(1, 2, 8), new DiffDetails(), new DiffDetails((DiffDetails.Adr)(decimal?)record.OcAddress, (DiffDetails.Adr)(decimal?)record.Address));
                 }
                 // OTA records are checked only against the sub outdoor units.
                 foreach (var record in records.Where(record => record.Model == RefSystemModelValues.OTA).Where(
                             record => !rfUnitsOc.Any(
-                                rfUnit => record.Address == rfUnit.Address || !checkRefModel(record, rfUnit.RefModel))))
+                                rfUnit => record.Address == rfUnit.Address && checkRefModel(record, rfUnit.RefModel))))
                 {
                     addDiff(new DiffCode(1, 2, 8), new DiffDetails(), new DiffDetails((DiffDetails.Adr)(decimal?)record.OcAddress, (DiffDetails.Adr)(decimal?)record.Address));
                 }
@@ -208,8 +202,8 @@ namespace CcModel.Verify
                 case RefSystemModelValues.HEX:
                     return (Unit.IsOutdoorAddress(record.Address) && model == ApportionRefSystemModelValues.RHAC);
 
-                // SHAC and any other unlisted model never match here. Callers that negate this
-                // result therefore treat those units as matching any record.
+                // SHAC and any other unlisted model never match here. Callers compare SHAC
+                // records by address alone.
                 default:
                     return false;
             }
