@@ -138,7 +138,7 @@ namespace CcModel.Verify
             foreach (var notFoundIL in xml_InterlockList.Where(e => e.Model == ILModelValues.LC && !m_cc.InterlockLc.Settings.Select(x => x.InterlockOutUnit.Address).Contains(e.BaseAddress)).Distinct(x => x.BaseAddress))
             {
                 // CC設定値に存在しないXMLデータ
-                this.addDiff(new DiffCode(1, 3, 2), new DiffDetails(), new DiffDetails((DiffDetails.Adr)notFoundIL.Address));
+                this.addDiff(new DiffCode(1, 3, 2), new DiffDetails(), new DiffDetails((DiffDetails.Adr)notFoundIL.BaseAddress));
             }
 
             // Groups with no input units are skipped, so their members are never compared.
