@@ -643,7 +643,7 @@ namespace CcModel.Verify
 					//見える化ユニット情報の単位(kwh,kw,A,その他)設定が誤っていた場合
 					if (xmlMeasure.GetUnit(n) != Converter.GetMCpMeterUnitConverter.ConvertToXmlUnit(mcp.Meter(n + 1).PlusUnit)) return false;
 					//見える化ユニット情報の項番のコメンが誤っていた場合
-					if (xmlMcName.GetName(n) != mcp.Meter(n + 1).Name) return false;
+					if (xmlMcName != null && xmlMcName.GetName(n) != mcp.Meter(n + 1).Name) return false;
 				}
 				
 
@@ -911,11 +911,11 @@ namespace CcModel.Verify
 								int i = 0, tmp = baseMacaddr;
 								string macaddr = string.Empty;
 								tmp += m.Icon2;
-								// The four-pass loop prepends the current value of tmp and then
-								// keeps only its last digit. With baseMacaddr plus Icon2 equal to
-								// 1234, the passes give "1234", "41234", "441234" and "4441234".
+								// The four-pass loop prepends the last digit of tmp and then
+								// drops that digit. With baseMacaddr plus Icon2 equal to
+								// 1234, the passes give "4", "34", "234" and "1234".
 								// The result is compared as a string with SetMachineAddress.
-								for (; i < 4; tmp %= 10, ++i) macaddr = tmp.ToString() + macaddr;
+								for (; i < 4; tmp /= 10, ++i) macaddr = (tmp % 10).ToString() + macaddr;
 
 								// For MCp, a channel whose GetKumikomi value is 0 fails the whole
 								// check. For MCt, the same value only skips that channel.
@@ -969,7 +969,7 @@ namespace CcModel.Verify
 						int i = 0, tmp = baseMacaddr;
 						string macaddr = string.Empty;
 						tmp += m.Icon2;
-						for (; i < 4; tmp %= 10, ++i) macaddr = tmp.ToString() + macaddr;
+						for (; i < 4; tmp /= 10, ++i) macaddr = (tmp % 10).ToString() + macaddr;
 
 						foreach (MCtCh ch in basic.Channels)
 						{
