@@ -34,8 +34,8 @@ namespace CcModel.Verify
                 return om.ConnectedUnitAeSubNo == oc.ParentCc.CcSubNo && om.ConnectedUnitAddress == oc.Address;
             };
 
-            // Runs only for settings whose Whm is null, yet it reads Whm to build the details.
-            foreach (var info in m_cc.Charge.MeterConnection.OcSettings.Where(s => s.Whm == null))
+            // Runs for stored meter channels that no XML record lists.
+            foreach (var info in m_cc.Charge.MeterConnection.OcSettings.Where(s => s.Whm != null && !xml_OcApportionLists.Any(x => sameWhm(s.Whm, x))))
             {
                 addDiff(new DiffCode(2, 4, 1),
                         new DiffDetails((DiffDetails.CcSubNo)info.Whm.ParentMc.ParentCc.CcSubNo, (DiffDetails.MCpAdr)info.Whm.ParentMc.Address, (DiffDetails.Ch)info.Whm.No),
@@ -44,7 +44,7 @@ namespace CcModel.Verify
 
             // Duplicate meter keys are collapsed, so each meter channel yields at most one diff
             // here, however many unit rows the XML lists for it.
-            foreach (var om in xml_OcApportionLists.Where(xml => xml.MeterAeSubNo != null && xml.MeterAddress != null && xml.MeterChannelNo != null).Distinct((xm1, xm2) => xm1.MeterAeSubNo == xm2.MeterAeSubNo && xm1.MeterAddress == xm2.MeterAddress && xm1.MeterChannelNo == xm2.MeterChannelNo))
+            foreach (var om in xml_OcApportionLists.Where(xml => xml.MeterAeSubNo != null && xml.MeterAddress != null && xml.MeterChannelNo != null && !m_cc.Charge.MeterConnection.OcSettings.Any(s => s.Whm != null && sameWhm(s.Whm, xml))).Distinct((xm1, xm2) => xm1.MeterAeSubNo == xm2.MeterAeSubNo && xm1.MeterAddress == xm2.MeterAddress && xm1.MeterChannelNo == xm2.MeterChannelNo))
             {
                 addDiff(new DiffCode(2, 4, 2),
                         new DiffDetails(),
@@ -95,7 +95,7 @@ namespace CcModel.Verify
                 return im.ConnectedUnitAeSubNo == ic.ParentCc.CcSubNo && im.ConnectedUnitAddress == ic.Address;
             };
 
-            foreach (var info in m_cc.Charge.MeterConnection.IcSettings.Where(s => s.Whm == null))
+            foreach (var info in m_cc.Charge.MeterConnection.IcSettings.Where(s => s.Whm != null && !xml_IcApportionLists.Any(x => sameWhm(s.Whm, x))))
             {
                 addDiff(new DiffCode(2, 4, 5),
                         new DiffDetails((DiffDetails.CcSubNo)info.Whm.ParentMc.ParentCc.CcSubNo, (DiffDetails.MCpAdr)info.Whm.ParentMc.Address, (DiffDetails.Ch)info.Whm.No),
@@ -104,7 +104,7 @@ namespace CcModel.Verify
 
             // Duplicate meter keys are collapsed here as well, so each meter channel yields at
             // most one diff.
-            foreach (var im in xml_IcApportionLists.Where(xml => xml.MeterAeSubNo != null && xml.MeterAddress != null && xml.MeterChannelNo != null).Distinct((xm1, xm2) => xm1.MeterAeSubNo == xm2.MeterAeSubNo && xm1.MeterAddress == xm2.MeterAddress && xm1.MeterChannelNo == xm2.MeterChannelNo))
+            foreach (var im in xml_IcApportionLists.Where(xml => xml.MeterAeSubNo != null && xml.MeterAddress != null && xml.MeterChannelNo != null && !m_cc.Charge.MeterConnection.IcSettings.Any(s => s.Whm != null && sameWhm(s.Whm, xml))).Distinct((xm1, xm2) => xm1.MeterAeSubNo == xm2.MeterAeSubNo && xm1.MeterAddress == xm2.MeterAddress && xm1.MeterChannelNo == xm2.MeterChannelNo))
             {
                 addDiff(new DiffCode(2, 4, 6),
                         new DiffDetails(),
@@ -148,7 +148,7 @@ namespace CcModel.Verify
                 return pm.ConnectedUnitAeSubNo == pu.ParentCc.CcSubNo && pm.ConnectedUnitAddress == pu.Address;
             };
 
-            foreach (var info in m_cc.Charge.MeterConnection.PuSettings.Where(s => s.Whm == null))
+            foreach (var info in m_cc.Charge.MeterConnection.PuSettings.Where(s => s.Whm != null && !xml_PuApportionLists.Any(x => sameWhm(s.Whm, x))))
             {
                 addDiff(new DiffCode(2, 4, 9),
                         new DiffDetails((DiffDetails.CcSubNo)info.Whm.ParentMc.ParentCc.CcSubNo, (DiffDetails.MCpAdr)info.Whm.ParentMc.Address, (DiffDetails.Ch)info.Whm.No),
@@ -157,7 +157,7 @@ namespace CcModel.Verify
 
             // Unlike the Oc and Ic checks, there is no Distinct here, so each qualifying XML row
             // adds its own diff, even when several rows share one meter.
-            foreach (var pm in xml_PuApportionLists.Where(xml => xml.MeterAeSubNo != null && xml.MeterAddress != null && xml.MeterChannelNo != null))
+            foreach (var pm in xml_PuApportionLists.Where(xml => xml.MeterAeSubNo != null && xml.MeterAddress != null && xml.MeterChannelNo != null && !m_cc.Charge.MeterConnection.PuSettings.Any(s => s.Whm != null && sameWhm(s.Whm, xml))))
             {
                 addDiff(new DiffCode(2, 4, 10),
                         new DiffDetails(),
