@@ -77,13 +77,13 @@ namespace ISTool.GUI.Controller {
         }
 
         /// <summary>
-        /// Recursion ends because the second call always targets a sub-number-0 ID.
+        /// Recursion ends at the latest at controller 1, which is its own parent and so saves its own information.
         /// </summary>
         private void saveToModelSub(CC cc, CcID_form targetCcId) {
             var info = GetAuthData(targetCcId);
             if (info != null) {
                 // 親の情報を使う場合は親の認証情報を保存する
-                if (info.UseParentInfo) {
+                if (info.UseParentInfo && !getParentId(targetCcId).Equals(targetCcId)) {
                     // The parent's credentials are written into the child's model.
                     saveToModelSub(cc, getParentId(targetCcId));
                 }
@@ -95,7 +95,7 @@ namespace ISTool.GUI.Controller {
 
         private CcID_form getParentId(CcID_form childId) {
             // A parent controller's own parent is taken to be controller 1. If controller 1's
-            // entry also has UseParentInfo set, the recursion reaches (1,0) again and never stops.
+            // entry also has UseParentInfo set, its own information is saved instead.
             if (childId.CcSubNo == CcID_form.AESUBNO_NOUSE) {
                 // 本体機は特別に、親を見るのPJ-NO.1 を見る
                 return new CcID_form(1, CcID_form.AESUBNO_NOUSE);
