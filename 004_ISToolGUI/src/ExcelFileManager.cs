@@ -254,6 +254,10 @@ namespace ISTool.GUI
                 efManager.OpenOrCreate(filepath);
                 // This is sheet 1 of either the opened file or the new workbook.
                 efManager.SetActiveSheet(1);
+                if (!efManager.clearActiveSheet())
+                {
+                    return false;
+                }
                 if ((!string.IsNullOrWhiteSpace(outputView.Table.TableName)))
                 {
                     efManager.SetActiveSheetName(outputView.Table.TableName);
@@ -261,13 +265,19 @@ namespace ISTool.GUI
                 int rowCount = 1;
                 // The header row takes exactly Columns.Count values, so the array fills A1 through
                 // the last column with nothing left over.
-                efManager.SetRowValue(rowCount, 1, outputView.Table.Columns.Count, false/*isWrapText*/ , false/*isBold*/, ExcelFileManager.HorizontalAlignment.Left, outputView.Table.Columns.Cast<DataColumn>().Select(c => c.ColumnName).ToArray());
+                if (!efManager.SetRowValue(rowCount, 1, outputView.Table.Columns.Count, false/*isWrapText*/ , false/*isBold*/, ExcelFileManager.HorizontalAlignment.Left, outputView.Table.Columns.Cast<DataColumn>().Select(c => c.ColumnName).ToArray()))
+                {
+                    return false;
+                }
                 rowCount++;
                 foreach (DataRowView row in outputView)
                 {
                     // Each field is written as its ToString text, so a DBNull becomes an empty
                     // string.
-                    efManager.SetRowValue(rowCount, 1, outputView.Table.Columns.Count, false/*isWrapText*/ , false/*isBold*/, ExcelFileManager.HorizontalAlignment.Left, row.Row.ItemArray.Select(i => i.ToString()).ToArray());
+                    if (!efManager.SetRowValue(rowCount, 1, outputView.Table.Columns.Count, false/*isWrapText*/ , false/*isBold*/, ExcelFileManager.HorizontalAlignment.Left, row.Row.ItemArray.Select(i => i.ToString()).ToArray()))
+                    {
+                        return false;
+                    }
                     rowCount++;
                 }
 
@@ -284,6 +294,30 @@ namespace ISTool.GUI
 
 
 
+
+        private bool clearActiveSheet()
+        {
+            bool sts = true;
+            var sheet = default(dynamic);
+            var cells = default(dynamic);
+            try
+            {
+                CurrentWorkbook.Activate();
+                sheet = m_App.ActiveSheet;
+                cells = sheet.Cells;
+                cells.Clear();
+            }
+            catch
+            {
+                sts = false;
+            }
+            finally
+            {
+                Release(cells);
+                Release(sheet);
+            }
+            return sts;
+        }
 
         /// <summary>
         /// This acts on the range from column A of the row to the cell reached by End(xlToRight).

@@ -143,7 +143,7 @@ namespace ExcelStub
             return cell;
         }
 
-        public Range Cells(int row, int col) => new Range(this, row, col, row, col);
+        public dynamic Cells => new Range(this, 1, 1, 1048576, 16384);
         public Range Range(object cell1, object cell2 = null)
         {
             var a = cell1 as Range ?? parse(cell1.ToString());
@@ -164,11 +164,20 @@ namespace ExcelStub
         public readonly Dictionary<string, int> Borders = new Dictionary<string, int>();
     }
 
-    public class Range
+    public class Range : System.Dynamic.DynamicObject
     {
         private readonly Worksheet m_sheet;
         internal readonly int R1, C1, R2, C2;
         internal Range(Worksheet sheet, int r1, int c1, int r2, int c2) { m_sheet = sheet; R1 = r1; C1 = c1; R2 = r2; C2 = c2; }
+
+        /// <summary>range(row, col): the cell at that place counted from the range's top left, as Excel's Item.</summary>
+        public override bool TryInvoke(System.Dynamic.InvokeBinder binder, object[] args, out object result)
+        {
+            int r = R1 + Convert.ToInt32(args[0]) - 1, c = C1 + Convert.ToInt32(args[1]) - 1;
+            result = new Range(m_sheet, r, c, r, c);
+            return true;
+        }
+        public void Clear() { foreach (var k in m_sheet.m_cells.Keys.Where(k => k.Item1 >= R1 && k.Item1 <= R2 && k.Item2 >= C1 && k.Item2 <= C2).ToList()) m_sheet.m_cells.Remove(k); }
 
         public object Value2
         {
