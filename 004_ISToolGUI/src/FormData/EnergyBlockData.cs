@@ -721,9 +721,8 @@ namespace ISTool.GUI.FormData
                 {
                     return false;
                 }
-                // Each key that exists here is looked up directly in orgData. The key counts match
-                // at this point, but a key found only on this side still throws
-                // KeyNotFoundException rather than returning false.
+                // Each key that exists here is looked up in orgData. The key counts match
+                // at this point, and a key found only on this side returns false.
                 if (Blocks.Count != orgData.Blocks.Count)
                 {
                     return false;
@@ -732,7 +731,7 @@ namespace ISTool.GUI.FormData
                 {
                     // Equal counts plus the containment check below mean the lists hold the same
                     // numbers in any order, as long as neither list has duplicates.
-                    if (block.Value.Count() != orgData.Blocks[block.Key].Count())
+                    if (!orgData.Blocks.ContainsKey(block.Key) || block.Value.Count() != orgData.Blocks[block.Key].Count())
                     {
                         return false;
                     }
@@ -753,7 +752,7 @@ namespace ISTool.GUI.FormData
                 }
                 foreach (KeyValuePair<int, List<int>> unit in Units)
                 {
-                    if (unit.Value.Count() != orgData.Units[unit.Key].Count())
+                    if (!orgData.Units.ContainsKey(unit.Key) || unit.Value.Count() != orgData.Units[unit.Key].Count())
                     {
                         return false;
                     }
