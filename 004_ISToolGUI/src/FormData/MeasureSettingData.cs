@@ -285,10 +285,14 @@ namespace ISTool.GUI.FormData
                             if (chDat.Value.UnitKind == UnitKindList.Indoor && chDat.Value.UnitAdrs.ContainsKey(err.Key) && chDat.Value.UnitAdrs[err.Key].Contains(e))
                             {
                                 chDat.Value.UnitAdrs[err.Key].Remove(e);
-                                // A channel whose list for this sub-controller becomes empty is
-                                // turned into Other, which SaveToModel then skips entirely, even
-                                // if other sub-controllers still had addresses on it.
+                                // An empty list for this sub-controller is dropped; a channel left
+                                // with no addresses at all is turned into Other, which SaveToModel
+                                // then skips.
                                 if (chDat.Value.UnitAdrs[err.Key].Count == 0)
+                                {
+                                    chDat.Value.UnitAdrs.Remove(err.Key);
+                                }
+                                if (chDat.Value.UnitAdrs.Count == 0)
                                 {
                                     chDat.Value.UnitKind = UnitKindList.Other;
                                 }
