@@ -162,11 +162,10 @@ namespace ISTool.GUI.FormData
                 this.ocAdrs = ocUnit.Address;
                 this.OCModel = ocModel;
 
-                // Units that do not implement IUnitOutdoorCapacity keep a null model name and zero
-                // standby, and that null name is later written back by SaveToModel.
+                // Units that do not implement IUnitOutdoorCapacity keep zero standby.
+                this.ModelName = ocUnit.ModelName;
                 if (ocUnit is IUnitOutdoorCapacity outunit)
                 {
-                    this.ModelName = ocUnit.ModelName;
                     this.Standby = outunit.OutdoorStandbyPowerConsumption;
                 }
 
@@ -184,12 +183,12 @@ namespace ISTool.GUI.FormData
             /// </summary>
             public void SaveToModel(CC ccData)
             {
-                // The cast yields null for a unit without outdoor capacity, which then throws on
-                // the standby write if standby is enabled.
+                // The cast yields null for a unit without outdoor capacity, which has no standby
+                // to write.
                 var outunit = ccData.Units[this.ocAdrs] as CcModel.IUnitOutdoorCapacity;
                 // Standby is written only when standby calculation is enabled, so edits made while
                 // it is disabled are never saved and never counted as a difference.
-                if (this.IsEnableStandby)
+                if (this.IsEnableStandby && outunit != null)
                 {
                     outunit.OutdoorStandbyPowerConsumption = this.Standby;
                 }
