@@ -74,8 +74,8 @@ namespace ISTool.GUI.Forms.Controls
             {  //WM_MOUSEWHEEL
                 // In WM_MOUSEWHEEL the low word of LParam is the screen X and the high word the
                 // screen Y, so Contains receives them as (y, x).
-                int x = (short)(m.LParam.ToInt32() >> 16);
-                int y = (short)(m.LParam.ToInt32() & 0xFFFF);
+                int x = (short)(m.LParam.ToInt64() >> 16);
+                int y = (short)(m.LParam.ToInt64() & 0xFFFF);
 
                 if (this.RectangleToScreen(this.ClientRectangle).Contains(y, x))
                 {
