@@ -197,7 +197,8 @@ namespace ISTool.GUI.Forms.Controls
             {
                 this.Value = this.m_value + this.m_fluctValue;
             }
-            this.ValueChangedEvent(sender, new ValueChangedEventArgs(nothing, ctrlRange, true));
+            if (this.ValueChangedEvent != null)
+                this.ValueChangedEvent(sender, new ValueChangedEventArgs(nothing, ctrlRange, true));
         }
 
         /// <summary>
@@ -219,7 +220,8 @@ namespace ISTool.GUI.Forms.Controls
             {
                 this.Value = this.m_value - this.m_fluctValue;
             }
-            this.ValueChangedEvent(sender, new ValueChangedEventArgs(nothing, ctrlRange, false));
+            if (this.ValueChangedEvent != null)
+                this.ValueChangedEvent(sender, new ValueChangedEventArgs(nothing, ctrlRange, false));
         }
 
         protected override void Dispose(bool disposing)
