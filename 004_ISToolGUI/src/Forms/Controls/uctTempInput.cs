@@ -223,7 +223,7 @@ namespace ISTool.GUI.Forms.Controls
             }
 
             // 値が変更されたイベント送信
-            ValueChangedEvent(
+            ValueChangedEvent?.Invoke(
                 sender,
                 new ValueChangedEventArgs(
                     isEmpty,
@@ -255,7 +255,7 @@ namespace ISTool.GUI.Forms.Controls
 
             // The event fires on every click, even when nothing changed. Receivers tell the cases
             // apart by the two flags.
-            ValueChangedEvent(
+            ValueChangedEvent?.Invoke(
                 sender,
                 new ValueChangedEventArgs(
                     isEmpty,
