@@ -171,7 +171,10 @@ namespace ISTool.GUI.Forms.EnergyManagement
             rdoTimeSource[(int)fdatEnergy.TimeSource].Checked = true;
 
             //詳細一覧更新
+            Control[] oldRows = new Control[flpEnergy.Controls.Count];
+            flpEnergy.Controls.CopyTo(oldRows, 0);
             flpEnergy.Controls.Clear();
+            foreach (Control oldRow in oldRows) { oldRow.Dispose(); }
             foreach (var info in fdatEnergy.EnergyManagementDataList)
             {
                 uctEnergyManagement ems = new uctEnergyManagement();
