@@ -148,10 +148,10 @@ namespace ISTool.GUI.Forms.FloorSetting
             //一番上の床を初期にする。
             if (cmbSelLevel.Items.Count > 0)
             {
-                // Floor rows were added from FloorNum down to 1, so the last index is floor 1; for
-                // FloorNum = 3 the rows are 3, 2, 1 and index 2 selects floor 1. This also loads
+                // Floor rows were added from FloorNum down to 1, so index 0 is the highest floor; for
+                // FloorNum = 3 the rows are 3, 2, 1 and index 0 selects floor 3. This also loads
                 // the layout area through cmbSelLevel_SelectedIndexChanged.
-                cmbSelLevel.SelectedIndex = cmbSelLevel.Items.Count - 1;
+                cmbSelLevel.SelectedIndex = 0;
             }
 
             
