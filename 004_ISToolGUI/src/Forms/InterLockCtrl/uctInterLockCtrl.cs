@@ -316,6 +316,7 @@ namespace ISTool.GUI.Forms.InterLockCtrl
             }
             #endregion
             // リサイズ
+            h = Math.Min(h, m_maxSize);
             pnlCtrl.Height = h;
             // The control follows the panel height so the parent lays out rows at their drawn
             // height.
