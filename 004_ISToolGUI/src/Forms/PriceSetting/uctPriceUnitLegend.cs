@@ -62,9 +62,19 @@ namespace ISTool.GUI.Forms.PriceSetting
                 if (this.IsSelectable)
                 {
                     // Only a kind with a button can be set; CoreTimeKindList.None has no entry in
-                    // the map, so setting it while selectable throws KeyNotFoundException. When
+                    // the map, so setting it while selectable clears every button. When
                     // not selectable the value is ignored.
-                    this.rdoCoreTimeKind[value].Checked = true;
+                    if (value == CoreTimeKindList.None)
+                    {
+                        foreach (RadioButton rdo in this.rdoCoreTimeKind.Values)
+                        {
+                            rdo.Checked = false;
+                        }
+                    }
+                    else
+                    {
+                        this.rdoCoreTimeKind[value].Checked = true;
+                    }
                 }
             }
         }
