@@ -246,7 +246,7 @@ namespace ISTool.GUI.Forms
                     if (!rwcEventArgs.Cancelled)
                     {
                         // エラーが発生した場合はメッセージ出力
-                        if (errCode != ctlAirConCheckSheet.CreateResult.OK)
+                        if (rwcEventArgs.Error != null || errCode != ctlAirConCheckSheet.CreateResult.OK)
                         {
                             String errMsg;
 
@@ -456,7 +456,7 @@ namespace ISTool.GUI.Forms
                 if (!rwcEventArgs.Cancelled)
                 {
                     // エラーが発生した場合はメッセージ出力
-                    if (errCode != ctlAirConCheckSheet.CreateResult.OK)
+                    if (rwcEventArgs.Error != null || errCode != ctlAirConCheckSheet.CreateResult.OK)
                     {
                         String errMsg;
 

@@ -186,7 +186,7 @@ namespace ISTool.GUI.Forms
                 {
                     if (!rwcEventArgs.Cancelled)
                     {
-                        if (result != ctlChargeCheckSheet.CreateResult.OK)
+                        if (rwcEventArgs.Error != null || result != ctlChargeCheckSheet.CreateResult.OK)
                         {
                             string sErrMsg;
                             switch (result)
@@ -342,7 +342,7 @@ namespace ISTool.GUI.Forms
                 {
                     if (!rwcEventArgs.Cancelled)
                     {
-                        if (result != ctlChargeCheckSheet.CreateResult.OK)
+                        if (rwcEventArgs.Error != null || result != ctlChargeCheckSheet.CreateResult.OK)
                         {
                             string sErrMsg;
                             switch (result)
