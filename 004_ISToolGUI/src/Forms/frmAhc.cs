@@ -112,7 +112,12 @@ namespace ISTool.GUI.Forms
         private void updateFormData(AhcSettingData fdatAhc)
 		{
 			// 入力フォームをクリア
+			var oldParts = flpAhc.Controls.OfType<uctAhc>().ToList();
 			flpAhc.Controls.Clear();
+			foreach (var oldPart in oldParts)
+			{
+				oldPart.Dispose();
+			}
 
 			// コンタクト情報を基に入力フォーム作成
 			foreach (var itm in fdatAhc.AhcDataList)
@@ -460,6 +465,11 @@ namespace ISTool.GUI.Forms
 			if (disposing && (components != null))
 			{
 				components.Dispose();
+			}
+			if (disposing && pnlAhc != null && pnlAhc.BackgroundImage != null)
+			{
+				pnlAhc.BackgroundImage.Dispose();
+				pnlAhc.BackgroundImage = null;
 			}
 			base.Dispose(disposing);
 		}
