@@ -75,6 +75,7 @@ namespace ISToolLibrary.Communication
         public void SendXml(IPEndPoint endPoint, XmlKind kind, string xmlString, object funcionID, Callback callback, PriorityLevel priority)
         {
             //送信先通信管理クラスの生成
+            XmlQueManager target;
             lock (this)
             {
                 // IPEndPoint compares by address and port, so separate objects for the same
@@ -84,10 +85,11 @@ namespace ISToolLibrary.Communication
                     XmlQueManager que = new XmlQueManager(endPoint.Address, endPoint.Port);
                     m_xmlCommList.Add(endPoint, que);
                 }
+                target = m_xmlCommList[endPoint];
             }
             // The queue call runs outside this lock, so work for one controller does not hold the
             // registry lock.
-            m_xmlCommList[endPoint].SendXml(xmlString, funcionID, callback, priority, kind);
+            target.SendXml(xmlString, funcionID, callback, priority, kind);
         }
 
         /// <summary>
@@ -98,9 +100,14 @@ namespace ISToolLibrary.Communication
         public void AbortSendXml(IPEndPoint endPoint, object abortFunctionID)
         {
             // For an endpoint never used, nothing happens and no callback is raised.
-            if (m_xmlCommList.ContainsKey(endPoint))
+            XmlQueManager target;
+            lock (this)
             {
-                m_xmlCommList[endPoint].Abort(abortFunctionID);
+                m_xmlCommList.TryGetValue(endPoint, out target);
+            }
+            if (target != null)
+            {
+                target.Abort(abortFunctionID);
             }
         }
 
@@ -137,9 +144,14 @@ namespace ISToolLibrary.Communication
         public void AbortFloorImageComm(IPEndPoint endPoint)
         {
             // For an unknown endpoint this does nothing.
-            if (m_floorImageCommList.ContainsKey(endPoint))
+            FloorImageComm target;
+            lock (this)
             {
-                m_floorImageCommList[endPoint].Abort();
+                m_floorImageCommList.TryGetValue(endPoint, out target);
+            }
+            if (target != null)
+            {
+                target.Abort();
             }
         }
 
