@@ -317,6 +317,7 @@ namespace ISToolLibrary.Communication
                     // A send that fails to start is reported as CommError with empty strings and
                     // no exception.
                     callbackAsync(m_curData.CallbackFunc, new CallbackArgs(CallbackArgs.StatusType.CommError, "", "", null));
+                    sendNext();
                 }
             }
             else
