@@ -29,7 +29,15 @@ namespace ISToolLibrary.Function
             {
                 // 動作本体
                 // UIと一緒に動いていけないのでBackgroundWorker使って分離する
-                this.main(s, model);
+                try
+                {
+                    this.main(s, model);
+                }
+                catch (Exception ex)
+                {
+                    FunctionLogWriter.Err(ex.ToString());
+                    OnCompleted(this, new FunctionCompletedEventArgs(FunctionResult.NG, new ExtendedFuctionResultException(ex)));
+                }
             };
             worker.RunWorkerAsync();
         }
@@ -51,8 +59,6 @@ namespace ISToolLibrary.Function
             //ステップ①
             try
             {
-                // Only this read step turns exceptions into an Error result; exceptions in the
-                // later steps are not caught here.
                 SettingFileManager.ReadSettingFile(s, out readData, this.progressProc);
             }
             catch (Exception e)
