@@ -67,6 +67,7 @@ namespace XmlParser.XML_SystemData
             loadAttributeFromXElement<XmlAttr_MacAddress1>(xElm);
             loadAttributeFromXElement<XmlAttr_IPAdrsLan2>(xElm);
             loadAttributeFromXElement<XmlAttr_SubnetMaskLan2>(xElm);
+            loadAttributeFromXElement<XmlAttr_GwLan2>(xElm);
             loadAttributeFromXElement<XmlAttr_MacAddress2>(xElm);
 
             // The child element list is cleared and nothing is loaded into it, so after a load
