@@ -39,7 +39,7 @@ namespace XmlParser.XML_UserAuth
 			/// 文字列から値をロードします。
 			/// </summary>
 			/// <param name="xmlString">文字列</param>
-			protected new void fromXmlString ( string xmlString ) {
+			protected override void fromXmlString ( string xmlString ) {
 				var invalidFlag = false;
 				if ( xmlString.Length == 5 ) {
 					// int.Parse throws on a non-digit fifth character.
