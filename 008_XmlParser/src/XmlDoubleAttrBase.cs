@@ -39,7 +39,7 @@ namespace XmlParser
 			// later call made with it.
 			xmlNumberFormat.NumberDecimalDigits = DECIMALS;
 			// With DECIMALS at its default of 2, 3.14159 is written as "3.14" and 2 as "2.00".
-			return Value.ToString ( xmlNumberFormat );
+			return Value.ToString ( "F", xmlNumberFormat );
 		}
 		/// <summary>
 		/// 文字列から値をロードします。
