@@ -137,5 +137,25 @@ namespace CcModel.Tests
             Assert.False(Directory.Exists(ended));
             Directory.Delete(living, true);
         }
+
+        static string[] codes(CC cc, string prefix)
+        {
+            return cc.Verifier.DiffResult.InnerDataTable.Rows.Cast<System.Data.DataRow>().Select(r => r[1].ToString()).Where(c => c.StartsWith(prefix)).ToArray();
+        }
+
+        [Fact]
+        public void VerifierFindsSubOutdoorUnitAndPumpThatTheControllerLists()
+        {
+            var cc = new CcData(CountryList.OTHER).AddParentCC(CcKind.AE200_UseMnet, 1);
+            cc.RefSystem.Add((OC)cc.Units.Add(typeof(OC), 51), new[] { cc.Units.Add(typeof(IC), 1), cc.Units.Add(typeof(OC), 52), cc.Units.Add(typeof(PU), 53) });
+            cc.Verifier.Initialize();
+            // The controller holds what was sent to it, and reports the pump of its real system as BC.
+            cc.Verifier.LoadXml_ApportionRefSystemList(cc.CreateSetXml_ApportionRefSystemList());
+            cc.Verifier.LoadXml_RefSystemList("<?xml version=\"1.0\" encoding=\"UTF-8\"?><Packet><Command>getResponse</Command><DatabaseManager><Mnet><RefSystemList OcAddress=\"51\">"
+                + "<RefSystemRecord OcAddress=\"51\" Address=\"1\" Model=\"FU\" /><RefSystemRecord OcAddress=\"51\" Address=\"52\" Model=\"OS\" /><RefSystemRecord OcAddress=\"51\" Address=\"53\" Model=\"BC\" />"
+                + "</RefSystemList></Mnet></DatabaseManager></Packet>");
+            cc.Verifier.Verify();
+            Assert.Empty(codes(cc, "1-2-"));
+        }
     }
 }
