@@ -157,5 +157,30 @@ namespace CcModel.Tests
             cc.Verifier.Verify();
             Assert.Empty(codes(cc, "1-2-"));
         }
+
+        [Fact]
+        public void VerifierReportsAMeterOnlyOnTheSideThatLacksIt()
+        {
+            var data = new CcData(CountryList.JA);
+            var main = data.AddParentCC(CcKind.AE200_Account, 1);
+            var sub = data.AddSubCC(1, 1);
+            var mcp = (MCp)sub.Units.Add(typeof(MCp), 20);
+            var oc = sub.Units.Add(typeof(OC), 51);
+            main.Charge.MeterConnection.AddOcConnection(mcp.GetChannel(1), oc);
+            // The controller holds what was sent to it.
+            var sent = main.CreateSetXml_MeterOcConnectionList();
+            main.Verifier.Initialize();
+            main.Verifier.LoadXml_MeterOcConnectionList(sent);
+            main.Verifier.Verify();
+            Assert.Empty(codes(main, "2-4-"));
+
+            // The file now has the unit on meter channel 2, the controller still on channel 1.
+            main.Charge.MeterConnection.Remove(mcp.GetChannel(1));
+            main.Charge.MeterConnection.AddOcConnection(mcp.GetChannel(2), oc);
+            main.Verifier.Initialize();
+            main.Verifier.LoadXml_MeterOcConnectionList(sent);
+            main.Verifier.Verify();
+            Assert.Equal(new[] { "2-4-1", "2-4-2", "2-4-3" }, codes(main, "2-4-").OrderBy(c => c).ToArray());
+        }
     }
 }
