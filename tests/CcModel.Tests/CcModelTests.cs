@@ -182,5 +182,18 @@ namespace CcModel.Tests
             main.Verifier.Verify();
             Assert.Equal(new[] { "2-4-1", "2-4-2", "2-4-3" }, codes(main, "2-4-").OrderBy(c => c).ToArray());
         }
+
+        [Fact]
+        public void VerifierNamesTheInterlockLcOnlyOnTheController()
+        {
+            var cc = site().FindCC(1, 1);
+            cc.Verifier.Initialize();
+            cc.Verifier.LoadXml_InterlockList("<?xml version=\"1.0\" encoding=\"UTF-8\"?><Packet><Command>getResponse</Command><DatabaseManager><ControlGroup><InterlockList>"
+                + "<InterlockRecord BaseAddress=\"10\" Address=\"11\" Model=\"LC\" /><InterlockRecord BaseAddress=\"10\" Address=\"12\" Model=\"LC\" />"
+                + "</InterlockList></ControlGroup></DatabaseManager></Packet>");
+            cc.Verifier.Verify();
+            var row = cc.Verifier.DiffResult.InnerDataTable.Rows.Cast<System.Data.DataRow>().Single(r => r[1].ToString() == "1-3-2");
+            Assert.Equal(10m, (decimal?)(CcModel.Verify.DiffDetails.Adr)((CcModel.Verify.DiffDetails)row[3]).Datas[0]);
+        }
     }
 }
