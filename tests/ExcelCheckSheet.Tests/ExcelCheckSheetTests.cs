@@ -103,5 +103,28 @@ namespace ExcelCheckSheet.Tests
             Assert.Equal("ChargeCheckSheet_3_TenDaysLater.xlsx", ctlChargeCheckSheet.GetDefaultCheckSheetName(3, ctlChargeCheckSheet.TrialKind.TenDaysLater));
             File.Delete(path);
         }
+
+        [Fact]
+        public void Verify_ReportOverAnEarlierOne_KeepsNoOldRows()
+        {
+            var model = Model(out var cc, CcKind.AE200_UseMnet);
+            cc.Units.Add(typeof(IC), 6);
+            cc.Group.AddUnit(1, cc.Units[5]);
+            cc.Group.AddUnit(2, cc.Units[6]);
+            cc.Verifier.Initialize();
+            cc.Verifier.Verify();
+            string path = TempFile();
+            Assert.True(new ctlVerify(model, null).WriteResult(path));
+            Assert.Equal(3, Rows(path).Count);
+
+            // A later run with one difference, saved over the same file.
+            model = Model(out cc, CcKind.AE200_UseMnet);
+            cc.Group.AddUnit(1, cc.Units[5]);
+            cc.Verifier.Initialize();
+            cc.Verifier.Verify();
+            Assert.True(new ctlVerify(model, null).WriteResult(path));
+            Assert.Equal(2, Rows(path).Count);
+            File.Delete(path);
+        }
     }
 }
