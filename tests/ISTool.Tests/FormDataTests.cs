@@ -269,5 +269,18 @@ namespace ISTool.Tests
             Assert.Equal(3, cc.Charge.ApportionSetting.MeterWarningCount);
             Assert.False(d.IsDataChanged());
         }
+
+        [Fact]
+        public void EnergyBlock_UnitsMovedToAnotherSubController_CountAsChanged()
+        {
+            var m = model(out var cc);
+            m.AddSubCC(1, 1).Units.Add(typeof(FU), 10);
+            cc.EnergyBlock.Add(1, (IUnitEnergyBlock)cc.Units.Add(typeof(FU), 10));
+            var d = new EnergyBlockData(m);
+            d.LoadFromModel(cc.ID);
+            Assert.False(d.IsDataChanged());
+            d.GetEneBlockInfo(1).SetFus(new Dictionary<int, List<int>> { { 1, new List<int> { 10 } } });
+            Assert.True(d.IsDataChanged());
+        }
     }
 }
