@@ -282,5 +282,25 @@ namespace ISTool.Tests
             d.GetEneBlockInfo(1).SetFus(new Dictionary<int, List<int>> { { 1, new List<int> { 10 } } });
             Assert.True(d.IsDataChanged());
         }
+
+        [Fact]
+        public void MeasureSetting_DeletingAnInvalidAddress_KeepsTheChannelsOtherAddresses()
+        {
+            var m = new CcData(CountryList.OTHER);
+            var cc = m.AddParentCC(CcKind.AE200_Account, 2);
+            var sub1 = m.AddSubCC(2, 1);
+            var sub2 = m.AddSubCC(2, 2);
+            var ch = ((MCp)sub1.Units.Add(typeof(MCp), 30)).GetChannel(1);
+            ch.Unit = MCpCh.UnitType.kWh;
+            var ic = sub2.Units.Add(typeof(IC), 1);
+            cc.Charge.MeterConnection.AddIcConnection(ch, new[] { sub1.Units.Add(typeof(AIC), 1), ic });
+            cc.Charge.ApportionSetting.ACtrlPowerType = ApportionSetting.ACtrlPowerTypeList.OutDoorTemp;
+            var d = new MeasureSettingData(m);
+            d.LoadFromModel(cc.ID);
+            Assert.True(d.IsErrAdrs(out var err));
+            d.DelErrorAdrs(err);
+            d.SaveToModel();
+            Assert.Equal(new[] { ic }, cc.Charge.MeterConnection.Get(ch)?.Units);
+        }
     }
 }
