@@ -302,5 +302,20 @@ namespace ISTool.Tests
             d.SaveToModel();
             Assert.Equal(new[] { ic }, cc.Charge.MeterConnection.Get(ch)?.Units);
         }
+
+        [Fact]
+        public void Auth_ParentLoginOfController1_SavedWhenController1IsNotATarget()
+        {
+            var m = model(out var cc1);
+            var cc2 = m.AddParentCC(CcKind.AE200_UseMnet, 2);
+            var auth = new ISTool.GUI.Controller.AuthInfoManager();
+            auth.RenewScComposition(m.CCs);
+            auth.GetAuthData(cc1.ID).UserID = "maintenance";
+            // on a small stack of its own, where an endless recursion soon ends (on the test thread it hangs the run under Mono)
+            var save = new System.Threading.Thread(() => auth.SaveToModel(new[] { cc2 }), 256 * 1024);
+            save.Start();
+            save.Join();
+            Assert.Equal("maintenance", cc2.UserAuth.UserID);
+        }
     }
 }
