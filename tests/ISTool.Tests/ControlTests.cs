@@ -85,5 +85,20 @@ namespace ISTool.Tests
                 Assert.Equal(2, dlg.FloorNum);
             }
         }
+
+        [Fact]
+        public void WebFloorLayout_OpensOnTopFloor()
+        {
+            var model = new ISTool.GUI.Controller.ctlModel();
+            var cc = model.DataModel.AddParentCC(CcModel.CcKind.AE200_UseMnet, 1);
+            for (int no = 1; no <= 3; no++) cc.WebFloor.UpdateFloorLevel(no, CcModel.FloorLevel.FloorTypeList.Layout1x1, no + "F", "");
+            using (var frm = new frmWebFloorLayout())
+            using (var f = new Form { Controls = { frm } })
+            {
+                f.Show();
+                frm.UpdateDisplay(model);
+                Assert.Equal(3, ((ComboBox)frm.Controls.Find("cmbSelLevel", true).Single()).SelectedValue);
+            }
+        }
     }
 }
