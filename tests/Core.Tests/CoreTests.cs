@@ -7,6 +7,7 @@ using System.Threading;
 using CcCommunication;
 using Framework.Log;
 using XmlParser;
+using XmlParser.XML_SensibleControl;
 using XmlParser.XML_SystemData;
 using Xunit;
 
@@ -48,6 +49,14 @@ namespace Core.Tests
             Assert.Equal("Site A", reply.GetData_SystemData().Name);
             reply.LoadXml("<Packet><broken");
             Assert.Equal("Site A", reply.GetData_SystemData().Name);
+        }
+
+        [Fact]
+        public void DoubleValueIsSentWithItsDecimals()
+        {
+            var parser = new XMLParser_SensibleControl();
+            parser.AddData_SensibleControl(new XmlData_SensibleControl(51) { TempDiff = 2 });
+            Assert.Contains("TempDiff=\"2.0\"", parser.ToFullXmlString(XmlCommandType.SetRequest));
         }
     }
 
