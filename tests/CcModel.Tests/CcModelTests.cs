@@ -137,5 +137,63 @@ namespace CcModel.Tests
             Assert.False(Directory.Exists(ended));
             Directory.Delete(living, true);
         }
+
+        static string[] codes(CC cc, string prefix)
+        {
+            return cc.Verifier.DiffResult.InnerDataTable.Rows.Cast<System.Data.DataRow>().Select(r => r[1].ToString()).Where(c => c.StartsWith(prefix)).ToArray();
+        }
+
+        [Fact]
+        public void VerifierFindsSubOutdoorUnitAndPumpThatTheControllerLists()
+        {
+            var cc = new CcData(CountryList.OTHER).AddParentCC(CcKind.AE200_UseMnet, 1);
+            cc.RefSystem.Add((OC)cc.Units.Add(typeof(OC), 51), new[] { cc.Units.Add(typeof(IC), 1), cc.Units.Add(typeof(OC), 52), cc.Units.Add(typeof(PU), 53) });
+            cc.Verifier.Initialize();
+            // The controller holds what was sent to it, and reports the pump of its real system as BC.
+            cc.Verifier.LoadXml_ApportionRefSystemList(cc.CreateSetXml_ApportionRefSystemList());
+            cc.Verifier.LoadXml_RefSystemList("<?xml version=\"1.0\" encoding=\"UTF-8\"?><Packet><Command>getResponse</Command><DatabaseManager><Mnet><RefSystemList OcAddress=\"51\">"
+                + "<RefSystemRecord OcAddress=\"51\" Address=\"1\" Model=\"FU\" /><RefSystemRecord OcAddress=\"51\" Address=\"52\" Model=\"OS\" /><RefSystemRecord OcAddress=\"51\" Address=\"53\" Model=\"BC\" />"
+                + "</RefSystemList></Mnet></DatabaseManager></Packet>");
+            cc.Verifier.Verify();
+            Assert.Empty(codes(cc, "1-2-"));
+        }
+
+        [Fact]
+        public void VerifierReportsAMeterOnlyOnTheSideThatLacksIt()
+        {
+            var data = new CcData(CountryList.JA);
+            var main = data.AddParentCC(CcKind.AE200_Account, 1);
+            var sub = data.AddSubCC(1, 1);
+            var mcp = (MCp)sub.Units.Add(typeof(MCp), 20);
+            var oc = sub.Units.Add(typeof(OC), 51);
+            main.Charge.MeterConnection.AddOcConnection(mcp.GetChannel(1), oc);
+            // The controller holds what was sent to it.
+            var sent = main.CreateSetXml_MeterOcConnectionList();
+            main.Verifier.Initialize();
+            main.Verifier.LoadXml_MeterOcConnectionList(sent);
+            main.Verifier.Verify();
+            Assert.Empty(codes(main, "2-4-"));
+
+            // The file now has the unit on meter channel 2, the controller still on channel 1.
+            main.Charge.MeterConnection.Remove(mcp.GetChannel(1));
+            main.Charge.MeterConnection.AddOcConnection(mcp.GetChannel(2), oc);
+            main.Verifier.Initialize();
+            main.Verifier.LoadXml_MeterOcConnectionList(sent);
+            main.Verifier.Verify();
+            Assert.Equal(new[] { "2-4-1", "2-4-2", "2-4-3" }, codes(main, "2-4-").OrderBy(c => c).ToArray());
+        }
+
+        [Fact]
+        public void VerifierNamesTheInterlockLcOnlyOnTheController()
+        {
+            var cc = site().FindCC(1, 1);
+            cc.Verifier.Initialize();
+            cc.Verifier.LoadXml_InterlockList("<?xml version=\"1.0\" encoding=\"UTF-8\"?><Packet><Command>getResponse</Command><DatabaseManager><ControlGroup><InterlockList>"
+                + "<InterlockRecord BaseAddress=\"10\" Address=\"11\" Model=\"LC\" /><InterlockRecord BaseAddress=\"10\" Address=\"12\" Model=\"LC\" />"
+                + "</InterlockList></ControlGroup></DatabaseManager></Packet>");
+            cc.Verifier.Verify();
+            var row = cc.Verifier.DiffResult.InnerDataTable.Rows.Cast<System.Data.DataRow>().Single(r => r[1].ToString() == "1-3-2");
+            Assert.Equal(10m, (decimal?)(CcModel.Verify.DiffDetails.Adr)((CcModel.Verify.DiffDetails)row[3]).Datas[0]);
+        }
     }
 }

@@ -269,5 +269,53 @@ namespace ISTool.Tests
             Assert.Equal(3, cc.Charge.ApportionSetting.MeterWarningCount);
             Assert.False(d.IsDataChanged());
         }
+
+        [Fact]
+        public void EnergyBlock_UnitsMovedToAnotherSubController_CountAsChanged()
+        {
+            var m = model(out var cc);
+            m.AddSubCC(1, 1).Units.Add(typeof(FU), 10);
+            cc.EnergyBlock.Add(1, (IUnitEnergyBlock)cc.Units.Add(typeof(FU), 10));
+            var d = new EnergyBlockData(m);
+            d.LoadFromModel(cc.ID);
+            Assert.False(d.IsDataChanged());
+            d.GetEneBlockInfo(1).SetFus(new Dictionary<int, List<int>> { { 1, new List<int> { 10 } } });
+            Assert.True(d.IsDataChanged());
+        }
+
+        [Fact]
+        public void MeasureSetting_DeletingAnInvalidAddress_KeepsTheChannelsOtherAddresses()
+        {
+            var m = new CcData(CountryList.OTHER);
+            var cc = m.AddParentCC(CcKind.AE200_Account, 2);
+            var sub1 = m.AddSubCC(2, 1);
+            var sub2 = m.AddSubCC(2, 2);
+            var ch = ((MCp)sub1.Units.Add(typeof(MCp), 30)).GetChannel(1);
+            ch.Unit = MCpCh.UnitType.kWh;
+            var ic = sub2.Units.Add(typeof(IC), 1);
+            cc.Charge.MeterConnection.AddIcConnection(ch, new[] { sub1.Units.Add(typeof(AIC), 1), ic });
+            cc.Charge.ApportionSetting.ACtrlPowerType = ApportionSetting.ACtrlPowerTypeList.OutDoorTemp;
+            var d = new MeasureSettingData(m);
+            d.LoadFromModel(cc.ID);
+            Assert.True(d.IsErrAdrs(out var err));
+            d.DelErrorAdrs(err);
+            d.SaveToModel();
+            Assert.Equal(new[] { ic }, cc.Charge.MeterConnection.Get(ch)?.Units);
+        }
+
+        [Fact]
+        public void Auth_ParentLoginOfController1_SavedWhenController1IsNotATarget()
+        {
+            var m = model(out var cc1);
+            var cc2 = m.AddParentCC(CcKind.AE200_UseMnet, 2);
+            var auth = new ISTool.GUI.Controller.AuthInfoManager();
+            auth.RenewScComposition(m.CCs);
+            auth.GetAuthData(cc1.ID).UserID = "maintenance";
+            // on a small stack of its own, where an endless recursion soon ends (on the test thread it hangs the run under Mono)
+            var save = new System.Threading.Thread(() => auth.SaveToModel(new[] { cc2 }), 256 * 1024);
+            save.Start();
+            save.Join();
+            Assert.Equal("maintenance", cc2.UserAuth.UserID);
+        }
     }
 }
