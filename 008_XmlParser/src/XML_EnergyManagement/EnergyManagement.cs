@@ -52,11 +52,9 @@ namespace XmlParser.XML_EnergyManagement
 
             foreach (XmlElm_EnergyManagement item in elements)
             {
-                var fooData = item.Attributes;
-
                 // The break below stops after the first element, so any later elements are
                 // ignored.
-                data.load(fooData.Values);
+                data.load(item.Attributes.Values);
                 break;
             }
             return data;
