@@ -443,9 +443,9 @@ Public Class MainForm
         End If
 
         Dim error_occured As Boolean = True
-        Dim hstp As New Http
-        hstp.IP = mSettings.IP
-        hstp.PortNo = mSettings.Port
+        Dim http As New Http
+        http.IP = mSettings.IP
+        http.PortNo = mSettings.Port
 
         Dim ifDatAcc As IFDataAccess = GetIFDatAcc()
         Dim xmlDatAcc As New IFDataXml(ifDatAcc)
@@ -480,7 +480,7 @@ Public Class MainForm
         xmlDatAcc = Nothing
         Me.TopMost = True
         Me.Enabled = False
-        Dim wf As New WaitForm(hstp, sendStrings, Me)
+        Dim wf As New WaitForm(http, sendStrings, Me)
         wf.Show()
 
         ' Reset must come before the strings are handed over, so a signal left from an earlier
@@ -529,10 +529,10 @@ Public Class MainForm
             Else
                 ' GetLastSendIndex selects the request that failed. It is checked against the list
                 ' length before it is used as an index.
-                If hstp.GetLastSendIndex < reqXmlSeqs.Length Then
-                    sequenceNoString = reqXmlSeqs(hstp.GetLastSendIndex).SequenceNoString
+                If http.GetLastSendIndex < reqXmlSeqs.Length Then
+                    sequenceNoString = reqXmlSeqs(http.GetLastSendIndex).SequenceNoString
                 End If
-                Select Case hstp.HttpStatusCode
+                Select Case http.HttpStatusCode
                     Case Net.HttpStatusCode.InternalServerError
                         lastSequenceNoString2 = Def.AddMsgID("MSG44000003", 1) + String.Format(" {0}", sequenceNoString)
                     Case Else
@@ -623,10 +623,10 @@ Public Class MainForm
                         Next iCnt
                         error_occured = False
                     Else
-                        If hstp.GetLastSendIndex < reqXmlSeqs.Length Then
-                            sequenceNoString = reqXmlSeqs(hstp.GetLastSendIndex).SequenceNoString
+                        If http.GetLastSendIndex < reqXmlSeqs.Length Then
+                            sequenceNoString = reqXmlSeqs(http.GetLastSendIndex).SequenceNoString
                         End If
-                        Select Case hstp.HttpStatusCode
+                        Select Case http.HttpStatusCode
                             Case Net.HttpStatusCode.InternalServerError
                                 lastSequenceNoString2 = Def.AddMsgID("MSG44000003", 1) + String.Format(" {0}", sequenceNoString)
                             Case Else
@@ -641,7 +641,7 @@ Public Class MainForm
         ' One wait screen serves both passes and is closed only here.
         wf.Close()
         wf.Dispose()
-        hstp = Nothing
+        http = Nothing
 
         If error_occured Then
 
