@@ -172,7 +172,7 @@ namespace CcModel
             }
         }
 
-        public void LoadXml_ChangeoverList(string xmlString, bool isMoniter)
+        public void LoadXml_ChangeoverList(string xmlString, bool isMonitor)
         {
             XMLParser_AutoChangeover xmlParser = new XMLParser_AutoChangeover();
             xmlParser.LoadXml(xmlString);
@@ -204,7 +204,7 @@ namespace CcModel
             }
             // IsUpdate is set only outside monitor mode. Monitoring a reply adds its groups but
             // does not mark the settings as changed.
-            if (!isMoniter)
+            if (!isMonitor)
                 this.AutoChangeOver.IsUpdate = true;
         }
         public string CreateSetXml_ChangeoverList(Dictionary<int, int> targetGroup)

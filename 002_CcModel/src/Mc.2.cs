@@ -50,7 +50,7 @@ namespace CcModel
         /// </summary>
         /// <param name="chNo">更新するCHのチャンネル番号</param>
         /// <param name="chData">更新する値</param>
-        internal void SetChennel(int chNo, MCtCh chData)
+        internal void SetChannel(int chNo, MCtCh chData)
         {
             // This replaces the whole channel object under the key rather than copying its values
             // into the existing one.

@@ -244,7 +244,7 @@ namespace CcModel.Verify
                 var xmlMeasure = xml_Measure.FirstOrDefault(udi => udi.Address == mcp.Address);
                 var xmlMcName = xml_McName.FirstOrDefault(udi => udi.Address == mcp.Address);
 
-                compareMCpCannels(mcp, 
+                compareMCpChannels(mcp, 
                     ch => xmlMeasure?.GetPulse(ch), 
                     ch => xmlMeasure?.GetUnit(ch) ?? default(UnitValues), 
                     ch => xmlMcName?.GetChannelName(ch));
@@ -268,7 +268,7 @@ namespace CcModel.Verify
             // xml_MeasureSelf is used without null checks.
             if (m_cc.InternalMCp.Exist && hasSetting(xml_MeasureSelf))
             {
-                compareMCpCannels(m_cc.InternalMCp.MCp, 
+                compareMCpChannels(m_cc.InternalMCp.MCp, 
                     ch => xml_MeasureSelf.GetPulse(ch), 
                     ch => xml_MeasureSelf.GetUnit(ch), 
                     ch => xml_MeasureSelf.GetName(ch));

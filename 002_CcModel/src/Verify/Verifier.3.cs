@@ -15,7 +15,7 @@ namespace CcModel.Verify
         /// the supplied delegates, recording pulse, unit and name differences under codes 1-6-3,
         /// 1-6-4 and 1-6-5.
         /// </summary>
-        private void compareMCpCannels(MCp mcp, Func<int, double?> xmlPulse, Func<int, XML_Measure.UnitValues> xmlUnit,Func<int,string> xmlName)
+        private void compareMCpChannels(MCp mcp, Func<int, double?> xmlPulse, Func<int, XML_Measure.UnitValues> xmlUnit,Func<int,string> xmlName)
         {
             foreach (var ch in mcp.Channels.Select(e => (MCpCh)e))
             {

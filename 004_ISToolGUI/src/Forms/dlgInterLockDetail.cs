@@ -507,21 +507,21 @@ namespace ISTool.GUI.Forms
             // （外部から受け取った選択済みグループリストは、cancel押下時に返すのに使う）
 
             // 変更前リストをcc subnoごとのdictionaryに格納しなおす
-            Dictionary<int, List<int>> selGorupDic = new Dictionary<int, List<int>>();
+            Dictionary<int, List<int>> selGroupDic = new Dictionary<int, List<int>>();
             // The dialog works per CC sub number, so the sorted set is regrouped by sub number.
             foreach (EquipmentData data in srcSelList)
             {
-                if (!selGorupDic.ContainsKey(data.CcNo.CcSubNo)) selGorupDic.Add(data.CcNo.CcSubNo, new List<int>());
-                selGorupDic[data.CcNo.CcSubNo].Add(data.No);
+                if (!selGroupDic.ContainsKey(data.CcNo.CcSubNo)) selGroupDic.Add(data.CcNo.CcSubNo, new List<int>());
+                selGroupDic[data.CcNo.CcSubNo].Add(data.No);
             }
 
-            this.SelInterLockGroupDlg.SelGroupList = selGorupDic;
+            this.SelInterLockGroupDlg.SelGroupList = selGroupDic;
             this.SelInterLockGroupDlg.GroupNameList = this.FormData.AllGroupName;
             // 選択済みのサブcc.noを最初に表示する
             int initialSelectedAeSubNo = this.FormData.GetAllAeSubNoList()[0];
             // GetAllAeSubNoList must return at least one entry. The first selected sub number, if
             // any, replaces it so the dialog opens where the selection is.
-            foreach (int subno in selGorupDic.Keys)
+            foreach (int subno in selGroupDic.Keys)
             {
                 // （memo）選択済みがなければ初期値のまま
                 initialSelectedAeSubNo = subno;

@@ -314,7 +314,7 @@ namespace ISTool.GUI.Forms.FloorSetting
 
             //画面データを更新
             DispWaitDlg.DispMsg = Resources_Msg.Msg_Floorsetting_Info_DataCopy;
-            DispWaitDlg.ProcAction = floorCopy_Bakgroud;
+            DispWaitDlg.ProcAction = floorCopy_Background;
             DispWaitDlg.Arg = new object[] { CopyFloorDlg.CcNo, CopyFloorDlg.IsLCDSetting };
             DispWaitDlg.ShowDialog();
 
@@ -326,7 +326,7 @@ namespace ISTool.GUI.Forms.FloorSetting
         /// 画面のフロアデータの変更
         /// </summary>
         /// <param name="args">コピー対象親機、LCDフロア/WEBフロア判定</param>
-        private void floorCopy_Bakgroud(object[] args)
+        private void floorCopy_Background(object[] args)
         {
             // args must be { source CcID_form, bool isLCD } in that order.
             CcID_form ccNo = (CcID_form)args[0];
