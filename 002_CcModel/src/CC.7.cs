@@ -227,7 +227,7 @@ namespace CcModel
 
                     try
                     {
-                        item.CtrlLevel = Converter.SensibdleLevelConverter.toModel(recode.Level);
+                        item.CtrlLevel = Converter.SensibleLevelConverter.toModel(recode.Level);
                     }
                     catch (Exception)
                     {
@@ -715,7 +715,7 @@ namespace CcModel
                     continue;
                 }
                 var mode = Converter.SensibleModeConverter.toParser(defItem.IsActive);
-                var level = Converter.SensibdleLevelConverter.toParser(defItem.CtrlLevel);
+                var level = Converter.SensibleLevelConverter.toParser(defItem.CtrlLevel);
                 var adrsRecode = new XmlData_SensibleControlRecord(defItem.OCAdrsNo, mode, level);
                 adrsData.AddRecord(adrsRecode);
             }

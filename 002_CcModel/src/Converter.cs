@@ -1964,7 +1964,7 @@ namespace CcModel
         }
 
         /// <summary>高顕熱制御クラス</summary>
-        public static class SensibdleLevelConverter
+        public static class SensibleLevelConverter
         {
             /// <summary>モデル層の型に変換するメソッド</summary>
             /// <param name="value">変換元データ</param>

@@ -267,7 +267,7 @@ namespace ControllerJobs.Tests
                 // Apply on the auto change-over and outdoor-unit measurement screens
                 var aco = new ISTool.GUI.FormData.ChangeOverData(m);
                 aco.LoadFromModel(cc.ID);
-                aco.GetChangeOverInfo(1).ChageMode = ISTool.GUI.FormData.ChangeOverData.ChangeOverInfo.ChangeModeList.Auto;
+                aco.GetChangeOverInfo(1).ChangeMode = ISTool.GUI.FormData.ChangeOverData.ChangeOverInfo.ChangeModeList.Auto;
                 aco.SaveToModel();
                 var oc = new ISTool.GUI.FormData.MeasureOCData(m);
                 oc.LoadFromModel(cc.ID);

@@ -164,16 +164,16 @@ namespace ISTool.Tests
             d.LoadFromModel(cc.ID);
             Assert.Null(d.GetChangeOverInfo(2));
             var info = d.GetChangeOverInfo(1);
-            Assert.Equal(ChangeOverData.ChangeOverInfo.ChangeModeList.RepGroup, info.ChageMode);
+            Assert.Equal(ChangeOverData.ChangeOverInfo.ChangeModeList.RepGroup, info.ChangeMode);
             Assert.Equal(new[] { 5, 6 }, info.GroupList);
             Assert.False(d.IsDataChanged());
-            info.ChageMode = ChangeOverData.ChangeOverInfo.ChangeModeList.Auto;
+            info.ChangeMode = ChangeOverData.ChangeOverInfo.ChangeModeList.Auto;
             Assert.True(d.IsDataChanged());
             d.SaveToModel();
             Assert.Equal(ChangeoverMode.Auto, cc.AutoChangeOver.Settings.Single().ChangeMode);
             // the weight codes the sender and the changes-only comparison read: no representative (100) left
             Assert.Equal(new Dictionary<int, int> { { 5, 0 }, { 6, 30 } }, cc.AutoChangeOver.Settings.Single().Groups);
-            info.ChageMode = ChangeOverData.ChangeOverInfo.ChangeModeList.RepGroup;
+            info.ChangeMode = ChangeOverData.ChangeOverInfo.ChangeModeList.RepGroup;
             info.RepGroupNo = 6;
             d.SaveToModel();
             Assert.Equal(new Dictionary<int, int> { { 5, 0 }, { 6, 100 } }, cc.AutoChangeOver.Settings.Single().Groups);

@@ -28,7 +28,7 @@ namespace ISTool.GUI.Controller {
         /// <summary>
         /// Only the ID and password are written to the model; UseParentInfo and AuthResult are not.
         /// </summary>
-        public void SeveToModel(CC cc) {
+        public void SaveToModel(CC cc) {
             cc.UserAuth.UserID = this.UserID;
             cc.UserAuth.Password = this.Password;
         }

@@ -88,7 +88,7 @@ namespace ISTool.GUI.Controller {
                     saveToModelSub(cc, getParentId(targetCcId));
                 }
                 else {
-                    info.SeveToModel(cc);
+                    info.SaveToModel(cc);
                 }
             }
         }

@@ -27,7 +27,7 @@ namespace ISTool.GUI.FormData
             {
                 ChangeOverInfo info;
                 if (!m_infos.TryGetValue(s.ModeBlockNo, out info)) continue;
-                s.ChangeMode = (ChangeoverMode)info.ChageMode;
+                s.ChangeMode = (ChangeoverMode)info.ChangeMode;
                 s.RepGroupNo = s.ChangeMode == ChangeoverMode.RepGroup ? info.RepGroupNo : 0;
                 // 代表グループの重みコードは100、ほかのグループは送信時に容量比(1～99)を決める
                 foreach (var g in s.Groups.Keys.ToList())
@@ -39,7 +39,7 @@ namespace ISTool.GUI.FormData
         public bool IsDataChanged()
         {
             return m_currentCc.AutoChangeOver.Settings.Any(s => m_infos.ContainsKey(s.ModeBlockNo)
-                && ((int)s.ChangeMode != (int)m_infos[s.ModeBlockNo].ChageMode || s.RepGroupNo != m_infos[s.ModeBlockNo].RepGroupNo));
+                && ((int)s.ChangeMode != (int)m_infos[s.ModeBlockNo].ChangeMode || s.RepGroupNo != m_infos[s.ModeBlockNo].RepGroupNo));
         }
 
         /// <summary>未使用の行は null</summary>
@@ -57,7 +57,7 @@ namespace ISTool.GUI.FormData
         {
             public enum ChangeModeList { Nothing, Auto, RepGroup }
 
-            public ChangeModeList ChageMode { get; set; }
+            public ChangeModeList ChangeMode { get; set; }
             public int RepGroupNo { get; set; }
             public IEnumerable<int> GroupList { get; private set; }
 
@@ -66,7 +66,7 @@ namespace ISTool.GUI.FormData
             internal ChangeOverInfo(CC cc, AutoChangeOver setting)
             {
                 m_cc = cc;
-                ChageMode = (ChangeModeList)setting.ChangeMode;
+                ChangeMode = (ChangeModeList)setting.ChangeMode;
                 RepGroupNo = setting.RepGroupNo;
                 GroupList = setting.Groups.Keys.OrderBy(g => g).ToList();
             }

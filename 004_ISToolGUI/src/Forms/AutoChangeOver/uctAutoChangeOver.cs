@@ -13,7 +13,7 @@ namespace ISTool.GUI.Forms.AutoChangeOver
         public uctAutoChangeOver(int no)
         {
             InitializeComponent();
-            // Order must match ChangeModeList; UpdateDisplay indexes this array by (int)ChageMode.
+            // Order must match ChangeModeList; UpdateDisplay indexes this array by (int)ChangeMode.
             rdoChangeMode = new RadioButton[] { rdoNothing, rdoAuto, rdoRepGroup };
             dispInit(no);
         }
@@ -49,7 +49,7 @@ namespace ISTool.GUI.Forms.AutoChangeOver
             cmbSelGroup.SelectedIndex = -1;
 
             // コード経由でRadioButtonの状態を変更すると、イベント内の処理も連動する
-            rdoChangeMode[(int)formData.ChageMode].Checked = true;
+            rdoChangeMode[(int)formData.ChangeMode].Checked = true;
             // GroupNoのデータを参照して、表示しているコンボボックスがあれば選択状態を更新する。
             if(rdoRepGroup.Checked && cmbSelGroup.Items.Count > 0)
             {
@@ -66,15 +66,15 @@ namespace ISTool.GUI.Forms.AutoChangeOver
         {
             if(rdoNothing.Checked)
             {
-                formData.ChageMode = ChangeOverInfo.ChangeModeList.Nothing;
+                formData.ChangeMode = ChangeOverInfo.ChangeModeList.Nothing;
             }
             else if(rdoAuto.Checked)
             {
-                formData.ChageMode = ChangeOverInfo.ChangeModeList.Auto;
+                formData.ChangeMode = ChangeOverInfo.ChangeModeList.Auto;
             }
             else
             {
-                formData.ChageMode = ChangeOverInfo.ChangeModeList.RepGroup;
+                formData.ChangeMode = ChangeOverInfo.ChangeModeList.RepGroup;
                 // Relies on the handler having selected a group when rdoRepGroup became checked.
                 formData.RepGroupNo = (int)cmbSelGroup.SelectedValue;
             }

@@ -3,7 +3,7 @@ namespace CcModel
     /// <summary>
     /// Unitのための拡張メソッド集 - IUnitOutdoorCapacity
     /// </summary>
-    public static class ExtIUnitOutndoorCapacity
+    public static class ExtIUnitOutdoorCapacity
     {
         /// <summary>
         /// 指定した Unit から各プロパティ（ModelName を除く）の値を
