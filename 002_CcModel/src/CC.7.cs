@@ -685,16 +685,16 @@ namespace CcModel
                 // Defaults used for groups with no stored settings: temperature difference 1,
                 // humidity difference 5, humidity setting 60.
                 adrsData.TempDiff = (double)1;
-                adrsData.HumidDiff = (int)5;
-                adrsData.SetHumidRC = (int)60;
+                adrsData.HumidDiff = 5;
+                adrsData.SetHumidRC = 60;
                 if (adrsNoItem != null)
                 {
                     var item = this.SensibleCtrl.Get(i);
                     if (item != null)
                     {
                         adrsData.TempDiff = (double)item.TempDiff;
-                        adrsData.HumidDiff = (int)item.HumidDiff;
-                        adrsData.SetHumidRC = (int)item.HumidRC;
+                        adrsData.HumidDiff = item.HumidDiff;
+                        adrsData.SetHumidRC = item.HumidRC;
                     }
                 }
                 datas.Add(adrsData);

@@ -514,7 +514,7 @@ namespace CcModel
 				// unit itself exists.
 				OC oc = this.Units.GetOrCreate( typeof( OC ), ocAddress ) as OC;
 
-				this.RefSystem.Add( (OutdoorUnit)oc, unit );
+				this.RefSystem.Add( oc, unit );
 			}
 		}
 		#endregion

@@ -1044,11 +1044,11 @@ namespace CcModel
             /// <summary>変換用のDictionary</summary>
             static System.Collections.Generic.Dictionary<int, CoreTimeKind> m_tbl = new System.Collections.Generic.Dictionary<int, CoreTimeKind>
             {
-                { (int)1, CoreTimeKind.Kind1 },
-                { (int)2, CoreTimeKind.Kind2 },
-                { (int)3, CoreTimeKind.Kind3 },
-                { (int)4, CoreTimeKind.Kind4 },
-                { (int)5, CoreTimeKind.Kind5 }
+                { 1, CoreTimeKind.Kind1 },
+                { 2, CoreTimeKind.Kind2 },
+                { 3, CoreTimeKind.Kind3 },
+                { 4, CoreTimeKind.Kind4 },
+                { 5, CoreTimeKind.Kind5 }
             };
 
             /// <summary>パーサー型に変換するメソッド</summary>

@@ -137,7 +137,7 @@ Public Class ForcedOffReset
         seq_nums = New XmlSequence() {xml.GetForcedOffResetSetXml()}
         If seq_nums.Length < 1 Then
             MessageBox.Show(AddMsgID("MSG43000001", 1), _
-                            CType(Me.ForcedOffResetLabel.Text, String), _
+                            Me.ForcedOffResetLabel.Text, _
                             MessageBoxButtons.OK, _
                             MessageBoxIcon.Exclamation)
             Return False

@@ -1153,16 +1153,16 @@ Public Class ObjectSettingsForm
         For Each rec As ObjRec In mObjList
 
             Dim actrec As New ObjectRecordElement
-            actrec.Type.Value = CType(rec.Type, String)
-            actrec.ObjectClass.Value = CType(rec.ObjClass, String)
-            actrec.MemberNo.Value = CType(rec.MemberNo, String)
-            actrec.UseFlag.Value = ConvertBoolToBoolNum(CType(rec.UseFlag, Boolean))
-            actrec.ObjectName.Value = CType(rec.ObjectName, String)
-            actrec.COV.Value = ConvertBoolToBoolNum(CType(rec.COV, Boolean))
-            actrec.COVNo.Value = CType(rec.COVNo, String)
-            actrec.COVIncrement.Value = CType(rec.COVIncrement, String)
+            actrec.Type.Value = rec.Type
+            actrec.ObjectClass.Value = rec.ObjClass
+            actrec.MemberNo.Value = rec.MemberNo
+            actrec.UseFlag.Value = ConvertBoolToBoolNum(rec.UseFlag)
+            actrec.ObjectName.Value = rec.ObjectName
+            actrec.COV.Value = ConvertBoolToBoolNum(rec.COV)
+            actrec.COVNo.Value = rec.COVNo
+            actrec.COVIncrement.Value = rec.COVIncrement
             actrec.EventNotification.Value = ConvertBoolToBoolNum(rec.EventNotification)
-            actrec.NcClassId.Value = CType(rec.NcClassId, String)
+            actrec.NcClassId.Value = rec.NcClassId
             actrec.OffNormal.Value = ConvertBoolToBoolNum(rec.OffNormal)
             actrec.Fault.Value = ConvertBoolToBoolNum(rec.Fault)
             actrec.Normal.Value = ConvertBoolToBoolNum(rec.Normal)

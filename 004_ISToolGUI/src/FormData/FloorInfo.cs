@@ -251,14 +251,14 @@ namespace ISTool.GUI.FormData
             FloorLevel floorData = null;
             if (dataKind == DataKindList.LCDFloor)
             {
-                floorData = ((FloorSetting)ccData.LCDFloor).UpdateFloorLevel(FloorNo,
+                floorData = ccData.LCDFloor.UpdateFloorLevel(FloorNo,
                                                                      toModel_FloorType(FloorType),
                                                                      LevelName,
                                                                      FloorName);
             }
             else
             {
-                floorData = ((FloorSetting)ccData.WebFloor).UpdateFloorLevel(FloorNo,
+                floorData = ccData.WebFloor.UpdateFloorLevel(FloorNo,
                                                                      toModel_FloorType(FloorType),
                                                                      LevelName,
                                                                      FloorName);

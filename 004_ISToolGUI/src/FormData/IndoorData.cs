@@ -114,8 +114,8 @@ namespace ISTool.GUI.FormData
             {
                 // capa is null when the unit has no capacity data, and the capa assignments below
                 // then throw.
-                IUnitIndoorCapacity capa = ccData.Units[(int)icAdrs] as IUnitIndoorCapacity;
-                ccData.Units[(int)icAdrs].ModelName = ModelName;
+                IUnitIndoorCapacity capa = ccData.Units[icAdrs] as IUnitIndoorCapacity;
+                ccData.Units[icAdrs].ModelName = ModelName;
                 // LC以外は冷房が編集できないようにする（changedに含まれない）
                 if (!IsLc)
                 {

@@ -22,7 +22,7 @@ namespace ISTool.GUI.FormData
         /// </summary>
         public void LoadFromModel(CcID ccNo)
         {
-            m_currentCc = m_model.FindCC((CcID)ccNo);
+            m_currentCc = m_model.FindCC(ccNo);
 
             m_fdatOcs = new List<MeasureOCInfo>();
             foreach (MeasureOC ms in m_currentCc.MeasureOC.Settings)

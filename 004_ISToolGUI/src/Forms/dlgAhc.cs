@@ -39,7 +39,7 @@ namespace ISTool.GUI.Forms
             lblAddress.Text = Address.ToString();
             foreach (KeyValuePair<String, String> contact in Contacts)
             {
-                dispData(contact.Key, (String)contact.Value);
+                dispData(contact.Key, contact.Value);
             }
         }
 

@@ -143,7 +143,7 @@ namespace ISTool.GUI.Forms
         private void outputDiff(ctlAirConCheckSheet airconCheckSheetCtl)
         {
             // 選択したコントローラ取得
-            CcID_form selectedCcID = (CcID_form)((ComboBoxData)cmbSelSC.SelectedItem).NoData;
+            CcID_form selectedCcID = ((ComboBoxData)cmbSelSC.SelectedItem).NoData;
 
             // 表示言語情報を控え（バックグラウンドで言語が変更され、
             // 上書きされるのを防ぐため）

@@ -115,7 +115,7 @@ namespace ISTool.GUI.Forms
                 return;
             }
 
-            CcID_form ccID = (CcID_form)((ComboBoxData)cmbSelSC.SelectedItem).NoData;
+            CcID_form ccID = ((ComboBoxData)cmbSelSC.SelectedItem).NoData;
             ctlChargeCheckSheet.TrialKind trialKind = (ctlChargeCheckSheet.TrialKind)cmbType.SelectedValue;
 
             // 原価計算時に言語コード設定をしない不具合対応のため

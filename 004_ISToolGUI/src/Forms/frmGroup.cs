@@ -152,8 +152,8 @@ namespace ISTool.GUI.Forms
             this.SetIndoorDlg.OtherSelCnt = this.formData.GetOtherAdrsCnt(ctl.GroupNo);
             this.SetIndoorDlg.MaxUnitCnt = gInfo.GetUnitMaxCnt;
             this.SetIndoorDlg.AllGroupCnt = gInfo.GetIndoorAllMaxCnt();
-            this.SetIndoorDlg.OperationSW = (int)gInfo.OperationSW;
-            this.SetIndoorDlg.ViewSW = (int)gInfo.ViewSW;
+            this.SetIndoorDlg.OperationSW = gInfo.OperationSW;
+            this.SetIndoorDlg.ViewSW = gInfo.ViewSW;
             this.SetIndoorDlg.EnableAdrChecker = this.formData.IsEnableIndoorAdr;
 
             // 機器割当の有効/無効を判定するメソッドを設定する

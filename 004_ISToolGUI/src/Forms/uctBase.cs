@@ -220,7 +220,7 @@ namespace ISTool.GUI.Forms
             CcID_form value = null;
             // This returns null only when the list has no entries.
             if (this.cmbSelSC.Items.Count > 0)
-                value = (CcID_form) ((ComboBoxData) this.cmbSelSC.SelectedItem).NoData;
+                value = ((ComboBoxData) this.cmbSelSC.SelectedItem).NoData;
             return value;
         }
         

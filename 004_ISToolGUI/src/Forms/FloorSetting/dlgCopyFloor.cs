@@ -137,7 +137,7 @@ namespace ISTool.GUI.Forms.FloorSetting
             // the value set by the caller.
             if (cmbSelCC.Items.Count > 0 && rdoWebFloor.Checked)
             {
-                CcNo = (CcID_form)((ComboBoxData)cmbSelCC.SelectedItem).NoData;
+                CcNo = ((ComboBoxData)cmbSelCC.SelectedItem).NoData;
             }
 
             DialogResult = DialogResult.OK;
