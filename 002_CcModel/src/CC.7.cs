@@ -937,8 +937,7 @@ namespace CcModel
                 return null;
             }
             // The indoor address request reuses the indoor model request.
-            var result = this.CreateGetXml_MnetIndoorModel();
-            return result;
+            return this.CreateGetXml_MnetIndoorModel();
         }
 
         /// <summary>

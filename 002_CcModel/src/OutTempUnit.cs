@@ -45,8 +45,7 @@ namespace CcModel
 
                     if ((refch as IOutTempUnit).IsEnableUnit)
                     {
-                        IOutTempUnit c = refch as IOutTempUnit;
-                        data.Add(c);
+                        data.Add(refch);
                     }
                 }
             }
@@ -62,7 +61,7 @@ namespace CcModel
                 {
                     if ((ai as IOutTempUnit).IsEnableUnit)
                     {
-                        data.Add(ai as IOutTempUnit);
+                        data.Add(ai);
                     }
                 }
             }

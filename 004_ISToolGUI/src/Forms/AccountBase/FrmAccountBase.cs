@@ -128,8 +128,7 @@ namespace ISTool.GUI.Forms.AccountBase
 
         protected override bool checkInputErr()
         {
-            bool inputErr = false;
-            return inputErr;
+            return false;
         }
 
         /// <summary>
