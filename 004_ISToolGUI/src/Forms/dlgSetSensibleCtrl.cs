@@ -120,9 +120,9 @@ namespace ISTool.GUI.Forms
             humidOutAdrs = new List<int>();
 
             // アドレス関連以外の表示内容を更新
-            uctTempDiff.Minimum = Temperature.CtoDispValueOffset((decimal)1);
-            uctTempDiff.Maximum = Temperature.CtoDispValueOffset((decimal)3);
-            uctTempDiff.FluctValue = Temperature.CtoDispValueOffset((decimal)0.5);
+            uctTempDiff.Minimum = Temperature.CtoDispValueOffset(SensibleCtrlData.TEMP_DIFF_MIN);
+            uctTempDiff.Maximum = Temperature.CtoDispValueOffset(SensibleCtrlData.TEMP_DIFF_MAX);
+            uctTempDiff.FluctValue = Temperature.CtoDispValueOffset(SensibleCtrlData.TEMP_DIFF_FLUCT);
             lblTempDiffUnit.Text = Temperature.GetTempUnitString();
             if (IsBatch)
             {
@@ -209,7 +209,7 @@ namespace ISTool.GUI.Forms
         {
             SelSensibleUnitDlg.IsTemp = true;
             SelSensibleUnitDlg.IsInRefSystem = false;
-            SelSensibleUnitDlg.OutTotalCnt = 12;
+            SelSensibleUnitDlg.OutTotalCnt = SensibleCtrlData.MAX_CNT_OUTUNIT;
             // This counts outputs already taken: the other outdoor units' outputs plus this
             // dialog's humidity outputs. For example, 5 elsewhere plus 3 humidity outputs gives 8
             // against the total of 12.
@@ -255,7 +255,7 @@ namespace ISTool.GUI.Forms
         {
             SelSensibleUnitDlg.IsTemp = false;
             SelSensibleUnitDlg.IsInRefSystem = false;
-            SelSensibleUnitDlg.OutTotalCnt = 12;
+            SelSensibleUnitDlg.OutTotalCnt = SensibleCtrlData.MAX_CNT_OUTUNIT;
             // This mirrors the temperature side: the temperature outputs count against the same
             // total of 12.
             SelSensibleUnitDlg.OutOtherAdrsCnt = FormData.GetOtherOutAdrsCnt(OCAdrNo) + tempOutAdrs.Count;
@@ -341,8 +341,8 @@ namespace ISTool.GUI.Forms
         private void uctHumidDiff_ValueChanged(object sender, uctNumericInput.ValueChangedEventArgs e)
         {
             // Keep these in step with the designer's Minimum of 5 and Maximum of 15.
-            int defMin = 5;
-            int defMax = 15;
+            int defMin = SensibleCtrlData.HUMID_DIFF_MIN;
+            int defMax = SensibleCtrlData.HUMID_DIFF_MAX;
             if (e.IsNothing)
             {
                 if (e.IsUp)
@@ -364,8 +364,8 @@ namespace ISTool.GUI.Forms
         private void uctHumidRC_ValueChanged(object sender, uctNumericInput.ValueChangedEventArgs e)
         {
             // Keep these in step with the designer's Minimum of 50 and Maximum of 65.
-            int defMin = 50;
-            int defMax = 65;
+            int defMin = SensibleCtrlData.HUMID_RC_MIN;
+            int defMax = SensibleCtrlData.HUMID_RC_MAX;
             if (e.IsNothing)
             {
                 if (e.IsUp)

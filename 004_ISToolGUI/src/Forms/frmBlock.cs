@@ -58,7 +58,7 @@ namespace ISTool.GUI.Forms
             this.flpBlock.Controls.Clear();
 
             //ブロックを設定します
-            for (i = 1; i <= 50; i++)
+            for (i = 1; i <= BlockData.BLOCK_MAX; i++)
             {
                 var blockItem = new uctBlock(i);
                 blockItem.OnGroupSelected += this.onGroupSelected;

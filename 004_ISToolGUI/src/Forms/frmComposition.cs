@@ -63,7 +63,7 @@ namespace ISTool.GUI.Forms
             this.flpComposition.Controls.Clear();
             // There is one row per CC number, 1 to 40, and checkInputErr and SetFocusText find
             // rows by this number.
-            for(int i = 1; i <= 40; i++)
+            for(int i = 1; i <= CompositionData.CC_MAX; i++)
             {
                 this.flpComposition.Controls.Add(new uctComposition(i));
             }

@@ -83,7 +83,7 @@ namespace ISTool.GUI.Forms
             this.flpGroup.Controls.Clear();
             // There is one row per group number, 1 to 50, and formData is looked up by this
             // number.
-            for(int i = 1; i <= 50; i++)
+            for(int i = 1; i <= GroupData.GROUP_MAX; i++)
             {
                 uctGroup unit = new uctGroup(i);
 

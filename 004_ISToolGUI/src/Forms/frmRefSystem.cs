@@ -117,7 +117,7 @@ namespace ISTool.GUI.Forms
             this.flpRefSystem.Controls.Clear();
             
             //create and add controls to flowlayoutpanel
-            for (int leftNo = 0; leftNo < 50; ++leftNo)
+            for (int leftNo = 0; leftNo < RefSystemData.REFSYSTEM_NUM; ++leftNo)
             {
                 // Fifty rows, one per refrigerant system, each built with its index from 0 to 49.
                 var ctrl = new uctRefSystemCtrl(leftNo);

@@ -112,29 +112,29 @@ namespace ISTool.GUI.Forms
             {
                 // Comparisons with an empty (null) value are false, so an empty field fails the
                 // range check.
-                if (!((decimal.Zero <= txtCool.Value) && (txtCool.Value <= 999.999M)))
+                if (!((decimal.Zero <= txtCool.Value) && (txtCool.Value <= IndoorInfo.COOL_MAX_VALUE)))
                 {
                     txtCool.Focus();
-                    DisplayMessage.ShowWngMsg(Resources_Msg.Msg_Indoor_Warn_COOLINGCAP_OutRange, decimal.Zero, 999.999M);
+                    DisplayMessage.ShowWngMsg(Resources_Msg.Msg_Indoor_Warn_COOLINGCAP_OutRange, decimal.Zero, IndoorInfo.COOL_MAX_VALUE);
                     return false;
                 }
             }
 
             /*送風機消費電力*/
-            if (!((decimal.Zero <= txtFan.Value) && (txtFan.Value <= 999.999M)))
+            if (!((decimal.Zero <= txtFan.Value) && (txtFan.Value <= IndoorInfo.FAN_MAX_VALUE)))
             {
                 txtFan.Focus();
-                DisplayMessage.ShowWngMsg(Resources_Msg.Msg_Indoor_Warn_FANPC_OutRange, decimal.Zero, 999.999M);
+                DisplayMessage.ShowWngMsg(Resources_Msg.Msg_Indoor_Warn_FANPC_OutRange, decimal.Zero, IndoorInfo.FAN_MAX_VALUE);
                 return false;
             }
 
             /*通常待機消費電力*/
             if (txtStandby.Enabled)
             {
-                if (!((decimal.Zero <= txtStandby.Value) && (txtStandby.Value <= 1.000M)))
+                if (!((decimal.Zero <= txtStandby.Value) && (txtStandby.Value <= IndoorInfo.STANDBY_MAX_VALUE)))
                 {
                     txtStandby.Focus();
-                    DisplayMessage.ShowWngMsg(Resources_Msg.Msg_Indoor_Warn_StandbyPC_OutRange, decimal.Zero, 1.000M);
+                    DisplayMessage.ShowWngMsg(Resources_Msg.Msg_Indoor_Warn_StandbyPC_OutRange, decimal.Zero, IndoorInfo.STANDBY_MAX_VALUE);
                     return false;
                 }
             }

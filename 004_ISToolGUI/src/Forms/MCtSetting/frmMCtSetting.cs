@@ -21,7 +21,7 @@ namespace ISTool.GUI.Forms.MCtSetting
             this.flowLayoutPanel.Controls.Clear();
             // Fifty unit panels are built once, one for each address the picker offers (1 to 50).
             // The designer's sample panel is cleared first so that only these fifty remain.
-            for (int i = 0; i < 50; i++)
+            for (int i = 0; i < MCtSettingData.MCT_MAX; i++)
             {
                 var ctrl = new uctMCtUnitSetting();
                 ctrl.TabStop = false;

@@ -32,7 +32,7 @@ namespace ISTool.GUI.Forms.SensibleCtrl
             InitializeComponent();
 
             flpSensibleCtrl.Controls.Clear();
-            for (int i = 1; i <= 50; ++i)
+            for (int i = 1; i <= SensibleCtrlData.MAX_NUM; ++i)
             { 
                 var ctl = new uctSensibleCtrl();
                 ctl.TabStop = false;                // TABによる移動を無効化
