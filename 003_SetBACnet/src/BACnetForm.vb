@@ -230,7 +230,7 @@ Public Class BACnetForm : Implements Def.IFormAccess
                 FindBBMD = False
                 Dim tempDeviceAddressRecord As DeviceAddressRecordElement
                 For Each tempDeviceAddressRecord In mIFDatAcc.GetDeviceAddressRecords(IndexNo)
-                    If (tempDeviceAddressRecord.DeviceIdentifier.Value = 4194305.ToString) Then
+                    If (tempDeviceAddressRecord.DeviceIdentifier.Value = Def.BBMD_DEVICEID.ToString) Then
                         FindBBMD = True
                         Exit For
                     End If
@@ -241,7 +241,7 @@ Public Class BACnetForm : Implements Def.IFormAccess
                     Exit For
                 Else
                     Dim newDeviceAddressRecord As New DeviceAddressRecordElement
-                    newDeviceAddressRecord.DeviceIdentifier.Value = 4194305.ToString
+                    newDeviceAddressRecord.DeviceIdentifier.Value = Def.BBMD_DEVICEID.ToString
                     newDeviceAddressRecord.DeviceAddress.Value = String.Empty
                     newDeviceAddressRecord.PortNo.Value = String.Empty
                     'Add処理
@@ -270,7 +270,7 @@ Public Class BACnetForm : Implements Def.IFormAccess
                 FindBBMD = False
                 Dim tempDeviceAddressRecord As DeviceAddressRecordElement
                 For Each tempDeviceAddressRecord In mIFDatAcc.GetDeviceAddressRecords(IndexNo)
-                    If tempDeviceAddressRecord.DeviceIdentifier.Value = 4194305.ToString Then
+                    If tempDeviceAddressRecord.DeviceIdentifier.Value = Def.BBMD_DEVICEID.ToString Then
                         FindBBMD = True
                         Exit For
                     End If
@@ -281,7 +281,7 @@ Public Class BACnetForm : Implements Def.IFormAccess
                     ' A new element carrying only the identifier is passed in, not the record
                     ' found above.
                     Dim removeDeviceAddressRecord As New DeviceAddressRecordElement
-                    removeDeviceAddressRecord.DeviceIdentifier.Value = 4194305.ToString
+                    removeDeviceAddressRecord.DeviceIdentifier.Value = Def.BBMD_DEVICEID.ToString
                     'Remove処理
                     If mIFDatAcc.RemoveDeviceAddressRecord(IndexNo, removeDeviceAddressRecord) = False Then
                         MessageBox.Show("Failed Remove operation  BBMD Record.", String.Empty, MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -1800,10 +1800,10 @@ Public Class CheckValue
             ' match no Case and fall through to success.
             Select Case parseValue
                 Case < 0, > 4194302
-                    If parseValue <> 4194304 AndAlso parseValue <> 4194305 Then
+                    If parseValue <> Def.BROADCAST_DEVICEID AndAlso parseValue <> Def.BBMD_DEVICEID Then
                         ' The two extra values go in through String.Format, so the user sees "(0 -
                         ' 4194302, 4194304, 4194305)" under the range message.
-                        Call CheckValue.SetErrorMessage(String.Format(My.Resources.MSG32200002 & vbNewLine & "(0 - 4194302, {0}, {1})", CType(4194304, Integer).ToString, CType(4194305, Integer).ToString), value, element, "MSG32200002")
+                        Call CheckValue.SetErrorMessage(String.Format(My.Resources.MSG32200002 & vbNewLine & "(0 - 4194302, {0}, {1})", Def.BROADCAST_DEVICEID.ToString, Def.BBMD_DEVICEID.ToString), value, element, "MSG32200002")
                         Return False
                     End If
             End Select
@@ -1976,8 +1976,8 @@ Public Class CheckValue
             ' If.
             Select Case parseValue
                 Case < 0, > 4194302
-                    If parseValue <> 4194304 AndAlso parseValue <> 4194305 Then
-                        Call CheckValue.SetErrorMessage(String.Format(My.Resources.MSG32200002 & vbNewLine & "(0 - 4194302, {0}, {1})", CType(4194304, Integer).ToString, CType(4194305, Integer).ToString), value, element, "MSG32200002")
+                    If parseValue <> Def.BROADCAST_DEVICEID AndAlso parseValue <> Def.BBMD_DEVICEID Then
+                        Call CheckValue.SetErrorMessage(String.Format(My.Resources.MSG32200002 & vbNewLine & "(0 - 4194302, {0}, {1})", Def.BROADCAST_DEVICEID.ToString, Def.BBMD_DEVICEID.ToString), value, element, "MSG32200002")
                         Return False
                     End If
             End Select
@@ -2146,8 +2146,8 @@ Public Class CheckValue
 
             Select Case parseValue
                 Case < 0, > 4194302
-                    If parseValue <> 4194304 AndAlso parseValue <> 4194305 Then
-                        Call CheckValue.SetErrorMessage(String.Format(My.Resources.MSG32200002 & vbNewLine & "(0 - 4194302, {0}, {1})", CType(4194304, Integer).ToString, CType(4194305, Integer).ToString), value, element, "MSG32200002")
+                    If parseValue <> Def.BROADCAST_DEVICEID AndAlso parseValue <> Def.BBMD_DEVICEID Then
+                        Call CheckValue.SetErrorMessage(String.Format(My.Resources.MSG32200002 & vbNewLine & "(0 - 4194302, {0}, {1})", Def.BROADCAST_DEVICEID.ToString, Def.BBMD_DEVICEID.ToString), value, element, "MSG32200002")
                         Return False
                     End If
             End Select
@@ -2312,8 +2312,8 @@ Public Class CheckValue
 
             Select Case parseValue
                 Case < 0, > 4194302
-                    If parseValue <> 4194304 AndAlso parseValue <> 4194305 Then
-                        Call CheckValue.SetErrorMessage(String.Format(My.Resources.MSG32200002 & vbNewLine & "(0 - 4194302, {0}, {1})", CType(4194304, Integer).ToString, CType(4194305, Integer).ToString), value, element, "MSG32200002")
+                    If parseValue <> Def.BROADCAST_DEVICEID AndAlso parseValue <> Def.BBMD_DEVICEID Then
+                        Call CheckValue.SetErrorMessage(String.Format(My.Resources.MSG32200002 & vbNewLine & "(0 - 4194302, {0}, {1})", Def.BROADCAST_DEVICEID.ToString, Def.BBMD_DEVICEID.ToString), value, element, "MSG32200002")
                         Return False
                     End If
             End Select

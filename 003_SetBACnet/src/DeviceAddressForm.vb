@@ -310,7 +310,7 @@ Public Class DeviceAddressForm
             If dl.NetworkNo = 0.ToString Then
 
                 For Each dr As DevRec In dl.Recs
-                    If dr.DeviceID = 4194304.ToString Then
+                    If dr.DeviceID = Def.BROADCAST_DEVICEID.ToString Then
                         vDevRec = dr
                         findDev = True
                         Exit For
@@ -571,7 +571,7 @@ Public Class DeviceAddressForm
         For Each vDataGridViewRow In Me.DeviceDataGridView.Rows
             ' Cells(3) is the hidden raw DeviceID column; the display name in column 0 is not
             ' compared.
-            If vDataGridViewRow.Cells(3).Value.ToString = 4194305.ToString Then   ' リモートBBMD
+            If vDataGridViewRow.Cells(3).Value.ToString = Def.BBMD_DEVICEID.ToString Then   ' リモートBBMD
                 Return True
             End If
         Next vDataGridViewRow
@@ -644,7 +644,7 @@ Public Class DeviceAddressForm
         ' Device 4194304 is locked only on network 0. On other networks, such as the copy made for
         ' 65535, it can be edited.
         Select Case deviceID
-            Case 4194304.ToString
+            Case Def.BROADCAST_DEVICEID.ToString
                 If networkNo.Equals(0.ToString) Then
                     Exit Sub
                 End If
@@ -706,11 +706,11 @@ Public Class DeviceAddressForm
 
         ' Remote BBMD rows (4194305) are never deleted here, on any network.
         Select Case deviceID
-            Case 4194305.ToString
+            Case Def.BBMD_DEVICEID.ToString
                 Exit Sub
         End Select
         Select Case deviceID
-            Case 4194304.ToString
+            Case Def.BROADCAST_DEVICEID.ToString
                 If networkNo.Equals(0.ToString) Then
                     Exit Sub
                 End If
@@ -1089,7 +1089,7 @@ Public Class DeviceAddressForm
             ' When opened from a linkage source, device 4194304 cannot be picked. The dialog stays
             ' open, and the message ID depends on the IP version.
             If mfromLinkageSrc _
-                AndAlso mSelectDeviceNo = 4194304.ToString Then
+                AndAlso mSelectDeviceNo = Def.BROADCAST_DEVICEID.ToString Then
                 If MainForm.isIPVer = 4 Then
                     MessageBox.Show(Def.AddMsgID("MSG32000006", InputValue.MsgType.Err), "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Else

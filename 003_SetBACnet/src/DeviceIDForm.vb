@@ -84,7 +84,7 @@ Public Class DeviceIDForm
             Me.DeviceRadio2.Checked = True
             ' 4194304 is the ID stored for "not specified". It lies outside the accepted range 0
             ' to 4194302, so a typed ID can never equal it.
-            mDeviceID = 4194304.ToString
+            mDeviceID = Def.BROADCAST_DEVICEID.ToString
             Me.DeviceRadio1.Enabled = False
             Me.DeviceRadio2.Enabled = False
             Me.DeviceIDText.Enabled = False
@@ -106,10 +106,10 @@ Public Class DeviceIDForm
                     ' applies.
                     Select Case CInt(mDeviceID)
 
-                        Case 4194304
+                        Case Def.BROADCAST_DEVICEID
                             Me.DeviceRadio2.Checked = True
                             '４．2.3
-                        Case 4194305
+                        Case Def.BBMD_DEVICEID
                             'Main2/AddDeviceForm
                             '４．3.1
                             Me.PortNoText.Enabled = True
@@ -156,7 +156,7 @@ Public Class DeviceIDForm
         Else
             '4.3.2 右表に該当デバイス存在しない時、【DeviceID】の指定なし▼にCheckをして「OK」を押下すると4194304（46F000）する
             If mUseAdd Then
-                mDeviceID = 4194304.ToString
+                mDeviceID = Def.BROADCAST_DEVICEID.ToString
             End If
         End If
 
@@ -232,10 +232,10 @@ Public Class DeviceIDForm
         End If
         '4.3.2 右表に該当デバイス存在しない時、【DeviceID】の指定なし▼にCheckをして「OK」を押下すると4194304する
         If Me.DeviceRadio2.Checked AndAlso Me.mUseAdd Then
-            Dim iTmp1 As String = 4194304.ToString
+            Dim iTmp1 As String = Def.BROADCAST_DEVICEID.ToString
             For i As Integer = 0 To mDeviceIDList.Length - 1
 
-                If mDeviceIDList(i) = 4194304.ToString Then ' 4194304
+                If mDeviceIDList(i) = Def.BROADCAST_DEVICEID.ToString Then ' 4194304
 
                     If My.Forms.MainForm.isIPVer = 4 Then
                         MessageBox.Show(AddMsgID("MSG32200004", 1), My.Resources.MSG90000030, _

@@ -199,7 +199,7 @@ Public Class DeviceSelectForm
                 End If
                 Dim devID As String = mDevList(NetworkNoCombo.SelectedIndex)(DeviceIDCombo.SelectedIndex)
                 Select Case devID
-                    Case CStr(4194304)
+                    Case CStr(Def.BROADCAST_DEVICEID)
                         DeviceIDCombo.Focus()
                         ' The device message for this value depends on the IP version, with 4
                         ' using its own text.
@@ -209,7 +209,7 @@ Public Class DeviceSelectForm
                             MessageBox.Show(Def.AddMsgID("MSG36101005", 1), My.Resources.MSG90000007, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         End If
                         Return False
-                    Case CStr(4194305)
+                    Case CStr(Def.BBMD_DEVICEID)
                         DeviceIDCombo.Focus()
                         MessageBox.Show(Def.AddMsgID("MSG36100006", 1), My.Resources.MSG90000007, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False

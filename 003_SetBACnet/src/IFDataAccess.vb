@@ -56,8 +56,8 @@ Public Class IFDataAccess
         ' DeviceAddressRecord
         Dim deviceAddressRecord As DeviceAddressRecordElement
         deviceAddressRecord = New DeviceAddressRecordElement
-        ' &H400000 is 4194304, and CStr stores that decimal text.
-        deviceAddressRecord.DeviceIdentifier.Value = CStr(&H400000)
+        ' BROADCAST_DEVICEID is 4194304 (&H400000), and CStr stores that decimal text.
+        deviceAddressRecord.DeviceIdentifier.Value = CStr(Def.BROADCAST_DEVICEID)
         deviceAddressRecord.DeviceAddress.Value = ""
         deviceAddressRecord.DeviceAddress_V6.Value = ""
         ' 47808 is the standard BACnet/IP UDP port.
@@ -68,7 +68,7 @@ Public Class IFDataAccess
         ' RestartNotificationRecipient
         Dim restartNotificationRecipientRecord As RestartNotificationRecipientRecordElement
         restartNotificationRecipientRecord = New RestartNotificationRecipientRecordElement
-        restartNotificationRecipientRecord.DeviceIdentifier.Value = CStr(&H400000)
+        restartNotificationRecipientRecord.DeviceIdentifier.Value = CStr(Def.BROADCAST_DEVICEID)
         AddRestartNotificationRecipientRecord(restartNotificationRecipientRecord)
 
         ' point object
