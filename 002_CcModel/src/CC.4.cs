@@ -332,7 +332,7 @@ namespace CcModel {
             return xmls;
         }
 
-        #region internalメソッド: CachedInstanceHelperのみ使用可
+        #region internalメソッド: CCのXML作成(CC_XmlSet, CC.Get)とSettingDiffのみ使用可
         internal XML_SystemData.XmlData_SystemData CreateXmlData_SystemData () {
             var x = new XML_SystemData.XmlData_SystemData();
             x.Name = SystemData.Name;

@@ -15,8 +15,8 @@ namespace CcModel.Verify
         /// </summary>
         protected void compare_OcMeasureSetting(IEnumerable<XmlData_MeterOcConnectionRecord> xml_OcApportionLists)
         {
-            // Nothing is compared when apportioning is off, or when meter connections do not come
-            // from the plan, so no diffs are recorded in those cases.
+            // Nothing is compared when apportioning is off, or when the apportion setting's meter
+            // connection is not Use, so no diffs are recorded in those cases.
             if (!m_cc.UseApportion) return;
 
             if (m_cc.Charge.ApportionSetting.MeterConnection != ApportionSetting.MeterConnectionList.Use) return;
