@@ -149,10 +149,10 @@ Public Class NotificationAddressForm
 
             mDevList(ndCounter) = New List(Of String)
 
-            Dim koubai() As DeviceAddressRecordElement = _
+            Dim devRecords() As DeviceAddressRecordElement = _
             mIFDatAcc.GetDeviceAddressRecords(CInt(na.Index.Value))
 
-            For Each da As DeviceAddressRecordElement In koubai
+            For Each da As DeviceAddressRecordElement In devRecords
                 mDevList(ndCounter).Add(da.DeviceIdentifier.Value)
             Next
 
