@@ -73,11 +73,11 @@ namespace ISTool.GUI.Forms.Controls
             if (m.Msg == 0x020A)
             {  //WM_MOUSEWHEEL
                 // In WM_MOUSEWHEEL the low word of LParam is the screen X and the high word the
-                // screen Y, so Contains receives them as (y, x).
-                int x = (short)(m.LParam.ToInt64() >> 16);
-                int y = (short)(m.LParam.ToInt64() & 0xFFFF);
+                // screen Y.
+                int y = (short)(m.LParam.ToInt64() >> 16);
+                int x = (short)(m.LParam.ToInt64() & 0xFFFF);
 
-                if (this.RectangleToScreen(this.ClientRectangle).Contains(y, x))
+                if (this.RectangleToScreen(this.ClientRectangle).Contains(x, y))
                 {
                     this.WndProc(ref m);
                     // Returning true consumes the message, so the focused control does not scroll
