@@ -176,12 +176,12 @@ Public Class BACnetForm : Implements Def.IFormAccess
         Me.DeviceIDText.Text = mIFDatAcc.BACnet.DeviceObjectIdentifier.Value
         Me.DeviceNameText.Text = mIFDatAcc.BACnet.DeviceObjectName.Value
 
-        ' "0" selects index 0, and any other value selects index 1. SaveData writes index 0 as "0"
+        ' "0" selects index 0, and any other value selects the last index. SaveData writes index 0 as "0"
         ' and every other index as "3".
         If (mIFDatAcc.BACnet.APDU_SegmentSupported.Value = "0") Then
             Me.SegmentationCombo.SelectedIndex = 0
         Else
-            Me.SegmentationCombo.SelectedIndex = 1
+            Me.SegmentationCombo.SelectedIndex = Me.SegmentationCombo.Items.Count - 1
         End If
         '2012/04/07 Auto運転指令Readable追加
         If (mIFDatAcc.BACnet.OperationModeStateAuto.Value = "1") Then
