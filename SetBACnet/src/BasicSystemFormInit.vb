@@ -667,6 +667,7 @@ Partial Public Class BasicSystemForm
     '----- ADD 2010/01/13 <<<
 
     Private Sub CheckBox_CheckedChenged(ByVal sender As Object) Handles UseECCheck.CheckedChenged
+        mModified = True
     End Sub
 
     '----- ADD 2012/12/24 >>>
