@@ -155,8 +155,9 @@ Public Class CsvFilePut
         ' For example, "a" (not quoted) then "b" (quoted) gives a,"b".
         Dim w As String
         w = ""
-        If flg Then
-            w = """" & s & """"
+        Dim t As String = If(s, String.Empty)
+        If flg OrElse t.Contains(",") OrElse t.Contains("""") Then
+            w = """" & t.Replace("""", """""") & """"
         Else
             w = s
         End If
