@@ -13,6 +13,11 @@ Public Class DataGridViewCustomCheckBoxCell
 
 	Private mEnabled As Boolean
 
+	Public Sub New()
+		MyBase.New()
+		Me.ReadOnly = Not mEnabled
+	End Sub
+
 	Public Property Enabled() As Boolean
 		Get
 			Return mEnabled
@@ -23,10 +28,11 @@ Public Class DataGridViewCustomCheckBoxCell
 				If DataGridView.IsDisposed Then
 				Else
 					DataGridView.InvalidateCell(Me)
-					' ReadOnly is only updated while the cell sits in a live grid. A cell outside
-					' a grid keeps its previous ReadOnly.
+					' ReadOnly follows Enabled whether or not the cell sits in a live grid.
 					Me.ReadOnly = Not mEnabled
 				End If
+			Else
+				Me.ReadOnly = Not mEnabled
 			End If
 		End Set
 	End Property
@@ -52,7 +58,7 @@ Public Class DataGridViewCustomCheckBoxCell
 
             graphics.FillRectangle(Brushes.White, mCheckRect)
 
-            If CBool(Me.Value) Then
+            If CBool(formattedValue) Then
                 graphics.DrawLines(Pens.Black, drawChecked)
             End If
 
@@ -60,7 +66,7 @@ Public Class DataGridViewCustomCheckBoxCell
 
             graphics.FillRectangle(Brushes.Gainsboro, mCheckRect)
 
-            If CBool(Me.Value) Then
+            If CBool(formattedValue) Then
                 graphics.DrawLines(Pens.DarkGray, drawChecked)
             End If
 
@@ -71,7 +77,7 @@ Public Class DataGridViewCustomCheckBoxCell
     Public Overrides Function Clone() As Object
 
         Dim cellCopy As DataGridViewCustomCheckBoxCell = CType(MyBase.Clone(), DataGridViewCustomCheckBoxCell)
-        ' The copy is not yet in a grid, so this sets Enabled but leaves its ReadOnly untouched.
+        ' The copy is not yet in a grid; setting Enabled also sets its ReadOnly.
         cellCopy.Enabled = Me.Enabled
         Return cellCopy
 
