@@ -269,7 +269,7 @@ Public Class DeviceIDForm
                                                MessageBoxIcon.Warning)
                                 Return False
                             Else
-                                If CBool(mManu) Then
+                                If .ManualSettingCheckBox.Checked Then
                                     .IpText.Focus()
                                     MessageBox.Show(AddMsgID("MSG32200001", 1), My.Resources.MSG90000031, _
                                                    MessageBoxButtons.OK, _
@@ -301,7 +301,7 @@ Public Class DeviceIDForm
 
                         If .IpText.IPText.Length > 0 Then
                             If Not CheckValue.DeviceAddressRecord.TryParseDeviceAddress(.IpText.IPText, sRslt) Then
-                                If CBool(mManu) Then
+                                If .ManualSettingCheckBox.Checked Then
                                     .IpText.Focus()
                                     MessageBox.Show(CheckValue.GetErrorMessage(), My.Resources.MSG90000031, _
                                                    MessageBoxButtons.OK, _
@@ -321,7 +321,7 @@ Public Class DeviceIDForm
 
                         If .IpText.IPText.Length > 0 Then
                             If Not CheckValue.CommonCheck.TryParseIP_Octet1(.IpText.IPText, sRslt) Then
-                                If CBool(mManu) Then
+                                If .ManualSettingCheckBox.Checked Then
                                     .IpText.Focus()
                                     MessageBox.Show(CheckValue.GetErrorMessage(), My.Resources.MSG90000031, _
                                                    MessageBoxButtons.OK, _
