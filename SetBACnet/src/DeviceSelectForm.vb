@@ -239,6 +239,7 @@ Public Class DeviceSelectForm
                 End If
             Next
         End If
+        dispform.Dispose()
     End Sub
     Private Sub BtnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
 
