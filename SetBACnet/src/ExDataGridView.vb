@@ -107,9 +107,9 @@ Public Class ExDataGridView
         Next
         Dim s As Integer
         Dim e As Integer
-        For Each s In Me.DockingCell
+        For s = 0 To Me.DockingCell.Count - 1
             For e = s To s + Me.DockingCell(s) - 1
-                HeaderText.Item(s) = HeaderFull(s)
+                If HeaderFull IsNot Nothing AndAlso s < HeaderFull.Length Then HeaderText.Item(e) = HeaderFull(s)
             Next
         Next
         Return HeaderText
@@ -132,6 +132,9 @@ Public Class ExDataGridView
     Private Sub ExDataGridView_CelPaint_01() Handles Me.CelPaint
         Dim DcouCnt As Integer = 0
         Dim dok As Integer
+        If DockingCell Is Nothing Then
+            Return
+        End If
         For Each dok In DockingCell
             If dok > 1 Then
                 DcouCnt = 1
@@ -227,8 +230,8 @@ Public Class ExDataGridView
         Try
 
             ' Only the last column of a group draws the shared caption, extending it left over the
-            ' earlier columns. Those columns fill their whole cell when painted, so the caption
-            ' relies on them having been painted first.
+            ' earlier columns. Those columns fill only their lower half when painted, so the caption
+            ' fills the upper half itself.
             If arrLastIndex.Contains(i_idx) Then
                 e.Graphics.FillRectangle(brushW, e.CellBounds)
                 cel_RECT = New Rectangle(cel_X - 1, cel_Y + cel_H - 1, cel_W, cel_H)
@@ -284,6 +287,7 @@ Public Class ExDataGridView
                 dispRECT = New Rectangle(cel_X - 1, cel_Y, JoinCellWidth, cel_H - 1)
 
                 With e.Graphics
+                    .FillRectangle(brushW, New Rectangle(cel_X, cel_Y, JoinCellWidth, cel_H - 1))
                     .DrawRectangle(pen_border, dispRECT)
                     .DrawRectangle(pen_border, cel_RECT)
                     Dim s As SizeF = .MeasureString(hedText, e.CellStyle.Font, 1000, StringFormat.GenericDefault)
@@ -361,7 +365,7 @@ Public Class ExDataGridView
                     ' by the caption that the group's last column draws.
                     dispRECT = New Rectangle(cel_X - 1, cel_Y + cel_H - 1, cel_W, cel_H)
                     With e.Graphics
-                        .FillRectangle(brushW, e.CellBounds)
+                        .FillRectangle(brushW, New Rectangle(cel_X, cel_Y + cel_H, cel_W, e.CellBounds.Height - cel_H))
                         .DrawRectangle(pen_border, dispRECT)
 
                         Dim s As SizeF = .MeasureString(CType(e.Value, String), e.CellStyle.Font, 1000, StringFormat.GenericDefault)
