@@ -277,6 +277,9 @@ Public Class FlatCheckBox
     Private Sub UCCheckBox_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ChangeColor()
     End Sub
+    Private Sub UCCheckBox_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        mDrawPen.Dispose()
+    End Sub
     Private Sub UCCheckBox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Height 17 gives (17-11)/2 = 3. The division yields a Double that is rounded to even, so
         ' 3.5 becomes 4 and 4.5 becomes 4.
