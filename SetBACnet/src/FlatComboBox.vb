@@ -122,6 +122,7 @@ Public Class FlatComboBox
             ' 境界線を描画
             g.DrawRectangle(pnBorder, Rectangle.Ceiling(mrctBackground))
             ' オブジェクトを解放
+            sf.Dispose()
             g.Dispose()
         End If
     End Sub
@@ -145,5 +146,14 @@ Public Class FlatComboBox
     ''' </summary>
     Private Sub FlatComboBox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         CreateClientRect()
+    End Sub
+
+    Private Sub FlatComboBox_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        fntArrow.Dispose()
+        brButton.Dispose()
+        brDisableBtnText.Dispose()
+        pnDisableBorder.Dispose()
+        brEnableBtnText.Dispose()
+        pnEnableBorder.Dispose()
     End Sub
 End Class
