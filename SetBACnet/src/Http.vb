@@ -90,10 +90,14 @@ Public Class Http
             ' Both this and Expect100Continue below are process-wide settings and also affect
             ' other requests in the application.
             WebRequest.DefaultWebProxy = Nothing
+            Dim host As String = Me.IP
+            If (host.Contains(":")) Then
+                host = "[" + host + "]"
+            End If
             If (bacnet_request = True) Then
-                url = "http://" + Me.IP + ":" + Me.PortNo.ToString() + "/servlet/BACnetServlet"
+                url = "http://" + host + ":" + Me.PortNo.ToString() + "/servlet/BACnetServlet"
             Else
-                url = "http://" + Me.IP + ":" + Me.PortNo.ToString() + "/servlet/MIMEReceiveServlet"
+                url = "http://" + host + ":" + Me.PortNo.ToString() + "/servlet/MIMEReceiveServlet"
             End If
             ServicePointManager.Expect100Continue = False
             request = CType(WebRequest.Create(url), HttpWebRequest)
@@ -114,13 +118,13 @@ Public Class Http
                 Throw
             End Try
             postStream.Write(data, 0, data.Length)
+            postStream.Close()
             Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
             Dim receiveStream As Stream = response.GetResponseStream()
             Dim sREader As New StreamReader(receiveStream, Encoding.UTF8)
 
             Me.mResponseString = sREader.ReadToEnd()
 
-            postStream.Close()
             sREader.Close()
             Me.mHttpStatusCode = response.StatusCode
         Catch ex As WebException
@@ -129,6 +133,7 @@ Public Class Http
             ' status code in place.
             If ex.Status = WebExceptionStatus.ProtocolError Then
                 Me.mHttpStatusCode = (CType(ex.Response, HttpWebResponse)).StatusCode
+                ex.Response.Close()
             End If
             flg = False
         End Try
