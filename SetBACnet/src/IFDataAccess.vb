@@ -296,6 +296,12 @@ Public Class IFDataAccess
                                                  System.Windows.Forms.MessageBoxIcon.Exclamation)
             mTree = backupData
             retval = False
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is NullReferenceException
+            System.Windows.Forms.MessageBox.Show("XML data error." + vbCrLf + ex.Message, "SetXml",
+                                                 System.Windows.Forms.MessageBoxButtons.OK,
+                                                 System.Windows.Forms.MessageBoxIcon.Exclamation)
+            mTree = backupData
+            retval = False
         End Try
 
         ' Loading always ends in set-request mode, whatever the outcome.
@@ -1388,8 +1394,8 @@ Public Class IFDataAccess
         Return True
     End Function
     Public Sub ClearNotificationClassRecords(ByVal index As Integer)
-        ' Only the upper bound is guarded; indexes above 5 are ignored.
-        If Tree.NotificationClassRecords.Length >= index Then
+        ' Both bounds are guarded; indexes outside 1 to 5 are ignored.
+        If Tree.NotificationClassRecords.Length >= index AndAlso index >= 1 Then
             Tree.NotificationClassRecords(index - 1).Clear()
         End If
     End Sub
@@ -1464,8 +1470,8 @@ Public Class IFDataAccess
         Return True
     End Function
     Public Sub ClearSubscribeCOVRecords(ByVal index As Integer)
-        ' Indexes above 5 are ignored.
-        If index <= 5 Then
+        ' Indexes outside 1 to 5 are ignored.
+        If index <= 5 AndAlso index >= 1 Then
             Tree.SubscribeCOVRecords(index - 1).Clear()
         End If
     End Sub
@@ -1935,7 +1941,8 @@ Public Class IFDataAccess
                 Copy(copyDestination.ControlGroup, copySource.ControlGroup)
 
                 ' Records travel with their list: a slot's records are copied only while copying a
-                ' list that maps to that slot.
+                ' list that maps to that slot, and only once per slot.
+                Dim copiedMnetGroupSlot(2) As Boolean
                 For Each copyMnetGroupList As MnetGroupListElement In copySource.MnetGroupLists
                     Dim newMnetGroupList As New MnetGroupListElement
                     Copy(newMnetGroupList, copyMnetGroupList)
@@ -1945,6 +1952,10 @@ Public Class IFDataAccess
                     If idx < 0 Then
                         idx = 0
                     End If
+                    If copiedMnetGroupSlot(idx) Then
+                        Continue For
+                    End If
+                    copiedMnetGroupSlot(idx) = True
 
                     For Each copyMnetGroupRecord As MnetGroupRecordElement In copySource.MnetGroupRecords(idx)
                         Dim newMnetGroupRecord As New MnetGroupRecordElement
