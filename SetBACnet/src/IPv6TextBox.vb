@@ -127,7 +127,7 @@ Public Class IPv6TextBox
       Dim ipv6 As String = ip.ToString()
 
       ' An IPv4 address (or one with an embedded dotted part) still prints in dotted form, so it
-      ' is rewritten as two hex groups after "::" before the split.
+      ' is rewritten as two hex groups after its leading groups (or "::") before the split.
       If ipv6.Contains(".") Then
         ipv6 = ConvertToHex(ipv6)
       End If
@@ -280,11 +280,18 @@ Public Class IPv6TextBox
     Dim firstPart As Integer = 0
     Dim secondPart As Integer = 0
 
+    ' Leading hex groups before the dotted part are kept as they are.
+    Dim prefix As String = "::"
+    Dim lastColon As Integer = adrs.LastIndexOf(":"c)
+    If lastColon >= 0 Then
+      prefix = adrs.Substring(0, lastColon + 1)
+      adrs = adrs.Substring(lastColon + 1)
+    End If
+
     splittedString = adrs.Split("."c)
     For i As Integer = 0 To splittedString.Length - 1
       Dim value As String = splittedString(i)
-      ' Colons are stripped so a part like "::ffff:192" is reduced to its trailing text before
-      ' the decimal parse.
+      ' Any remaining colons are stripped before the decimal parse.
       value = value.Replace(":", "")
 
       Dim n As Integer
@@ -303,7 +310,7 @@ Public Class IPv6TextBox
 
     Next
 
-    convedString = "::" + String.Format("{0:x}", firstPart) + ":" + String.Format("{0:x}", secondPart)
+    convedString = prefix + String.Format("{0:x}", firstPart) + ":" + String.Format("{0:x}", secondPart)
 
     Return convedString
   End Function
