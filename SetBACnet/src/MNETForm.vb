@@ -206,6 +206,9 @@ Public Class MNETForm
 
     'OKボタン
     Private Sub OKButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OKButton.Click
+        If mUseEC Then
+            Exit Sub
+        End If
         If Not Me.IsRightInputValues Then
             Exit Sub
         End If
