@@ -254,11 +254,13 @@ Public Class NotificationAddressForm
             SetConboView()
 
             ' With no matching device, the first device stays selected.
-            For id As Integer = 0 To mDevList(ndWk).Count - 1
-                If mDevList(ndWk)(id) = mDeviceID Then
-                    DeviceIDCombo.SelectedIndex = id
-                End If
-            Next
+            If mDevList.Length > 0 Then
+                For id As Integer = 0 To mDevList(ndWk).Count - 1
+                    If mDevList(ndWk)(id) = mDeviceID Then
+                        DeviceIDCombo.SelectedIndex = id
+                    End If
+                Next
+            End If
 
             ProcessIdentifierText.Text = mProcessID
 
@@ -423,6 +425,7 @@ Public Class NotificationAddressForm
             Next
 
         End If
+        f.Dispose()
 
     End Sub
 
