@@ -254,7 +254,7 @@ Public Class NotifySettingsForm
     Private Sub LoadData()
         Dim i As Integer
         ObjectNameLabel.Text = mObjectName
-        UseCOVCheck.Checked = mUseCOV
+        UseCOVCheck.Checked = mUseCOV AndAlso ObjectType <> "AC"
         ' If the stored number is not in the list, the first entry chosen in SetDisp stays
         ' selected.
         For i = 0 To COVNoCombo.Items.Count - 1
@@ -265,7 +265,7 @@ Public Class NotifySettingsForm
         Next
         COVIncrementText.Text = mCOVIncrement
 
-        UseEventCheck.Checked = mUseEvent
+        UseEventCheck.Checked = mUseEvent AndAlso UseEventCheck.Enabled
         For i = 0 To NotificationClassIDCombo.Items.Count - 1
             If CStr(NotificationClassIDCombo.Items(i)) = mNClassID Then
                 NotificationClassIDCombo.SelectedIndex = i
