@@ -778,17 +778,18 @@ Public Class ObjectSettingsForm
                 End If
 
                 Dim objclass As String = CStr(ObjectExDataGridView.Rows(e.RowIndex).Cells(11).Value)
+                Dim objtype As String = CStr(ObjectExDataGridView.Rows(e.RowIndex).Cells(12).Value)
 
 
                 Dim dialog As New NotifySettingsForm(mIFDatAcc.BACnet.TempUnit.Value, mIFDatAcc)
 
                 Dim setrec As New ObjRec
 
-                ' Matched on member number and class only, not type, so the first record in list
-                ' order wins. setrec then refers to that list entry, and the writes after OK
+                ' Matched on member number, class and type, the same key as ChangeUseObject.
+                ' setrec then refers to that list entry, and the writes after OK
                 ' change it in place.
                 For Each rec As ObjRec In Me.mObjList
-                    If rec.MemberNo = mno AndAlso rec.ObjClass = objclass Then
+                    If rec.MemberNo = mno AndAlso rec.ObjClass = objclass AndAlso rec.Type = objtype Then
                         setrec = rec
 
                         dialog.ObjectName = objsubname
