@@ -510,8 +510,10 @@ Public Class OtherForm
             Exit Sub
         End If
 
-        ' MultiSelect is False, so SelectedRows(0) is the only selected row.
-        Dim delrow As DataGridViewRow = RestartNotifyExDataGridView.SelectedRows(0)
+        ' MultiSelect is False, so SelectedRows(0) is the only selected row; with none selected the
+        ' current row is taken, as the modify path does.
+        Dim delrow As DataGridViewRow = If(RestartNotifyExDataGridView.SelectedRows.Count < 1, RestartNotifyExDataGridView.CurrentRow, RestartNotifyExDataGridView.SelectedRows(0))
+        If delrow Is Nothing Then Exit Sub
         Dim nwno = CType(delrow.Cells(2).Value, String)
         Dim devid = CType(delrow.Cells(3).Value, String)
 
@@ -613,8 +615,10 @@ Public Class OtherForm
         If DialogResult.No = MessageBox.Show(Def.AddMsgID("MSG32000002", 1), "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) Then
             Exit Sub
         End If
-        ' MultiSelect is False, so SelectedRows(0) is the only selected row.
-        Dim delrow As DataGridViewRow = TimeServerDataGridView.SelectedRows(0)
+        ' MultiSelect is False, so SelectedRows(0) is the only selected row; with none selected the
+        ' current row is taken, as the modify path does.
+        Dim delrow As DataGridViewRow = If(TimeServerDataGridView.SelectedRows.Count < 1, TimeServerDataGridView.CurrentRow, TimeServerDataGridView.SelectedRows(0))
+        If delrow Is Nothing Then Exit Sub
         Dim nwno = CType(delrow.Cells(2).Value, String)
         Dim devid = CType(delrow.Cells(3).Value, String)
 
