@@ -235,9 +235,13 @@ Public Class XMLFileConversion
                             Case XmlNodeType.Comment
 
                             Case XmlNodeType.XmlDeclaration
-                                ' The input's declaration text is copied as is, instead of the
-                                ' writer generating its own.
-                                writer.WriteProcessingInstruction(reader.Name, reader.Value & " ")
+                                ' The input's version and standalone are copied with the encoding
+                                ' set to the writer's UTF-8, instead of the writer generating its own.
+                                Dim decl As String = "version=""" & reader.GetAttribute("version") & """ encoding=""utf-8"""
+                                If reader.GetAttribute("standalone") IsNot Nothing Then
+                                    decl &= " standalone=""" & reader.GetAttribute("standalone") & """"
+                                End If
+                                writer.WriteProcessingInstruction(reader.Name, decl & " ")
 
                             Case XmlNodeType.Document
 
