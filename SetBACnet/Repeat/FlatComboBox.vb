@@ -155,6 +155,7 @@ Partial Public Class FlatComboBox
             ' In the Marlett font this character draws the arrow glyph, centred in the button.
             g.DrawString("6", fntArrow, brButtonText, mrctButton, _
             stft)
+            stft.Dispose()
 
             '外枠の描画
             g.DrawRectangle(pnBorder, _
@@ -180,6 +181,15 @@ Partial Public Class FlatComboBox
     Private Sub FlatComboBox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
 
         Me.CreateClientRect()
+    End Sub
+
+    Private Sub FlatComboBox_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        fntArrow.Dispose()
+        brButton.Dispose()
+        brDisableBtnText.Dispose()
+        pnDisableBorder.Dispose()
+        brEnableBtnText.Dispose()
+        pnEnableBorder.Dispose()
     End Sub
 
 End Class
