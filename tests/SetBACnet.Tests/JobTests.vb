@@ -25,6 +25,11 @@ Public Class JobTests
         Return DirectCast(GetType(MainForm).GetField("mSelectedForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Form)
     End Function
 
+    Private Shared Function Open(ByVal f As MainForm, ByVal button As String) As Form
+        Invoke(f, "SelectForm", GetType(MainForm).GetProperty(button, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+        Return Shown(f)
+    End Function
+
     <Fact>
     Sub NewSaveAsOpenKeepsData()
         Dim f = NewMain()
@@ -96,6 +101,24 @@ Public Class JobTests
         Assert.Single(texts)
         Assert.Equal("1234", d.BACnet.DeviceObjectIdentifier.Value)
         Assert.Throws(Of ArgumentException)(Sub() d.BACnet.DeviceObjectIdentifier.Value = "x")
+        texts = Answer(DialogResult.OK, Sub() Assert.False(d.SetXml("<Packet><Command>setRequest</Command><DatabaseManager><BACnet DeviceObjectIdentifier=""7""/><ControlGroup><MnetGroupRecord Group=""1"" Model=""UC"" Address=""1""/></ControlGroup></DatabaseManager></Packet>")))
+        Assert.Single(texts)
+        Assert.Equal("1234", d.BACnet.DeviceObjectIdentifier.Value)
+    End Sub
+
+    ''' <summary>
+    ''' Records of the lists with Ec 0 and Ec 1 share slot 1; loading again must not copy them twice.
+    ''' </summary>
+    <Fact>
+    Sub MnetGroupRecordsNotDoubledByLoading()
+        Dim d As New IFDataAccess
+        Assert.True(d.SetXml("<Packet><Command>setRequest</Command><DatabaseManager><ControlGroup>" &
+                             "<MnetGroupList Ec=""1""><MnetGroupRecord Group=""1"" Model=""UC"" Address=""1""/></MnetGroupList>" &
+                             "<MnetGroupList Ec=""0""><MnetGroupRecord Group=""2"" Model=""UC"" Address=""2""/></MnetGroupList>" &
+                             "</ControlGroup></DatabaseManager></Packet>"))
+        Assert.Equal(2, d.GetMnetGroupRecords(1).Length)
+        Assert.True(d.SetXml("<Packet><Command>setRequest</Command><DatabaseManager><BACnet DeviceObjectIdentifier=""1234""/></DatabaseManager></Packet>"))
+        Assert.Equal(2, d.GetMnetGroupRecords(1).Length)
     End Sub
 
     ''' <summary>
@@ -132,6 +155,47 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Sub BasicSystemModifiedByUseEcCheck()
+        Dim f = NewMain()
+        Dim check = DirectCast(Shown(f).Controls.Find("UseECCheck", True)(0), FlatCheckBox)
+        check.Checked = Not check.Checked
+        Assert.True(DirectCast(Shown(f), Def.IFormAccess).Modified)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Sub MnetOkKeepsStoredAddressWhenEcUsed()
+        Using f = NewMain()
+            f.GetIFDatAcc.SystemData.UseEc.Value = "USE"
+            f.GetIFDatAcc.SystemData.MnetAdrs.Value = "201"
+            Invoke(Open(f, "MMNETButton"), "OKButton_Click", Nothing, EventArgs.Empty)
+            Assert.Equal("201", f.GetIFDatAcc.SystemData.MnetAdrs.Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub RestartNotifyDeleteWithNoRowSelected()
+        Dim f = NewMain()
+        Dim scr = Open(f, "MOtherButton")
+        Dim grid = DirectCast(scr.Controls.Find("RestartNotifyExDataGridView", True)(0), DataGridView)
+        Assert.Equal(1, grid.Rows.Count)
+        grid.ClearSelection()
+        Assert.Single(Answer(DialogResult.Yes, Sub() Invoke(scr, "RestartNotifyDelButton_Click", Nothing, EventArgs.Empty)))
+        Assert.Equal(0, grid.Rows.Count)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Sub NotificationAddressEditOpensWithoutDeviceLists()
+        Dim d As New IFDataAccess
+        d.ClearDeviceAddressLists()
+        Using n As New NotificationAddressForm(NotificationAddressForm.EnumSelectedForm.SelectCOV, "1", False, d) With {.NetworkNo = "0", .DeviceID = "1", .ProcessID = "1", .NType = "UNCONFIRMED"}
+            n.Show()
+            Assert.Equal("1", n.Controls.Find("ProcessIdentifierText", True)(0).Text)
+        End Using
+    End Sub
+
+    <Fact>
     Sub WaitFormSendsOnWorkerAndSkipsEmptySlots()
         Using l As New HttpListener
             l.Prefixes.Add("http://127.0.0.1:18081/")
@@ -157,6 +221,16 @@ Public Class JobTests
                 Assert.False(w.Success)
             End Using
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' The IP property takes an IPv6 address; with nothing listening on ::1 the send fails as a send.
+    ''' </summary>
+    <Fact>
+    Sub HttpSendsToIPv6Address()
+        Dim h As New Http With {.IP = "::1", .PortNo = 1}
+        Assert.False(h.SendHttpRequests({"<x/>"}))
+        Assert.NotEmpty(h.ErrorMessage)
     End Sub
 
     <Fact>
