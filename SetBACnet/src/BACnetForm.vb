@@ -510,11 +510,11 @@ Public Class BACnetForm : Implements Def.IFormAccess
     ''' UseRemoteBBMDCheck is handled here and in its own handler. Neither relies on which one runs
     ''' first.
     ''' </summary>
-    Private Sub Check_CheckedChenged(ByVal sender As Object) Handles UnSetAlarmSignalByCommunicationErrorCheck.CheckedChenged, UseFanSpeedTypeCheck.CheckedChenged, UseModeTypeDryCheck.CheckedChenged, UseRemoteBBMDCheck.CheckedChenged, UseOperationModeStateCheck.CheckedChenged, UseRCOperationToBOMOCheck.CheckedChenged
+    Private Sub Check_CheckedChanged(ByVal sender As Object) Handles UnSetAlarmSignalByCommunicationErrorCheck.CheckedChanged, UseFanSpeedTypeCheck.CheckedChanged, UseModeTypeDryCheck.CheckedChanged, UseRemoteBBMDCheck.CheckedChanged, UseOperationModeStateCheck.CheckedChanged, UseRCOperationToBOMOCheck.CheckedChanged
         mModified = True
     End Sub
 
-    Private Sub UseRemoteBBMDCheck_CheckedChenged(ByVal sender As Object) Handles UseRemoteBBMDCheck.CheckedChenged
+    Private Sub UseRemoteBBMDCheck_CheckedChanged(ByVal sender As Object) Handles UseRemoteBBMDCheck.CheckedChanged
         ' TimeToLive applies only with a remote BBMD. The field's text is kept when it is
         ' disabled, and set to "0" only if it is blank.
         Me.TimeToLiveText.Enabled = Me.UseRemoteBBMDCheck.Checked

@@ -661,12 +661,12 @@ Partial Public Class BasicSystemForm
     '----- ADD 2009/09/24 <<<
 
     '----- ADD 2010/01/13 >>>
-    Private Sub Check_CheckedChenged(ByVal sender As Object) Handles UseAirConSystemTimeSynchro.CheckedChenged
+    Private Sub Check_CheckedChanged(ByVal sender As Object) Handles UseAirConSystemTimeSynchro.CheckedChanged
         mModified = True
     End Sub
     '----- ADD 2010/01/13 <<<
 
-    Private Sub CheckBox_CheckedChenged(ByVal sender As Object) Handles UseECCheck.CheckedChenged
+    Private Sub CheckBox_CheckedChanged(ByVal sender As Object) Handles UseECCheck.CheckedChanged
         mModified = True
     End Sub
 

@@ -564,7 +564,7 @@ Public Class DeviceIDForm
 #End Region
 
 #Region "CheckChanged"
-    Private Sub ManualSettingCheckBox_CheckedChenged(ByVal sender As Object) Handles ManualSettingCheckBox.CheckedChenged
+    Private Sub ManualSettingCheckBox_CheckedChanged(ByVal sender As Object) Handles ManualSettingCheckBox.CheckedChanged
     End Sub
 #End Region
 

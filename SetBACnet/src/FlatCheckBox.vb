@@ -95,11 +95,11 @@ Public Class FlatCheckBox
             ' The event is raised on every assignment, even when the value is unchanged. It fires
             ' before the colours update, so handlers see the new value with the old colours.
             mChecked = value
-            RaiseEvent CheckedChenged(Me)
+            RaiseEvent CheckedChanged(Me)
             ChangeColor()
         End Set
     End Property
-    Public Event CheckedChenged(ByVal sender As Object)
+    Public Event CheckedChanged(ByVal sender As Object)
 
     ''' <summary>
     ''' myText

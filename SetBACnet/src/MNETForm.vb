@@ -222,7 +222,7 @@ Public Class MNETForm
     Private Sub RangeCombo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RangeCombo.SelectedIndexChanged
         mModified = True
     End Sub
-    Private Sub UseKTransmissionConverterCheck_CheckedChenged(ByVal sender As Object) Handles UseKTransmissionConverterCheck.CheckedChenged
+    Private Sub UseKTransmissionConverterCheck_CheckedChanged(ByVal sender As Object) Handles UseKTransmissionConverterCheck.CheckedChanged
         mModified = True
         ' ConvAdrsText is enabled only through this handler, following the check box.
         Me.ConvAdrsText.Enabled = Me.UseKTransmissionConverterCheck.Checked

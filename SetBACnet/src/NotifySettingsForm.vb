@@ -361,7 +361,7 @@ Public Class NotifySettingsForm
         Me.Close()
     End Sub
 
-    Private Sub UseCOVCheck_CheckedChenged(ByVal sender As Object) Handles UseCOVCheck.CheckedChenged
+    Private Sub UseCOVCheck_CheckedChanged(ByVal sender As Object) Handles UseCOVCheck.CheckedChanged
         COVNoCombo.Enabled = UseCOVCheck.Checked
         COVSelectButton.Enabled = UseCOVCheck.Checked
         ' Only AI and AV take an increment. For other types the box stays disabled whatever the
@@ -388,7 +388,7 @@ Public Class NotifySettingsForm
         Return False
     End Function
 
-    Private Sub UseEventCheck_CheckedChenged(ByVal sender As Object) Handles UseEventCheck.CheckedChenged
+    Private Sub UseEventCheck_CheckedChanged(ByVal sender As Object) Handles UseEventCheck.CheckedChanged
         NotificationClassIDCombo.Enabled = UseEventCheck.Checked
         ClassIDSelectButton.Enabled = UseEventCheck.Checked
         AlarmRadio.Enabled = UseEventCheck.Checked
