@@ -75,7 +75,7 @@ Public Class DeviceSelectForm
         End Set
     End Property
 
-    Private Sub SetConbo()
+    Private Sub SetCombo()
         Dim pCount As Integer
         Dim nwListLen As Integer = mIFDatAcc.GetDeviceAddressLists.Length
 
@@ -103,13 +103,13 @@ Public Class DeviceSelectForm
                 .SelectedIndex = 0
             End If
         End With
-        SetConboView()
+        SetComboView()
 
     End Sub
-    Private Sub SetConboView()
+    Private Sub SetComboView()
         DeviceIDCombo.Items.Clear()
         If 0 < NetworkNoCombo.Items.Count Then
-            ' This relies on SetConbo having set SelectedIndex to 0 whenever items exist, so the
+            ' This relies on SetCombo having set SelectedIndex to 0 whenever items exist, so the
             ' index is never -1 here.
             For Each str As String In mDevList(NetworkNoCombo.SelectedIndex)
                 DeviceIDCombo.Items.Add(Def.ConvertDeviceIdToName(str))
@@ -121,7 +121,7 @@ Public Class DeviceSelectForm
     End Sub
     Private Sub LoadData()
 
-        SetConbo()
+        SetCombo()
 
         ' Outside add mode, the stored pair is preselected. Otherwise the first entries remain.
         If Not mUseAdd AndAlso 0 < mNwList.Length Then
@@ -136,7 +136,7 @@ Public Class DeviceSelectForm
             Next
             ' This is called explicitly because keeping index 0 raises no SelectedIndexChanged,
             ' and the device list must still be rebuilt.
-            SetConboView()
+            SetComboView()
             ' There is no Exit For, so with duplicate device identifiers the last match is
             ' selected.
             For pCount As Integer = 0 To mDevList(selNW).Count - 1
@@ -228,7 +228,7 @@ Public Class DeviceSelectForm
                     ' Changing the index also raises SelectedIndexChanged. If the network from the
                     ' address list is absent, the selection is left as it was.
                     NetworkNoCombo.SelectedIndex = pCount
-                    SetConboView()
+                    SetComboView()
                     For pCount2 As Integer = 0 To mDevList(pCount).Count - 1
                         If mDevList(pCount)(pCount2) = dispform.SelectDeviceID Then
                             DeviceIDCombo.SelectedIndex = pCount2
@@ -259,6 +259,6 @@ Public Class DeviceSelectForm
     End Sub
 
     Private Sub NetworkNoCombo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NetworkNoCombo.SelectedIndexChanged
-        SetConboView()
+        SetComboView()
     End Sub
 End Class

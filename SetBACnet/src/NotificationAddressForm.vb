@@ -127,7 +127,7 @@ Public Class NotificationAddressForm
 
 #Region "Private Method"
     ''' <summary>コンボデータを設定する</summary>
-    Private Sub SetConbo()
+    Private Sub SetCombo()
 
         Dim ndCounter As Integer
         Dim devCounter As Integer
@@ -175,13 +175,13 @@ Public Class NotificationAddressForm
 
         ' Called directly so the device combo is also cleared when there are no networks, since no
         ' index change fires then.
-        SetConboView()
+        SetComboView()
 
 
     End Sub
 
     ''' <summary>コンボデータを設定する</summary>
-    Private Sub SetConboView()
+    Private Sub SetComboView()
         DeviceIDCombo.Items.Clear()
         ' With no networks SelectedIndex is -1, and indexing mDevList would fail.
         If NetworkNoCombo.Items.Count > 0 Then
@@ -234,7 +234,7 @@ Public Class NotificationAddressForm
     ''' <summary>データをロードする</summary>
     Private Sub LoadData()
 
-        SetConbo()
+        SetCombo()
 
         ' In edit mode the caller must set NetworkNo, DeviceID, ProcessID and NType before the
         ' form loads. In add mode the first network, first device and Unconfirmed stay selected.
@@ -251,7 +251,7 @@ Public Class NotificationAddressForm
                 End If
             Next
             ' Refreshes the device list even when the index did not change and no event fired.
-            SetConboView()
+            SetComboView()
 
             ' With no matching device, the first device stays selected.
             If mDevList.Length > 0 Then
@@ -412,7 +412,7 @@ Public Class NotificationAddressForm
             For i As Integer = 0 To mNwList.Length - 1
                 If mNwList(i) = f.SelectedNetworkNo Then
                     NetworkNoCombo.SelectedIndex = i
-                    SetConboView()
+                    SetComboView()
 
                     For j As Integer = 0 To mDevList(i).Count - 1
                         If mDevList(i)(j) = f.SelectDeviceID Then
@@ -458,7 +458,7 @@ Public Class NotificationAddressForm
 #Region " コンボ "
 
     Private Sub NetworkNoCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles NetworkNoCombo.SelectedIndexChanged
-        SetConboView()
+        SetComboView()
     End Sub
 
 #End Region
