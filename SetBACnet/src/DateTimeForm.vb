@@ -349,7 +349,7 @@ Public Class DateTimeForm
 
                         Else
 
-                            If reqXml(i).IsNotResponsedContaints(dataAccess) Then
+                            If reqXml(i).IsNotRespondedContains(dataAccess) Then
 
                                 s_strerr = Def.AddMsgID("MSG44000006", 1) & String.Format(" {0}", s_nowsequence)
 
@@ -525,7 +525,7 @@ Public Class DateTimeForm
 
                         Else
 
-                            If reqXml(i).IsNotResponsedContaints(dataAccess) Then
+                            If reqXml(i).IsNotRespondedContains(dataAccess) Then
 
                                 s_strerr = Def.AddMsgID("MSG44000006", 1) & String.Format(" {0}", s_nowsequence)
                                 Exit Try

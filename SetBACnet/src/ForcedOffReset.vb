@@ -195,7 +195,7 @@ Public Class ForcedOffReset
                         End If
 
                         ' 更新対象中に未応答があるかをチェック
-                        If i < seq_nums.Length AndAlso seq_nums(i).IsNotResponsedContaints(recvdata) Then
+                        If i < seq_nums.Length AndAlso seq_nums(i).IsNotRespondedContains(recvdata) Then
                             errmsg = AddMsgID("MSG44000006", 1) + String.Format(" {0}", errseq_num)
                             GoTo send_error
                         End If

@@ -1412,9 +1412,9 @@ Public Class IFDataAccess
             ' through CInt, so stored indexes must be 1 to 5.
             mUseNotificationClassList = value
             SetAllChildUse(Tree.NotificationClassLists.ToArray, value)
-            For Each notiticationClasslist As NotificationClassListElement In Tree.NotificationClassLists
+            For Each notificationClassList As NotificationClassListElement In Tree.NotificationClassLists
                 SetAllChildUse(
-                    Tree.NotificationClassRecords(CInt(notiticationClasslist.Index.Value) - 1).ToArray,
+                    Tree.NotificationClassRecords(CInt(notificationClassList.Index.Value) - 1).ToArray,
                     value)
             Next
         End Set

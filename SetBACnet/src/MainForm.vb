@@ -520,7 +520,7 @@ Public Class MainForm
                         lastSequenceNoString2 = Def.AddMsgID("MSG44000005", 1) + String.Format(" {0}({1})", sequenceNoString, receivedDataAccess.Command)
                         Exit Try
                     End If
-                    If reqXmlSeqs(iCnt).IsNotResponsedContaints(receivedDataAccess) Then
+                    If reqXmlSeqs(iCnt).IsNotRespondedContains(receivedDataAccess) Then
                         lastSequenceNoString2 = Def.AddMsgID("MSG44000006", 1) + String.Format(" {0}", sequenceNoString)
                         Exit Try
                     End If
@@ -616,7 +616,7 @@ Public Class MainForm
                                 lastSequenceNoString2 = Def.AddMsgID("MSG44000005", 1) + String.Format(" {0}({1})", sequenceNoString, receivedDataAccess.Command)
                                 Exit Try
                             End If
-                            If reqXmlSeqs2(iCnt + 5).IsNotResponsedContaints(receivedDataAccess) Then
+                            If reqXmlSeqs2(iCnt + 5).IsNotRespondedContains(receivedDataAccess) Then
                                 lastSequenceNoString2 = Def.AddMsgID("MSG44000006", 1) + String.Format(" {0}", sequenceNoString)
                                 Exit Try
                             End If
@@ -751,7 +751,7 @@ Public Class MainForm
                         Exit Try
                     End If
 
-                    If reqXmlSeqs(iCnt).IsNotResponsedContaints(receivedDataAccess) Then
+                    If reqXmlSeqs(iCnt).IsNotRespondedContains(receivedDataAccess) Then
                         lastSequenceNoString = Def.AddMsgID("MSG44000006", 1) + String.Format(" {0}", lastSequenceNoString2)
                         Exit Try
                     End If
@@ -850,7 +850,7 @@ Public Class MainForm
                             lastSequenceNoString = Def.AddMsgID("MSG44000005", 1) + String.Format(" {0}({1})", lastSequenceNoString2, receivedDataAccess.Command)
                             Exit Try
                         End If
-                        If reqXmlSeqs(iCnt).IsNotResponsedContaints(receivedDataAccess) Then
+                        If reqXmlSeqs(iCnt).IsNotRespondedContains(receivedDataAccess) Then
                             lastSequenceNoString = Def.AddMsgID("MSG44000006", 1) + String.Format(" {0}", lastSequenceNoString2)
                             Exit Try
                         End If
@@ -1254,7 +1254,7 @@ Public Class MainForm
                         Exit Try
                     End If
 
-                    If reqXmlSeqs(iCnt).IsNotResponsedContaints(receivedDataAccess) Then
+                    If reqXmlSeqs(iCnt).IsNotRespondedContains(receivedDataAccess) Then
                         error_msg = Def.AddMsgID("MSG44000006", 1) + String.Format(" {0}", lastSequenceNocString2)
                         Exit Try
                     End If

@@ -64,7 +64,7 @@ Public Class SystemModeForm
             recv.ResetAllUse()
             If Not recv.SetXml(wf.ReceivedStrings(0)) OrElse recv.Command.Value <> If(setMode, "setResponse", "getResponse") Then
                 msg = AddMsgID("MSG44000005", 1)
-            ElseIf seq.IsNotResponsedContaints(recv) Then
+            ElseIf seq.IsNotRespondedContains(recv) Then
                 msg = AddMsgID("MSG44000006", 1)
             End If
         End If

@@ -2,7 +2,7 @@
 ''' Implementations get the connection being checked and return True or False; XmlSequence
 ''' passes that result on unchanged.
 ''' </summary>
-Public Delegate Function delegateResponseCheck(ByVal checkkingIFDatAcc As IFDataAccess) As Boolean
+Public Delegate Function delegateResponseCheck(ByVal checkingIFDatAcc As IFDataAccess) As Boolean
 Public Delegate Function delegateTryParse(ByVal value As String, ByRef result As String) As Boolean
 ''' <summary>
 ''' シーケンスのXML文字列と応答確認Delegateをセットするクラス
@@ -16,7 +16,7 @@ Public Class XmlSequence
     End Sub
 
     ''' <summary>
-    ''' The delegate may be Nothing. In that case IsNotResponsedContaints returns False for
+    ''' The delegate may be Nothing. In that case IsNotRespondedContains returns False for
     ''' every connection.
     ''' </summary>
     Public Sub New(ByVal xmlString As String, ByVal sequenceNoString As String _
@@ -52,12 +52,12 @@ Public Class XmlSequence
     ''' A null argument throws even when no delegate is set, so callers must always pass a
     ''' connection.
     ''' </summary>
-    Public Function IsNotResponsedContaints(ByVal checkkingIFDatAcc As IFDataAccess) As Boolean
-        If checkkingIFDatAcc Is Nothing Then Throw New ArgumentNullException
+    Public Function IsNotRespondedContains(ByVal checkingIFDatAcc As IFDataAccess) As Boolean
+        If checkingIFDatAcc Is Nothing Then Throw New ArgumentNullException
         If mResponseCheckDelegate Is Nothing Then
             Return False
         Else
-            Return mResponseCheckDelegate(checkkingIFDatAcc)
+            Return mResponseCheckDelegate(checkingIFDatAcc)
         End If
     End Function
 
