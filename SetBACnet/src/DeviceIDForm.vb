@@ -108,10 +108,8 @@ Public Class DeviceIDForm
 
                         Case Def.BROADCAST_DEVICEID
                             Me.DeviceRadio2.Checked = True
-                            '４．2.3
                         Case Def.BBMD_DEVICEID
                             'Main2/AddDeviceForm
-                            '４．3.1
                             Me.PortNoText.Enabled = True
                             ' Only for device 4194305 does the port become editable in edit mode,
                             ' and only then does IsRightInputValues validate it.
@@ -134,7 +132,7 @@ Public Class DeviceIDForm
                     End If
                     Me.PortNoText.Text = mPort
                 Else
-                    '4.3.1 画面表示し起動したとき、Local時（ネットワーク番号が0）のみ【DeviceID】の指定なし▼　
+                    '画面表示し起動したとき、Local時（ネットワーク番号が0）のみ【DeviceID】の指定なし▼　
                     If Me.mNetworkNo = 0 Then
                         For i As Integer = 0 To mLocalDefaultIP.Length - 1
                             ' At most four entries are copied, one per IPv4 field. A shorter array
@@ -154,7 +152,7 @@ Public Class DeviceIDForm
         If Me.DeviceIDText.Enabled Then
             mDeviceID = DeviceIDText.Text
         Else
-            '4.3.2 右表に該当デバイス存在しない時、【DeviceID】の指定なし▼にCheckをして「OK」を押下すると4194304（46F000）する
+            '右表に該当デバイス存在しない時、【DeviceID】の指定なし▼にCheckをして「OK」を押下すると4194304（46F000）する
             If mUseAdd Then
                 mDeviceID = Def.BROADCAST_DEVICEID.ToString
             End If
@@ -230,7 +228,7 @@ Public Class DeviceIDForm
             ' canonical form.
             Me.DeviceIDText.Text = iTmp1.ToString
         End If
-        '4.3.2 右表に該当デバイス存在しない時、【DeviceID】の指定なし▼にCheckをして「OK」を押下すると4194304する
+        '右表に該当デバイス存在しない時、【DeviceID】の指定なし▼にCheckをして「OK」を押下すると4194304する
         If Me.DeviceRadio2.Checked AndAlso Me.mUseAdd Then
             Dim iTmp1 As String = Def.BROADCAST_DEVICEID.ToString
             For i As Integer = 0 To mDeviceIDList.Length - 1
@@ -506,7 +504,7 @@ Public Class DeviceIDForm
 
         ' Only remote networks 1 to 65534 on IPv4 tie the address and port boxes to the ID radio.
         ' On network 0 and 65535 those boxes stay editable.
-        If Me.mNetworkNo >= 1 AndAlso Me.mNetworkNo <= 65534 AndAlso mIPVer <> 6 Then '2607に回答
+        If Me.mNetworkNo >= 1 AndAlso Me.mNetworkNo <= 65534 AndAlso mIPVer <> 6 Then
             Me.IpText.Enabled = Me.DeviceRadio1.Checked
             Me.PortNoText.Enabled = Me.DeviceRadio1.Checked
 
@@ -552,7 +550,7 @@ Public Class DeviceIDForm
         Me.Close()
     End Sub
 
-#Region "Lable Dobleclick"
+#Region "Label DoubleClick"
     Private Sub PortLabel_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PortLabel.DoubleClick
         ' The read-only port box is unlocked only by a double-click with Ctrl held. Once unlocked
         ' it stays editable and is validated on OK.

@@ -496,7 +496,7 @@ Public Class EventForm
             newClass.PFault = notClasDlg.PFault
             '配列へ追加
             Me.mNotifyList.Add(newClass)
-            '７．５．１０対応　通知クラスは追加しても通知アドレスがないと保存されない。　ので、すぐにviewを更新して通知アドレスの登録を可能にする
+            '通知クラスは追加しても通知アドレスがないと保存されない。　ので、すぐにviewを更新して通知アドレスの登録を可能にする
             Me.UpdateClassView()
             Me.SelectedClassView(newClass.ObjectID)
             mModified = True

@@ -752,7 +752,7 @@ Public Class ObjectSettingsForm
                 ' These member numbers are the dependent side of the pairs in the click handler,
                 ' and they never open the dialog.
                 Select Case mno
-                    Case "83" 'Nomral
+                    Case "83" 'Normal
                         Exit Sub
                     Case "84" 'High Alarm   08
                         Exit Sub

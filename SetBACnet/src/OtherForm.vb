@@ -452,7 +452,7 @@ Public Class OtherForm
     ''' Modify button.
     ''' </summary>
     Private Sub RestartNotifyExDataGridView_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles RestartNotifyExDataGridView.CellDoubleClick
-        ' User can't change the transfar cell.
+        ' User can't change the transfer cell.
         Return
     End Sub
 
