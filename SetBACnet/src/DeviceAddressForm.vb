@@ -288,7 +288,7 @@ Public Class DeviceAddressForm
             mDevList.Add(vDevList)
             ' A new network 65535 gets a copy of device 4194304 from network 0, if that network
             ' and that device exist.
-            If vDevList.NetworkNo = 65535.ToString Then
+            If vDevList.NetworkNo = Def.GLOBAL_NETWORKNO.ToString Then
                 AddGlobalDevice(vDevList)
             End If
             '' ----- 表示更新

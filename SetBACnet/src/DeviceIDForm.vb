@@ -78,7 +78,7 @@ Public Class DeviceIDForm
 
     Private Sub LoadData()
         '接続先情報画面の方法でデバイス選択するとデバイス情報46F000はAddressタイプ
-        If Me.mNetworkNo = 65535 Then
+        If Me.mNetworkNo = Def.GLOBAL_NETWORKNO Then
             ' Checking this radio raises CheckedChanged, which disables the ID box and clears both
             ' address boxes before the lines below run.
             Me.DeviceRadio2.Checked = True
@@ -133,7 +133,7 @@ Public Class DeviceIDForm
                     Me.PortNoText.Text = mPort
                 Else
                     '画面表示し起動したとき、Local時（ネットワーク番号が0）のみ【DeviceID】の指定なし▼　
-                    If Me.mNetworkNo = 0 Then
+                    If Me.mNetworkNo = Def.LOCAL_NETWORKNO Then
                         For i As Integer = 0 To mLocalDefaultIP.Length - 1
                             ' At most four entries are copied, one per IPv4 field. A shorter array
                             ' fills fewer fields, and extra entries are ignored.
@@ -160,8 +160,8 @@ Public Class DeviceIDForm
 
         ' For a remote network (neither local 0 nor 65535), a device without an ID is stored with
         ' an empty address and port.
-        If Me.mNetworkNo <> 0 AndAlso _
-           Me.mNetworkNo <> 65535 AndAlso _
+        If Me.mNetworkNo <> Def.LOCAL_NETWORKNO AndAlso _
+           Me.mNetworkNo <> Def.GLOBAL_NETWORKNO AndAlso _
            Me.DeviceRadio2.Checked = True Then
 
             mAddress = String.Empty

@@ -192,7 +192,7 @@ Public Class DeviceSelectForm
                 '送信
             Case ENUMSendOrReceive.Receive
                 '受信
-                If mNwList(NetworkNoCombo.SelectedIndex) = CStr(65535) Then
+                If mNwList(NetworkNoCombo.SelectedIndex) = CStr(Def.GLOBAL_NETWORKNO) Then
                     NetworkNoCombo.Focus()
                     MessageBox.Show(Def.AddMsgID("MSG36100004", 1), My.Resources.MSG90000028, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return False

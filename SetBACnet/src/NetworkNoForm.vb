@@ -90,8 +90,8 @@ Public Class NetworkNoForm
         End If
 
         Dim dataFlag As Boolean = False
-        Const netForLocalAdr As Integer = 0
-        Const netForSubScrVal As Integer = 65535
+        Const netForLocalAdr As Integer = Def.LOCAL_NETWORKNO
+        Const netForSubScrVal As Integer = Def.GLOBAL_NETWORKNO
         Dim number As Integer = 0
         ' In edit mode, NetworkNo must hold a numeric string before the form loads, or CInt
         ' throws.
@@ -328,7 +328,7 @@ Public Class NetworkNoForm
         Dim netNo As Integer = 0
         ' Only the address is toggled, not the port box. Text that does not parse as an integer
         ' leaves the address enabled.
-        If Integer.TryParse(Me.NetworkNoText.Text, netNo) = True AndAlso netNo = 65535 Then
+        If Integer.TryParse(Me.NetworkNoText.Text, netNo) = True AndAlso netNo = Def.GLOBAL_NETWORKNO Then
             enabled = False
         End If
         Me.RouterIpText.Enabled = enabled
