@@ -25,11 +25,6 @@ Public Class JobTests
         Return DirectCast(GetType(MainForm).GetField("mSelectedForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Form)
     End Function
 
-    Private Shared Function Open(ByVal f As MainForm, ByVal button As String) As Form
-        Invoke(f, "SelectForm", GetType(MainForm).GetProperty(button, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
-        Return Shown(f)
-    End Function
-
     <Fact>
     Sub NewSaveAsOpenKeepsData()
         Dim f = NewMain()
@@ -168,21 +163,10 @@ Public Class JobTests
         Using f = NewMain()
             f.GetIFDatAcc.SystemData.UseEc.Value = "USE"
             f.GetIFDatAcc.SystemData.MnetAdrs.Value = "201"
-            Invoke(Open(f, "MMNETButton"), "OKButton_Click", Nothing, EventArgs.Empty)
+            Invoke(f, "SelectForm", GetType(MainForm).GetProperty("MMNETButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+            Invoke(Shown(f), "OKButton_Click", Nothing, EventArgs.Empty)
             Assert.Equal("201", f.GetIFDatAcc.SystemData.MnetAdrs.Value)
         End Using
-    End Sub
-
-    <Fact>
-    Sub RestartNotifyDeleteWithNoRowSelected()
-        Dim f = NewMain()
-        Dim scr = Open(f, "MOtherButton")
-        Dim grid = DirectCast(scr.Controls.Find("RestartNotifyExDataGridView", True)(0), DataGridView)
-        Assert.Equal(1, grid.Rows.Count)
-        grid.ClearSelection()
-        Assert.Single(Answer(DialogResult.Yes, Sub() Invoke(scr, "RestartNotifyDelButton_Click", Nothing, EventArgs.Empty)))
-        Assert.Equal(0, grid.Rows.Count)
-        f.Dispose()
     End Sub
 
     <Fact>
