@@ -129,7 +129,7 @@ Public Class ExDataGridView
     ''' JoinColumnHeader.
     ''' </summary>
     Public Event CelPaint()
-    Private Sub ExDataGridView_CelPaint_01() Handles Me.CelPaint
+    Private Sub ExDataGridView_CelPaint() Handles Me.CelPaint
         Dim DcouCnt As Integer = 0
         Dim dok As Integer
         If DockingCell Is Nothing Then
