@@ -309,7 +309,9 @@ Public Class MainForm
         ' SelectForm always clears isNewSetting. Callers that need it True set it afterwards.
         isNewSetting = False
 
-        ' The screen becomes a child of MainPanel, where CloseForm finds it.
+        ' The screen becomes a child of MainPanel, where CloseForm finds it. A button with no screen
+        ' of its own opens nothing, and the closed screen stays closed.
+        If mSelectedForm.IsDisposed Then Return
         MainPanel.Controls.Add(mSelectedForm)
         mSelectedForm.Show()
 

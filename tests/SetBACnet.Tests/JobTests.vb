@@ -149,6 +149,17 @@ Public Class JobTests
         f.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' A menu button with no screen of its own closes the shown screen and opens nothing.
+    ''' </summary>
+    <Fact>
+    Sub ButtonWithoutScreenOpensNothing()
+        Dim f = NewMain()
+        Invoke(f, "SelectForm", GetType(MainForm).GetProperty("LOtherSettingsButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+        Assert.True(Shown(f).IsDisposed)
+        f.Dispose()
+    End Sub
+
     <Fact>
     Sub BasicSystemModifiedByUseEcCheck()
         Dim f = NewMain()
