@@ -7,6 +7,7 @@ using System.Threading;
 using CcCommunication;
 using Framework.Log;
 using XmlParser;
+using XmlParser.XML_AccountSync;
 using XmlParser.XML_SensibleControl;
 using XmlParser.XML_SystemData;
 using Xunit;
@@ -57,6 +58,14 @@ namespace Core.Tests
             var parser = new XMLParser_SensibleControl();
             parser.AddData_SensibleControl(new XmlData_SensibleControl(51) { TempDiff = 2 });
             Assert.Contains("TempDiff=\"2.0\"", parser.ToFullXmlString(XmlCommandType.SetRequest));
+        }
+
+        [Fact]
+        public void LoadedAccountSyncKeepsCreateCoreTime()
+        {
+            var parser = new XMLParser_AccountSync(ScModelTypes.AE_200A, 7.2);
+            parser.LoadXml("<Packet><Command>setRequest</Command><DatabaseManager><AccountSync CreateCoreTime=\"CORETIME\" /></DatabaseManager></Packet>");
+            Assert.Contains("CreateCoreTime=\"CORETIME\"", parser.ToFullXmlString(XmlCommandType.SetRequest));
         }
     }
 

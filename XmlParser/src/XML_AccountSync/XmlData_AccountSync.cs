@@ -14,8 +14,8 @@ namespace XmlParser.XML_AccountSync {
 		/// 「Core1時間帯作成」
 		/// </summary>
 		public CreateCoreTimeValues CreateCoreTime {
-			// The property is set-only, and LoadXElement reads no attributes, so this value is
-			// never read back from a file.
+			// The property is set-only: a value loaded from a file stays on the element and is
+			// written out again, but cannot be read here.
 			set { set(new XmlElm_AccountSync.XmlAttr_CreateCoreTime { Value = value }); }
 		}
 		
@@ -48,8 +48,8 @@ namespace XmlParser.XML_AccountSync {
 		/// </summary>
 		/// <param name="xElm">XElement</param>
 		internal override void LoadXElement(XElement xElm) {
-			// Nothing is read here, so a loaded AccountSync element is always empty.
 			attributes.Clear();
+			loadAttributeFromXElement<XmlAttr_CreateCoreTime>(xElm);
 			elements.Clear();
 		}
 #endregion
