@@ -184,6 +184,19 @@ namespace CcModel.Tests
         }
 
         [Fact]
+        public void VerifierComparesTheWarningDayCountWhileWarningsAreOn()
+        {
+            var main = new CcData(CountryList.JA).AddParentCC(CcKind.AE200_Account, 1);
+            // The controller holds what was sent to it: warnings on, after 3 days.
+            var sent = main.CreateSetXml_Apportion();
+            main.Charge.ApportionSetting.MeterWarningCount = 5;
+            main.Verifier.Initialize();
+            main.Verifier.LoadXml_Apportion(sent);
+            main.Verifier.Verify();
+            Assert.Equal(new[] { "2-1-8" }, codes(main, "2-1-"));
+        }
+
+        [Fact]
         public void VerifierNamesTheInterlockLcOnlyOnTheController()
         {
             var cc = site().FindCC(1, 1);

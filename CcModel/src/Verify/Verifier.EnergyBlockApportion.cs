@@ -87,10 +87,9 @@ namespace CcModel.Verify
                 var xml = getValueOrNull(() => Converter.WarnMeterCountConverter.toModel(xml_Apportion.WarnMeterCount));
                 if (model != xml)
                     addDiff(new DiffCode(2, 1, 7), new DiffDetails(model), new DiffDetails(xml));
-                // The day count is compared only when the model says Invalid and the XML says On,
-                // so it is checked only when the two modes already differ; in every other
-                // combination MeterWarningCount is not compared.
-                if (model == ApportionSetting.MeterWarningModeList.Off && xml == ApportionSetting.MeterWarningModeList.On)
+                // The day count is in use only while warnings are on, so it is compared when both
+                // the model and the XML say On.
+                if (model == ApportionSetting.MeterWarningModeList.On && xml == ApportionSetting.MeterWarningModeList.On)
                 {
                     var t = m_cc.Charge.ApportionSetting.MeterWarningCount;
                     var xmlCount = getValueOrNull(() => xml_Apportion.WarnMeterCountDayNum);
