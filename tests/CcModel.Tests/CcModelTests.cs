@@ -184,6 +184,23 @@ namespace CcModel.Tests
         }
 
         [Fact]
+        public void VerifierReportsAMeterMissingFromTheFileOnceForAllItsPumps()
+        {
+            var data = new CcData(CountryList.OTHER);
+            var main = data.AddParentCC(CcKind.AE200_Account, 1);
+            var sub = data.AddSubCC(1, 1);
+            var mcp = (MCp)sub.Units.Add(typeof(MCp), 20);
+            main.Charge.MeterConnection.AddPuConnection(mcp.GetChannel(1), new[] { sub.Units.Add(typeof(PU), 53), sub.Units.Add(typeof(PU), 54) });
+            // The controller holds what was sent to it; the file has since dropped the meter.
+            var sent = main.CreateSetXml_MeterPuConnectionList();
+            main.Charge.MeterConnection.Remove(mcp.GetChannel(1));
+            main.Verifier.Initialize();
+            main.Verifier.LoadXml_MeterPuConnectionList(sent);
+            main.Verifier.Verify();
+            Assert.Equal(new[] { "2-4-10" }, codes(main, "2-4-"));
+        }
+
+        [Fact]
         public void VerifierComparesTheWarningDayCountWhileWarningsAreOn()
         {
             var main = new CcData(CountryList.JA).AddParentCC(CcKind.AE200_Account, 1);

@@ -155,9 +155,9 @@ namespace CcModel.Verify
                         new DiffDetails());
             }
 
-            // Unlike the Oc and Ic checks, there is no Distinct here, so each qualifying XML row
-            // adds its own diff, even when several rows share one meter.
-            foreach (var pm in xml_PuApportionLists.Where(xml => xml.MeterAeSubNo != null && xml.MeterAddress != null && xml.MeterChannelNo != null && !m_cc.Charge.MeterConnection.PuSettings.Any(s => s.Whm != null && sameWhm(s.Whm, xml))))
+            // As in the Oc and Ic checks, duplicate meter keys are collapsed, so each meter channel
+            // yields at most one diff, however many unit rows the XML lists for it.
+            foreach (var pm in xml_PuApportionLists.Where(xml => xml.MeterAeSubNo != null && xml.MeterAddress != null && xml.MeterChannelNo != null && !m_cc.Charge.MeterConnection.PuSettings.Any(s => s.Whm != null && sameWhm(s.Whm, xml))).Distinct((xm1, xm2) => xm1.MeterAeSubNo == xm2.MeterAeSubNo && xm1.MeterAddress == xm2.MeterAddress && xm1.MeterChannelNo == xm2.MeterChannelNo))
             {
                 addDiff(new DiffCode(2, 4, 10),
                         new DiffDetails(),
