@@ -210,28 +210,28 @@ namespace CcModel
                     continue;
                 }
 
-                // Mode and level are applied only when the group is newly created here; a group
-                // that already exists keeps its current IsActive and CtrlLevel.
+                // A group missing here is created first; mode and level are then applied to new
+                // and existing groups alike.
                 var item = this.SensibleCtrl.Get(icAddress);
                 if (item == null)
                 {
                     item = this.SensibleCtrl.Add(icAddress);
+                }
 
-                    try
-                    {
-                        item.IsActive = Converter.SensibleModeConverter.toModel(recode.Mode);
-                    }
-                    catch (Exception)
-                    {
-                    }
+                try
+                {
+                    item.IsActive = Converter.SensibleModeConverter.toModel(recode.Mode);
+                }
+                catch (Exception)
+                {
+                }
 
-                    try
-                    {
-                        item.CtrlLevel = Converter.SensibleLevelConverter.toModel(recode.Level);
-                    }
-                    catch (Exception)
-                    {
-                    }
+                try
+                {
+                    item.CtrlLevel = Converter.SensibleLevelConverter.toModel(recode.Level);
+                }
+                catch (Exception)
+                {
                 }
             }
         }

@@ -214,6 +214,17 @@ namespace CcModel.Tests
         }
 
         [Fact]
+        public void SensibleControlListReplyUpdatesAGroupThatExists()
+        {
+            var cc = site().FindCC(1, 1);
+            cc.SensibleCtrl.Add(51);
+            cc.LoadXml_SensibleControlList("<?xml version=\"1.0\" encoding=\"UTF-8\"?><Packet><Command>getResponse</Command><DatabaseManager><SensibleControl><SensibleControlList>"
+                + "<SensibleControlRecord Address=\"51\" Mode=\"PROHIBIT\" Level=\"HIGH\" /></SensibleControlList></SensibleControl></DatabaseManager></Packet>");
+            Assert.False(cc.SensibleCtrl.Get(51).IsActive);
+            Assert.Equal(SensibleCtrl.CtrlLevelList.High, cc.SensibleCtrl.Get(51).CtrlLevel);
+        }
+
+        [Fact]
         public void VerifierNamesTheInterlockLcOnlyOnTheController()
         {
             var cc = site().FindCC(1, 1);
