@@ -180,6 +180,22 @@ namespace ISTool.Tests
         }
 
         [Fact]
+        public void Indoor_SaveKeepsUnitWithoutCapacity()
+        {
+            var m = model(out _);
+            var sub = m.AddSubCC(1, 1);
+            var dc = sub.Units.Add(typeof(DC), 2);
+            dc.ModelName = "DC-1";
+            sub.RefSystem.Add((OutdoorUnit)sub.Units.Add(typeof(OC), 51), new[] { sub.Units.Add(typeof(IC), 1), dc });
+            var d = new IndoorData(m);
+            d.LoadFromModel(sub.ID);
+            d.SetIndoorData(new List<int> { 1 }, "IC-1", 2.8m, 0.03m, 0);
+            d.SaveToModel();
+            Assert.Equal(0.03m, ((IC)sub.Units[1]).FanPowerConsumption);
+            Assert.Equal("DC-1", dc.ModelName);
+        }
+
+        [Fact]
         public void MCtChannel_SensorMappingAndValue()
         {
             var m = model(out var cc);

@@ -112,9 +112,9 @@ namespace ISTool.GUI.FormData
 
             public void SaveToModel(CC ccData)
             {
-                // capa is null when the unit has no capacity data, and the capa assignments below
-                // then throw.
+                // A unit without capacity data was loaded with no values, so nothing is written back to it.
                 IUnitIndoorCapacity capa = ccData.Units[icAdrs] as IUnitIndoorCapacity;
+                if (capa == null) return;
                 ccData.Units[icAdrs].ModelName = ModelName;
                 // LC以外は冷房が編集できないようにする（changedに含まれない）
                 if (!IsLc)
