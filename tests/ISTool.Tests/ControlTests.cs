@@ -1,7 +1,10 @@
 using System;
+using System.Collections.Generic;
 using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
+using ISTool.GUI.FormData;
+using ISTool.GUI.Forms.AutoChangeOver;
 using ISTool.GUI.Forms.Controls;
 using ISTool.GUI.Forms.FloorSetting;
 using ISTool.GUI.Forms.PriceSetting;
@@ -83,6 +86,33 @@ namespace ISTool.Tests
                 dlg.Show();
                 dlg.Controls.OfType<uctIntegerUpDown>().Single().Controls.OfType<TextBox>().Single().Text = "2";
                 Assert.Equal(2, dlg.FloorNum);
+            }
+        }
+
+        private static ChangeOverData.ChangeOverInfo changeOver(Dictionary<int, int> groups)
+        {
+            var m = new CcModel.CcData(CcModel.CountryList.OTHER);
+            var cc = m.AddParentCC(CcModel.CcKind.AE200_UseMnet, 1);
+            cc.AutoChangeOver.AddGroupByWeightCode(1, groups);
+            cc.AutoChangeOver.Settings.Single().ChangeMode = CcModel.ChangeoverMode.RepGroup;
+            var d = new ChangeOverData(m);
+            d.LoadFromModel(cc.ID);
+            return d.GetChangeOverInfo(1);
+        }
+
+        [Fact]
+        public void ChangeOverRow_RepGroupNotInList_FallsBackToFirstGroup()
+        {
+            var info = changeOver(new Dictionary<int, int> { { 5, 100 }, { 6, 30 } });
+            using (var row = new uctAutoChangeOver(1))
+            using (var f = new Form { Controls = { row } })
+            {
+                f.Show();
+                row.UpdateDisplay(info);
+                info.RepGroupNo = 9;
+                row.UpdateDisplay(info);
+                row.UpdateFormdata();
+                Assert.Equal(5, info.RepGroupNo);
             }
         }
 

@@ -54,8 +54,13 @@ namespace ISTool.GUI.Forms.AutoChangeOver
             if(rdoRepGroup.Checked && cmbSelGroup.Items.Count > 0)
             {
                 // When rdoRepGroup was already checked, no CheckedChanged fires, so this restores
-                // the selection cleared above.
+                // the selection cleared above; like the handler, a RepGroupNo that is not in the
+                // list falls back to the first group.
                 cmbSelGroup.SelectedValue = formData.RepGroupNo;
+                if (cmbSelGroup.SelectedIndex < 0)
+                {
+                    cmbSelGroup.SelectedIndex = 0;
+                }
             }
         }
 
