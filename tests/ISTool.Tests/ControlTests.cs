@@ -117,6 +117,21 @@ namespace ISTool.Tests
         }
 
         [Fact]
+        public void ChangeOverRow_RepGroupWithNoGroups_KeepsItsGroupNo()
+        {
+            var info = changeOver(new Dictionary<int, int>());
+            info.RepGroupNo = 3;
+            using (var row = new uctAutoChangeOver(1))
+            using (var f = new Form { Controls = { row } })
+            {
+                f.Show();
+                row.UpdateDisplay(info);
+                row.UpdateFormdata();
+                Assert.Equal(3, info.RepGroupNo);
+            }
+        }
+
+        [Fact]
         public void WebFloorLayout_OpensOnTopFloor()
         {
             var model = new ISTool.GUI.Controller.ctlModel();

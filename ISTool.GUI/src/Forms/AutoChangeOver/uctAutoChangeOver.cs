@@ -80,8 +80,11 @@ namespace ISTool.GUI.Forms.AutoChangeOver
             else
             {
                 formData.ChangeMode = ChangeOverInfo.ChangeModeList.RepGroup;
-                // Relies on the handler having selected a group when rdoRepGroup became checked.
-                formData.RepGroupNo = (int)cmbSelGroup.SelectedValue;
+                // A group is selected whenever the list has one; with an empty list RepGroupNo is kept.
+                if (cmbSelGroup.SelectedValue != null)
+                {
+                    formData.RepGroupNo = (int)cmbSelGroup.SelectedValue;
+                }
             }
         }
 
@@ -103,8 +106,8 @@ namespace ISTool.GUI.Forms.AutoChangeOver
             else
             {
                 cmbSelGroup.SelectedValue = formData.RepGroupNo;
-                // A RepGroupNo that is not in the list falls back to the first group.
-                if (cmbSelGroup.SelectedIndex < 0)
+                // A RepGroupNo that is not in the list falls back to the first group, if there is one.
+                if (cmbSelGroup.SelectedIndex < 0 && cmbSelGroup.Items.Count > 0)
                 {
                     cmbSelGroup.SelectedIndex = 0;
                 }
