@@ -214,6 +214,47 @@ namespace CcModel.Tests
         }
 
         [Fact]
+        public void VerifierReportsEnergyBlockAndApportionItemsOnlyOnTheSideThatHasThem()
+        {
+            var data = new CcData(CountryList.OTHER);
+            var main = data.AddParentCC(CcKind.AE200_Account, 1);
+            var sub = data.AddSubCC(1, 1);
+            sub.Group.AddUnit(1, "Hall", 2, new[] { sub.Units.Add(typeof(IC), 1) }.ToList());
+            sub.Group.AddUnit(2, "Shop", 2, new[] { sub.Units.Add(typeof(IC), 2) }.ToList());
+            main.EnergyBlock.Add(1, sub.Block.Add(1, sub.Group.Get(1)));
+            main.EnergyBlock.Add(1, (IUnitEnergyBlock)sub.Units.Add(typeof(FU), 3));
+            main.EnergyBlock.Add(2, new Block[0]);
+            main.EnergyBlock.Add(4, (IUnitEnergyBlock)sub.Units.Add(typeof(FU), 6));
+            var oc = (OC)sub.Units.Add(typeof(OC), 51);
+            sub.RefSystem.Add(oc, new[] { sub.Units[1], sub.Units[2], sub.Units.Add(typeof(OC), 53) });
+            // The controller holds what was sent to it; an empty energy block sends no record.
+            var sent = new[] { main.CreateSetXml_EneBlockAreaList(), main.CreateSetXml_OcApportionDataList(), main.CreateSetXml_IcApportionDataList() };
+            System.Func<string[]> verify = () =>
+            {
+                main.Verifier.Initialize();
+                sub.Verifier.Initialize();
+                main.Verifier.LoadXml_EneBlockAreaList(sent[0]);
+                main.Verifier.LoadXml_OcApportionDataList(sent[1]);
+                main.Verifier.LoadXml_IcApportionDataList(sent[2]);
+                main.Verifier.Verify();
+                return codes(main, "1-5-").Concat(codes(main, "2-2-")).Concat(codes(main, "2-3-")).OrderBy(c => c).ToArray();
+            };
+            Assert.Empty(verify());
+
+            // The file now has block 2 and unit 4 in energy block 1 in place of block 1 and unit 3,
+            // energy block 3 (unit 7) in place of 4, outdoor unit 52 in place of 53, indoor unit 5 in place of 2.
+            main.EnergyBlock.Remove(1);
+            main.EnergyBlock.Add(1, sub.Block.Add(2, sub.Group.Get(2)));
+            main.EnergyBlock.Add(1, (IUnitEnergyBlock)sub.Units.Add(typeof(FU), 4));
+            main.EnergyBlock.Remove(4);
+            main.EnergyBlock.Add(3, (IUnitEnergyBlock)sub.Units.Add(typeof(FU), 7));
+            sub.RefSystem.RemoveUnit(53);
+            sub.RefSystem.RemoveUnit(2);
+            sub.RefSystem.Add(oc, new[] { sub.Units.Add(typeof(OC), 52), sub.Units.Add(typeof(IC), 5) });
+            Assert.Equal(new[] { "1-5-1", "1-5-2", "1-5-3", "1-5-4", "1-5-5", "1-5-5", "1-5-6", "2-2-1", "2-2-2", "2-3-1", "2-3-2" }, verify());
+        }
+
+        [Fact]
         public void SensibleControlListReplyUpdatesAGroupThatExists()
         {
             var cc = site().FindCC(1, 1);

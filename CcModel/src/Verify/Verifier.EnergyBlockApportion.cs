@@ -15,27 +15,29 @@ namespace CcModel.Verify
             if (!m_cc.Available_EneBlock) return;
 
             // 積算ブロック編集情報一覧をコンパリ
-            foreach (var blockNo in m_cc.EnergyBlock.Settings.Where(x => x.EneBlockNo == 0).Select(item => item.EneBlockNo))
+            // An energy block left with no blocks and no units sends no record, so it is not
+            // reported as missing from the XML.
+            foreach (var blockNo in m_cc.EnergyBlock.Settings.Where(x => (x.Blocks.Any() || x.Units.Any()) && !xml_EneAreaList.Any(y => y.EneBlock == x.EneBlockNo)).Select(item => item.EneBlockNo))
                 addDiff(new DiffCode(1, 5, 1), new DiffDetails((DiffDetails.Bno)blockNo), new DiffDetails());
             //  空きNO設定
-            foreach (var blockNo in xml_EneAreaList.Where(x => 1 <= x.EneBlock && x.EneBlock <= 50 && x.Number == 0).Select(x => x.EneBlock).Distinct())
+            foreach (var blockNo in xml_EneAreaList.Where(x => 1 <= x.EneBlock && x.EneBlock <= 50 && !m_cc.EnergyBlock.Settings.Any(y => y.EneBlockNo == x.EneBlock)).Select(x => x.EneBlock).Distinct())
                 addDiff(new DiffCode(1, 5, 2), new DiffDetails(), new DiffDetails((DiffDetails.Bno)blockNo));
             //      - Block編集設定
             foreach (var block in m_cc.EnergyBlock.Settings.Where(x => 1 <= x.EneBlockNo && x.EneBlockNo <= 50))
             {
                 // 積算ブロック
-                foreach (var b in block.Blocks.Where(x => x.No == 0))
+                foreach (var b in block.Blocks.Where(x => !xml_EneAreaList.Any(y => y.EneBlock == block.EneBlockNo && y.Type == EneBlockTypeValues.AREA && y.AeSubNo == x.ParentCc.CcSubNo && y.Number == x.No)))
                     addDiff(new DiffCode(1, 5, 3), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, (DiffDetails.CcSubNo)b.ParentCc.CcSubNo, (DiffDetails.Bno)b.No), new DiffDetails());
                 // 対象室外機
                 var xmlBlocks = xml_EneAreaList.Where(x => x.EneBlock == block.EneBlockNo);
-                foreach (var xml in xmlBlocks.Where(x => x.Number == 0))
+                foreach (var xml in xmlBlocks.Where(x => x.Type == EneBlockTypeValues.AREA && !block.Blocks.Any(y => y.ParentCc.CcSubNo == x.AeSubNo && y.No == x.Number)))
                     addDiff(new DiffCode(1, 5, 4), new DiffDetails(), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, (DiffDetails.CcSubNo)xml.AeSubNo, (DiffDetails.Bno)xml.Number));
                 // 積算ユニット
-                foreach (var u in block.Units.Where(x => x.Address == 0))
+                foreach (var u in block.Units.Where(x => !xml_EneAreaList.Any(y => y.EneBlock == block.EneBlockNo && y.Type == EneBlockTypeValues.ADDRESS && y.AeSubNo == x.ParentCc.CcSubNo && y.Number == x.Address)))
                     addDiff(new DiffCode(1, 5, 5), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, (DiffDetails.CcSubNo)u.ParentCc.CcSubNo, (DiffDetails.Adr)u.Address), new DiffDetails());
                 // 積算ユニット
                 var xmlUnits = xml_EneAreaList.Where(x => x.EneBlock == block.EneBlockNo);
-                foreach (var xml in xmlUnits.Where(x => x.Number == 0))
+                foreach (var xml in xmlUnits.Where(x => x.Type == EneBlockTypeValues.ADDRESS && !block.Units.Any(y => y.ParentCc.CcSubNo == x.AeSubNo && y.Address == x.Number)))
                     addDiff(new DiffCode(1, 5, 6), new DiffDetails(), new DiffDetails((DiffDetails.Bno)block.EneBlockNo, (DiffDetails.CcSubNo)xml.AeSubNo, (DiffDetails.Adr)xml.Number));
                 // 積算ブロック名
                 var record = xml_EneList.FirstOrDefault(x => x.EneBlock == block.EneBlockNo);
@@ -119,9 +121,9 @@ namespace CcModel.Verify
         protected void compare_OcApportionData(CC parent, IEnumerable<XmlData_OcApportionDataRecord> xml_OcApportionList)
         {
             // 室外機対象機器外
-            foreach (var model in ocSettingTargets(m_cc).Where(x => x.Address == 0))
+            foreach (var model in ocSettingTargets(m_cc).Where(x => !xml_OcApportionList.Any(y => y.Address == x.Address)))
                 addDiff(new DiffCode(2, 2, 1), new DiffDetails((DiffDetails.Adr)model.Address), new DiffDetails());
-            foreach (var xml in xml_OcApportionList.Where(x => x.Address == 0))
+            foreach (var xml in xml_OcApportionList.Where(x => !ocSettingTargets(m_cc).Any(y => y.Address == x.Address)))
                 addDiff(new DiffCode(2, 2, 2), new DiffDetails(), new DiffDetails((DiffDetails.Adr)xml.Address));
             foreach (var oc in ocSettingTargets(m_cc).Where(x => xml_OcApportionList.Any(y => y.Address == x.Address)))
             {
@@ -172,9 +174,9 @@ namespace CcModel.Verify
         protected void compare_IcApportionData(CC parent, IEnumerable<XmlData_IcApportionDataRecord> xml_IcApportionList)
         {
             // 室内機対象機器外
-            foreach (var model in icSettingTargets(m_cc).Where(x => x.Address == 0))
+            foreach (var model in icSettingTargets(m_cc).Where(x => !xml_IcApportionList.Any(y => y.Address == x.Address)))
                 addDiff(new DiffCode(2, 3, 1), new DiffDetails((DiffDetails.Adr)model.Address), new DiffDetails());
-            foreach (var xml in xml_IcApportionList.Where(x => x.Address == 0))
+            foreach (var xml in xml_IcApportionList.Where(x => !icSettingTargets(m_cc).Any(y => y.Address == x.Address)))
                 addDiff(new DiffCode(2, 3, 2), new DiffDetails(), new DiffDetails((DiffDetails.Adr)xml.Address));
             foreach (var ic in icSettingTargets(m_cc).Where(x => xml_IcApportionList.Any(y => y.Address == x.Address)))
             {
